@@ -265,7 +265,7 @@ Public Class clsKijiToukou
             Dim tmpService As String
 
             'タイプチェック
-            tmpService = pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Service)
+            tmpService = pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.Service)
             ' Case labels compare exactly, so "fc2" or "wordpress" would fall through to the empty
             ' result.
             Select Case tmpService
@@ -335,9 +335,9 @@ Public Class clsKijiToukou
                     CreatePostData = String.Format(CreatePostData, _
                         useApiInf.e7_EncodingType, _
                         useApiInf.e4_MethodName, _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.PostBlogId), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Account), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Password), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass), _
                         postDataDefFC2DTI(0), _
                         postDataDefFC2DTI(1), _
                         postDataDefFC2DTI(2), _
@@ -400,9 +400,9 @@ Public Class clsKijiToukou
                     CreatePostData = String.Format(CreatePostData, _
                         useApiInf.e7_EncodingType, _
                         useApiInf.e4_MethodName, _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.PostBlogId), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Account), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Password), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass), _
                         postDataDefSeeSaa(0), _
                         postDataDefSeeSaa(1), _
                         postDataDefSeeSaa(2), _
@@ -472,9 +472,9 @@ Public Class clsKijiToukou
                     CreatePostData = String.Format(CreatePostData, _
                         useApiInf.e7_EncodingType, _
                         useApiInf.e4_MethodName, _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.PostBlogId), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Account), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Password), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass), _
                         postDataDefWordPress(0), _
                         postDataDefWordPress(1), _
                         postDataDefWordPress(2), _
@@ -532,9 +532,9 @@ Public Class clsKijiToukou
                     CreatePostData = String.Format(CreatePostData, _
                         useApiInf.e7_EncodingType, _
                         useApiInf.e4_MethodName, _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.PostBlogId), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Account), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Password), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID), _
+                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass), _
                         postDataDefMovableType(0), _
                         postDataDefMovableType(1), _
                         postDataDefMovableType(2), _
@@ -591,8 +591,8 @@ Public Class clsKijiToukou
             'value設定
             '-----------------------
             strRequestUrl = useApi.e3_RequestUrl
-            strAccountId = clsBlog.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Account)
-            strAccountPw = clsBlog.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.Password)
+            strAccountId = clsBlog.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID)
+            strAccountPw = clsBlog.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass)
 
             '-----------------------
             'エンドポイントを抽出
@@ -678,7 +678,7 @@ Public Class clsKijiToukou
                                     ' If it has no "href", Item returns Nothing and reading
                                     ' InnerText throws.
                                     If attr.LocalName = "rel" AndAlso 0 <= attr.InnerText.IndexOf("post") Then
-                                        clsBlog.SetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.SendEndPoint, nodeChild.Attributes.Item("href").InnerText)
+                                        clsBlog.SetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.endpoint, nodeChild.Attributes.Item("href").InnerText)
                                         'セッションの取得（取得できればOK）
                                         LoginService = UserNameToken
                                         ' Exit Try skips the failure message below; the outer Try
@@ -761,7 +761,7 @@ Public Class clsKijiToukou
 
         Try
             'エンドポイント取得
-            strEndPoint = clsBlog.GetBlogItem(BlogIndex, clsBlogInf.BlogInfCol.SendEndPoint)
+            strEndPoint = clsBlog.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.endpoint)
 
             'WrbRequest作成
             wtAccountId = System.Net.WebRequest.Create(strEndPoint)

@@ -13,9 +13,9 @@ Public Class dlgKijiView
 
     '2010-7-9 記事参照ウィンドウのオープン時に記事内容を挿入
     Private Sub dlgKijiView_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Reads the current selections on the default frmMain instance; with no blog or article
-        ' selected there, -1 is passed.
-        txtKijiView.Text = g_clsKijiApi.GetKijiItem(frmMain.cmbBlogName.SelectedIndex, frmMain.lstKijiList.SelectedIndex)
+        ' Reads the selected category and article on the default frmMain instance, the same
+        ' selection that btnKijiAdd inserts.
+        txtKijiView.Text = g_clsKijiApi.GetKijiItem(frmMain(1), frmMain(2), ENUM_KIJIINF.Kiji)
     End Sub
 
 

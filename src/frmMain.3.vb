@@ -175,7 +175,7 @@ Partial Public Class frmMain
                 Dim iFc As Integer = g_clsKijiApi.GetKijiCategoryCount
                 Dim i As Integer
                 For i = 1 To iFc
-                    .Items.Add(System.IO.Path.GetFileName(g_clsKijiApi.GetKijiCategoryInf(i)))
+                    .Items.Add(System.IO.Path.GetFileName(g_clsKijiApi(i)))
                 Next
 
                 If .Items.Count > 0 Then

@@ -430,14 +430,14 @@ Partial Public Class frmMain
                     ' Entries are read from position 1 to count - 1, so entry 0 never appears. A
                     ' count of 1 or less gives an empty table. A key that CInt cannot convert
                     ' fails the whole load.
-                    row("colKey") = CInt(g_clsBLogAPI.GetBlogItem(index, i, vbts_KEY))
-                    row("colService") = g_clsBLogAPI.GetBlogItem(index, i, vbts_COLSERVICE)
-                    row("colTitle") = g_clsBLogAPI.GetBlogItem(index, i, vbts_COLTITLE)
-                    row("colUrl") = g_clsBLogAPI.GetBlogItem(index, i, vbts_COLURL)
-                    row("colEndPoint") = g_clsBLogAPI.GetBlogItem(index, i, vbts_COLENDPOINT)
-                    row("colBlogID") = g_clsBLogAPI.GetBlogItem(index, i, vbts_ID)
-                    row("colLoginID") = g_clsBLogAPI.GetBlogItem(index, i, vbts_COLLOGINID)
-                    row("colLoginPass") = g_clsBLogAPI.GetBlogItem(index, i, vbts_COLLOGINPASS)
+                    row("colKey") = CInt(g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.keycode))
+                    row("colService") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.Service)
+                    row("colTitle") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.Title)
+                    row("colUrl") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.url)
+                    row("colEndPoint") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.endpoint)
+                    row("colBlogID") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.blogID)
+                    row("colLoginID") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.LoginID)
+                    row("colLoginPass") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.LoginPass)
 
                     '--- DataRow をテーブルに追加します。
                     m_DataTable.Rows.Add(row)

@@ -276,9 +276,9 @@ Partial Public Class frmMain
     Private Sub SetSourceKiji(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Dim strDate As String
         Try
-            Me.txtSourceKiji.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, KijiItem.Body)
-            Me.txtSourceKijiTitle.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, KijiItem.Title)
-            strDate = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, KijiItem.Postdatetime)
+            Me.txtSourceKiji.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.Kiji)
+            Me.txtSourceKijiTitle.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiTitle)
+            strDate = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiDate)
             ' An empty stored date shows the current time instead.
             If strDate = "" Then
                 strDate = g_GetNow()
@@ -312,7 +312,7 @@ Partial Public Class frmMain
 
             ' The file path is read through the same indices before RemoveAt, so this must come
             ' first.
-            g_clsFileMan.DeleteFile(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, KijiItem.syncedURL))
+            g_clsFileMan.DeleteFile(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, ENUM_KIJIINF.KijiFileName))
             g_clsKijiApi.RemoveAt(m_KijiFileIndex, m_KijiInfIndex)
 
             SetKijiInfList(lstKijiFile, m_KijiFileIndex)

@@ -53,9 +53,9 @@ Partial Public Class frmMain
                     ' File index 0 or a negative article index means no saved article is selected,
                     ' and the text is saved as a new article instead of updating one.
                     If m_KijiFileIndex > 0 AndAlso m_KijiInfIndex >= 0 Then
-                        UpdateEditKiji(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, EM_KIJIINF.EM_Url))
+                        UpdateEditKiji(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, ENUM_KIJIINF.KijiFileName))
                     Else
-                        SaveFile_Kiji2(g_clsKijiApi.GetKijiFile(m_KijiFileIndex))
+                        SaveFile_Kiji2(g_clsKijiApi(m_KijiFileIndex))
                     End If
 
                 Case "btnEditKijiDelete"
@@ -71,7 +71,7 @@ Partial Public Class frmMain
                         MessageBox.Show("投稿日付が不正な日付です。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Exit Sub
                     End If
-                    SaveFile_Kiji2(g_clsKijiApi.GetKijiFile(m_KijiFileIndex))
+                    SaveFile_Kiji2(g_clsKijiApi(m_KijiFileIndex))
 
                 Case "btnReSet"
                     txtEditKiji.Text = txtSourceKiji.Text
@@ -291,16 +291,16 @@ Partial Public Class frmMain
     Private Sub SetToukouInf(ByVal index As Integer)
         Select Case index
             Case 0
-                lblService.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, EM_BLOGINF.EM_Service)
-                lblTitle.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, EM_BLOGINF.EM_Title)
-                lblurl.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, EM_BLOGINF.EM_Url)
-                lblID.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, EM_BLOGINF.EM_Id)
-                lblLogInId.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, EM_BLOGINF.EM_LoginId)
-                lblLoginpass.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, EM_BLOGINF.EM_LoginPassWord)
+                lblService.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.Service)
+                lblTitle.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.Title)
+                lblurl.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.url)
+                lblID.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.blogID)
+                lblLogInId.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.LoginID)
+                lblLoginpass.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.LoginPass)
 
             Case 1
-                txtKijiToukou.Text = g_clsKijiApi.GetKijiItem(m_KijiFileToukouIndex, m_KijiInfToukouIndex, EM_KIJIINF.EM_Text)
-                lblKijiTitle.Text = g_clsKijiApi.GetKijiItem(m_KijiFileToukouIndex, m_KijiInfToukouIndex, EM_KIJIINF.EM_Title)
+                txtKijiToukou.Text = g_clsKijiApi.GetKijiItem(m_KijiFileToukouIndex, m_KijiInfToukouIndex, ENUM_KIJIINF.Kiji)
+                lblKijiTitle.Text = g_clsKijiApi.GetKijiItem(m_KijiFileToukouIndex, m_KijiInfToukouIndex, ENUM_KIJIINF.KijiTitle)
         End Select
     End Sub
 
@@ -431,9 +431,9 @@ Partial Public Class frmMain
                             End If
 
                             If m_KijiFileIndex > 0 AndAlso m_KijiInfIndex >= 0 Then
-                                UpdateEditKiji2(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, EM_KIJIINF.EM_Url))
+                                UpdateEditKiji2(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, ENUM_KIJIINF.KijiFileName))
                             Else
-                                SaveFile_Kiji2(g_clsKijiApi.GetKijiFile(m_KijiFileIndex))
+                                SaveFile_Kiji2(g_clsKijiApi(m_KijiFileIndex))
                             End If
                         Case 1
                             If Not IsDate(txtEditKijiDate.Text) Then
@@ -441,15 +441,15 @@ Partial Public Class frmMain
                                 Exit Sub
                             End If
                             If m_KijiFileIndex > 0 AndAlso m_KijiInfIndex >= 0 Then
-                                UpdateEditKiji(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, EM_KIJIINF.EM_Url))
+                                UpdateEditKiji(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, ENUM_KIJIINF.KijiFileName))
                             Else
-                                SaveFile_Kiji2(g_clsKijiApi.GetKijiFile(m_KijiFileIndex))
+                                SaveFile_Kiji2(g_clsKijiApi(m_KijiFileIndex))
                             End If
                         Case 3
                             ' An empty blog file selection saves a new blog account; otherwise the
                             ' selected file is updated.
                             If Not lstBlogFile.Text = "" Then
-                                BlogUpdate(g_clsBLogAPI.GetBlogFile(m_BlogFileIndex))
+                                BlogUpdate(g_clsBLogAPI(m_BlogFileIndex))
                             Else
                                 SaveFile_Blog2()
                             End If
@@ -461,13 +461,13 @@ Partial Public Class frmMain
                                 MessageBox.Show("投稿日付が不正な日付です。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                 Exit Sub
                             End If
-                            SaveFile_Kiji2(g_clsKijiApi.GetKijiFile(m_KijiFileIndex))
+                            SaveFile_Kiji2(g_clsKijiApi(m_KijiFileIndex))
                         Case 1
                             If Not IsDate(txtEditKijiDate.Text) Then
                                 MessageBox.Show("投稿日付が不正な日付です。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                 Exit Sub
                             End If
-                            SaveFile_Kiji2(g_clsKijiApi.GetKijiFile(m_KijiFileIndex))
+                            SaveFile_Kiji2(g_clsKijiApi(m_KijiFileIndex))
                         Case 3
                             SaveFile_Blog2()
                     End Select

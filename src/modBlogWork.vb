@@ -225,34 +225,6 @@ Module modBlogWork
     End Function
 
     '***********************************************
-    '   関数名  ：GetIndex_EnumBloginfFromEnumDataGrid()
-    '   機能    ：Enum変換
-    '***********************************************
-    Public Function GetIndex_EnumBloginfFromEnumDataGrid(ByVal index As Integer) As Integer
-        ' Grid columns with no blog-setting counterpart give -1.
-        Dim index_enum As Integer = -1
-        Select Case index
-            Case enum_Blog_dgcm.BlogCheckEnum
-                index_enum = enum_Bloginf.SwitchEnum
-            Case enum_Blog_dgcm.BlogTitleEnum
-                index_enum = enum_Bloginf.BlogNameEnum
-            Case enum_Blog_dgcm.KijiFolderEnum
-                index_enum = enum_Bloginf.KijiFolderEnum
-            Case enum_Blog_dgcm.UserNameEnum
-                index_enum = enum_Bloginf.UserNameEnum
-            Case enum_Blog_dgcm.PasswordEnum
-                index_enum = enum_Bloginf.PasswordEnum
-            Case enum_Blog_dgcm.BLIDEnum
-                index_enum = enum_Bloginf.BLIDEnum
-            Case enum_Blog_dgcm.APIKeyEnum
-                index_enum = enum_Bloginf.APIKeyEnum
-            Case enum_Blog_dgcm.APIURLEnum
-                index_enum = enum_Bloginf.APIURLEnum
-        End Select
-        Return index_enum
-    End Function
-
-    '***********************************************
     '   関数名  ：CeratePreviewFile()
     '   機能    ：Htmlファイルを作成します。
     '***********************************************
@@ -309,34 +281,6 @@ Module modBlogWork
             Throw ex
         End Try
         Return iResult
-    End Function
-
-    '***********************************************
-    '   関数名  ：GetIndex_EnumDataGridFromEnumBloginf()
-    '   機能    ：Enum変換
-    '***********************************************
-    Public Function GetIndex_EnumDataGridFromEnumBloginf(ByVal index As Integer) As Integer
-        ' This is the inverse of GetIndex_EnumBloginfFromEnumDataGrid; unmapped values give -1.
-        Dim index_enum As Integer = -1
-        Select Case index
-            Case enum_Bloginf.SwitchEnum
-                index_enum = enum_Blog_dgcm.BlogCheckEnum
-            Case enum_Bloginf.BlogNameEnum
-                index_enum = enum_Blog_dgcm.BlogTitleEnum
-            Case enum_Bloginf.KijiFolderEnum
-                index_enum = enum_Blog_dgcm.KijiFolderEnum
-            Case enum_Bloginf.UserNameEnum
-                index_enum = enum_Blog_dgcm.UserNameEnum
-            Case enum_Bloginf.PasswordEnum
-                index_enum = enum_Blog_dgcm.PasswordEnum
-            Case enum_Bloginf.BLIDEnum
-                index_enum = enum_Blog_dgcm.BLIDEnum
-            Case enum_Bloginf.APIKeyEnum
-                index_enum = enum_Blog_dgcm.APIKeyEnum
-            Case enum_Bloginf.APIURLEnum
-                index_enum = enum_Blog_dgcm.APIURLEnum
-        End Select
-        Return index_enum
     End Function
 
     '******************************************************************************************************************
@@ -872,7 +816,7 @@ Module modBlogWork
                 Dim strReplace As String = ""
                 ' Link builds an embedded player wrapped in a link, and All gives the plain URL.
                 ' Any other value adds nothing, yet piNum still reports the count found.
-                If g_iButtonCheck = enum_Button.Link Then
+                If g_iButtonCheck = g_iLnk1 Then
                     strResult = strResult & "<a href=""" & HtmlAttr(ListUrl(i)) & """>"
 
                     strResult = strResult & "<object width=""425"" height=""355"">"
@@ -887,7 +831,7 @@ Module modBlogWork
                     strResult = strResult & "<embed src=""" & strReplace & """ type=""application/x-shockwave-flash"" wmode=""transparent"" width=""425"" height=""355"">"
                     strResult = strResult & "</embed></object></a>"
 
-                ElseIf g_iButtonCheck = enum_Button.All Then
+                ElseIf g_iButtonCheck = g_iLnk2 Then
                     strResult = strResult & HtmlText(ListUrl(i))
                 End If
             Next
@@ -957,10 +901,10 @@ Module modBlogWork
             Next
 
             For i = 0 To iCnt - 1
-                If g_iButtonCheck = enum_Button.Link Then
+                If g_iButtonCheck = g_iLnk1 Then
                     strResult = strResult & "<a href=""" & HtmlAttr(ListUrl(i)) & """>" & HtmlText(Listtitle(i)) & "<br>"
                     strResult = strResult & "<img src=""" & HtmlAttr(ListImg(i)) & """></a>"
-                ElseIf g_iButtonCheck = enum_Button.All Then
+                ElseIf g_iButtonCheck = g_iLnk2 Then
                     strResult = strResult & HtmlText(ListUrl(i))
                 End If
             Next
@@ -1033,10 +977,10 @@ Module modBlogWork
             Next
 
             For i = 0 To iCnt - 1
-                If g_iButtonCheck = enum_Button.Link Then
+                If g_iButtonCheck = g_iLnk1 Then
                     strResult = strResult & "<a href=""" & HtmlAttr(ListUrl(i)) & """>" & HtmlText(Listtitle(i)) & "<br>"
                     strResult = strResult & "<img src=""" & HtmlAttr(ListImg(i)) & """></a>"
-                ElseIf g_iButtonCheck = enum_Button.All Then
+                ElseIf g_iButtonCheck = g_iLnk2 Then
                     strResult = strResult & HtmlText(ListUrl(i))
                 End If
 
