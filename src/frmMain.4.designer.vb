@@ -42,6 +42,8 @@ Partial Class frmMain
     Friend WithEvents btnSelectUpdate As System.Windows.Forms.Button
     Friend WithEvents btnSelectToukou As System.Windows.Forms.Button
     Friend WithEvents TabMeru As System.Windows.Forms.TabPage
+    Friend WithEvents TabBlogSort As System.Windows.Forms.TabPage
+    Friend WithEvents TabKijiSource As System.Windows.Forms.TabPage
     Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
     Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
     Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox

@@ -11,6 +11,8 @@ Partial Class frmMain
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
         Me.TabMain = New System.Windows.Forms.TabControl
         Me.TabMeru = New System.Windows.Forms.TabPage
+        Me.TabBlogSort = New System.Windows.Forms.TabPage
+        Me.TabKijiSource = New System.Windows.Forms.TabPage
         Me.Label31 = New System.Windows.Forms.Label
         Me.Label30 = New System.Windows.Forms.Label
         Me.Label29 = New System.Windows.Forms.Label
@@ -300,6 +302,8 @@ Partial Class frmMain
         Me.TabMain.Controls.Add(Me.TabReWrite)
         Me.TabMain.Controls.Add(Me.TabToukou)
         Me.TabMain.Controls.Add(Me.TabBlog)
+        Me.TabMain.Controls.Add(Me.TabBlogSort)
+        Me.TabMain.Controls.Add(Me.TabKijiSource)
         Me.TabMain.Location = New System.Drawing.Point(350, 50)
         Me.TabMain.Name = "TabMain"
         Me.TabMain.SelectedIndex = 0
@@ -1476,6 +1480,17 @@ Partial Class frmMain
         Me.btnSourceKijiInsert.Size = New System.Drawing.Size(75, 23)
         Me.btnSourceKijiInsert.TabIndex = 0
         '
+        'TabKijiSource
+        '
+        Me.TabKijiSource.Location = New System.Drawing.Point(4, 21)
+        Me.TabKijiSource.Name = "TabKijiSource"
+        Me.TabKijiSource.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabKijiSource.Size = New System.Drawing.Size(639, 594)
+        Me.TabKijiSource.TabIndex = 6
+        Me.TabKijiSource.Tag = "no"
+        Me.TabKijiSource.Text = " ⑥ 取得記事　　"
+        Me.TabKijiSource.UseVisualStyleBackColor = True
+        '
         'btnSourcePreview
         '
         Me.btnSourcePreview.Location = New System.Drawing.Point(0, 0)
@@ -1689,6 +1704,17 @@ Partial Class frmMain
         Me.txtSourceKiji.Size = New System.Drawing.Size(100, 96)
         Me.txtSourceKiji.TabIndex = 0
         Me.txtSourceKiji.Text = ""
+        '
+        'TabBlogSort
+        '
+        Me.TabBlogSort.Location = New System.Drawing.Point(4, 21)
+        Me.TabBlogSort.Name = "TabBlogSort"
+        Me.TabBlogSort.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabBlogSort.Size = New System.Drawing.Size(639, 594)
+        Me.TabBlogSort.TabIndex = 5
+        Me.TabBlogSort.Tag = "no"
+        Me.TabBlogSort.Text = " ⑤ ブログ並替え　　"
+        Me.TabBlogSort.UseVisualStyleBackColor = True
         '
         'glpSort
         '
