@@ -27,7 +27,7 @@ Public Class clsApiMan
     '       strFilePath  :INIファイルへのパス
     '戻値:取得した内容
     '*********************************************************************************************************************
-    Public Declare Ansi Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, ByVal nSize As UInteger, ByVal lpFileName As String) As UInteger
+    Public Declare Ansi Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, ByVal nSize As UInteger, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As UInteger
 
     '*********************************************************************************************************************
     '機能:INIファイルを設定する
@@ -40,7 +40,7 @@ Public Class clsApiMan
     '       TRUE            :値の設定に成功した
     '       FALSE           :値の設定に失敗した
     '*********************************************************************************************************************
-    Public Declare Ansi Function WritePrivateProfileString Lib "Kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpFileName As String) As UInteger
+    Public Declare Ansi Function WritePrivateProfileString Lib "Kernel32" Alias "WritePrivateProfileStringA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpDefault As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As UInteger
 
     '/////////////////////////////////////////////////////////////////////////////////////////////////////////////////////
     '//
