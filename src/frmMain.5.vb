@@ -660,8 +660,7 @@ Partial Public Class frmMain
 
                     If MessageBox.Show("指定行の投稿ブログ情報は削除されますがよろしいですか？", "メルブロライター", _
                         MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
-                        ' Removing the grid row also removes the row bound to it in m_DataTable.
-                        Me.gldBlogInf.Rows.RemoveAt(gridview.CurrentCell.RowIndex)
+                        Me.m_DataTable.Rows.RemoveAt(gridview.CurrentCell.RowIndex)
                     End If
 
                 Case Is = 1
@@ -696,7 +695,7 @@ Partial Public Class frmMain
 
                         If MessageBox.Show("指定行の投稿ブログ情報は削除されますがよろしいですか？", "メルブロライター", _
                             MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
-                            Me.gldBlogInf.Rows.RemoveAt(gridview.CurrentCell.RowIndex)
+                            Me.m_DataTable.Rows.RemoveAt(gridview.CurrentCell.RowIndex)
                         End If
 
                     Case Is = 1
