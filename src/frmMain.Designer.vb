@@ -1707,6 +1707,7 @@ Partial Class frmMain
         '
         'TabBlogSort
         '
+        Me.TabBlogSort.Controls.Add(Me.glpSort)
         Me.TabBlogSort.Location = New System.Drawing.Point(4, 21)
         Me.TabBlogSort.Name = "TabBlogSort"
         Me.TabBlogSort.Padding = New System.Windows.Forms.Padding(3)
@@ -1718,54 +1719,70 @@ Partial Class frmMain
         '
         'glpSort
         '
-        Me.glpSort.Location = New System.Drawing.Point(0, 0)
+        Me.glpSort.Controls.Add(Me.GroupBox2)
+        Me.glpSort.Controls.Add(Me.btnSortReset)
+        Me.glpSort.Controls.Add(Me.btnSortUpdate)
+        Me.glpSort.Location = New System.Drawing.Point(12, 16)
         Me.glpSort.Name = "glpSort"
-        Me.glpSort.Size = New System.Drawing.Size(200, 100)
+        Me.glpSort.Size = New System.Drawing.Size(612, 565)
         Me.glpSort.TabIndex = 0
         Me.glpSort.TabStop = False
+        Me.glpSort.Text = "投稿ブログの並び替え"
         '
         'btnSortReset
         '
-        Me.btnSortReset.Location = New System.Drawing.Point(0, 0)
+        Me.btnSortReset.Location = New System.Drawing.Point(15, 525)
         Me.btnSortReset.Name = "btnSortReset"
-        Me.btnSortReset.Size = New System.Drawing.Size(75, 23)
-        Me.btnSortReset.TabIndex = 0
+        Me.btnSortReset.Size = New System.Drawing.Size(90, 25)
+        Me.btnSortReset.TabIndex = 1
+        Me.btnSortReset.Text = "元に戻す"
+        Me.btnSortReset.UseVisualStyleBackColor = True
         '
         'btnSortUpdate
         '
-        Me.btnSortUpdate.Location = New System.Drawing.Point(0, 0)
+        Me.btnSortUpdate.Location = New System.Drawing.Point(115, 525)
         Me.btnSortUpdate.Name = "btnSortUpdate"
-        Me.btnSortUpdate.Size = New System.Drawing.Size(75, 23)
-        Me.btnSortUpdate.TabIndex = 0
+        Me.btnSortUpdate.Size = New System.Drawing.Size(90, 25)
+        Me.btnSortUpdate.TabIndex = 2
+        Me.btnSortUpdate.Text = "更新"
+        Me.btnSortUpdate.UseVisualStyleBackColor = True
         '
         'GroupBox2
         '
-        Me.GroupBox2.Location = New System.Drawing.Point(0, 0)
+        Me.GroupBox2.Controls.Add(Me.lstBlog1)
+        Me.GroupBox2.Controls.Add(Me.btnUp)
+        Me.GroupBox2.Controls.Add(Me.btnDown)
+        Me.GroupBox2.Location = New System.Drawing.Point(15, 20)
         Me.GroupBox2.Name = "GroupBox2"
-        Me.GroupBox2.Size = New System.Drawing.Size(200, 100)
+        Me.GroupBox2.Size = New System.Drawing.Size(580, 490)
         Me.GroupBox2.TabIndex = 0
         Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = "投稿ブログ一覧"
         '
         'btnUp
         '
-        Me.btnUp.Location = New System.Drawing.Point(0, 0)
+        Me.btnUp.Location = New System.Drawing.Point(480, 22)
         Me.btnUp.Name = "btnUp"
-        Me.btnUp.Size = New System.Drawing.Size(75, 23)
-        Me.btnUp.TabIndex = 0
+        Me.btnUp.Size = New System.Drawing.Size(80, 25)
+        Me.btnUp.TabIndex = 1
+        Me.btnUp.Text = "上へ"
+        Me.btnUp.UseVisualStyleBackColor = True
         '
         'btnDown
         '
-        Me.btnDown.Location = New System.Drawing.Point(0, 0)
+        Me.btnDown.Location = New System.Drawing.Point(480, 55)
         Me.btnDown.Name = "btnDown"
-        Me.btnDown.Size = New System.Drawing.Size(75, 23)
-        Me.btnDown.TabIndex = 0
+        Me.btnDown.Size = New System.Drawing.Size(80, 25)
+        Me.btnDown.TabIndex = 2
+        Me.btnDown.Text = "下へ"
+        Me.btnDown.UseVisualStyleBackColor = True
         '
         'lstBlog1
         '
         Me.lstBlog1.ItemHeight = 12
-        Me.lstBlog1.Location = New System.Drawing.Point(0, 0)
+        Me.lstBlog1.Location = New System.Drawing.Point(15, 22)
         Me.lstBlog1.Name = "lstBlog1"
-        Me.lstBlog1.Size = New System.Drawing.Size(120, 88)
+        Me.lstBlog1.Size = New System.Drawing.Size(450, 448)
         Me.lstBlog1.TabIndex = 0
         '
         'TabList
