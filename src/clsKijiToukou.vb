@@ -645,6 +645,7 @@ Public Class clsKijiToukou
             streamRes = objRequest.GetResponse().GetResponseStream()
             sr = New System.IO.StreamReader(streamRes, System.Text.Encoding.GetEncoding("UTF-8"))
             strResult = sr.ReadToEnd()
+            sr.Close()
 
 
             Dim method As System.Reflection.MethodBase = System.Reflection.MethodBase.GetCurrentMethod
@@ -675,10 +676,10 @@ Public Class clsKijiToukou
                                 '属性を処理する
                                 For Each attr In nodeChild.Attributes
                                     ' The first link whose rel contains "post" anywhere is taken.
-                                    ' If it has no "href", Item returns Nothing and reading
+                                    ' If it has no "href", ItemOf returns Nothing and reading
                                     ' InnerText throws.
                                     If attr.LocalName = "rel" AndAlso 0 <= attr.InnerText.IndexOf("post") Then
-                                        clsBlog.SetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.endpoint, nodeChild.Attributes.Item("href").InnerText)
+                                        clsBlog.SetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.endpoint, nodeChild.Attributes.ItemOf("href").InnerText)
                                         'セッションの取得（取得できればOK）
                                         LoginService = UserNameToken
                                         ' Exit Try skips the failure message below; the outer Try
