@@ -274,15 +274,16 @@ Partial Public Class frmMain
 #Region "記事登録タブ"
     Private Sub initKijiToukouTab()
         SetBlogFileList(lstBlogFile_Toukou)
-        ' The stored indexes are the list index plus 1, so no selection (-1) is stored as 0. Each
-        ' file index is read before filling the list that depends on it.
+        ' The stored indexes are the list index plus 1, so no selection (-1) is stored as 0; the
+        ' article index alone stays zero-based. Each file index is read before filling the list
+        ' that depends on it.
         m_BlogFileToukouIndex = lstBlogFile_Toukou.SelectedIndex + 1
         SetBlogInfList(lstBlogInf_Toukou, m_BlogFileToukouIndex)
         m_BLogInfToukouIndex = lstBlogInf_Toukou.SelectedIndex + 1
         SetKijiFileList(lstKijiFolder_Toukou)
         m_KijiFileToukouIndex = lstKijiFolder_Toukou.SelectedIndex + 1
         SetKijiInfList(lstKijiFile_Toukou, m_KijiFileToukouIndex)
-        m_KijiInfToukouIndex = lstKijiFile_Toukou.SelectedIndex + 1
+        m_KijiInfToukouIndex = lstKijiFile_Toukou.SelectedIndex
         SetToukouInf(0)
         SetToukouInf(1)
 
