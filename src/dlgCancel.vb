@@ -147,6 +147,7 @@ Public Class dlgCancel
 
 
             '投稿処理開始******************************************
+            g_clsErrorMan.Clear()
             Do While kaisu <= g_clsIniInf.retry
 
                 '投稿処理スレッドの作成
@@ -176,8 +177,8 @@ Public Class dlgCancel
 
                 Loop
 
-                ' Success is judged only by an empty error message, which must be cleared after
-                ' each failure so the next try starts clean.
+                ' Success is judged only by an empty error message, which is cleared before the
+                ' first try and after each failure so every try starts clean.
                 If clsKijiToukou.parclsErrorMan.LastErrorMsg = "" Then
                     TouKourslt = True
                     Exit Try
