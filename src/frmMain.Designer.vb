@@ -1405,83 +1405,120 @@ Partial Class frmMain
         '
         'btnSourceKijiLink1
         '
-        Me.btnSourceKijiLink1.Location = New System.Drawing.Point(0, 0)
+        Me.btnSourceKijiLink1.Location = New System.Drawing.Point(144, 561)
         Me.btnSourceKijiLink1.Name = "btnSourceKijiLink1"
-        Me.btnSourceKijiLink1.Size = New System.Drawing.Size(75, 23)
-        Me.btnSourceKijiLink1.TabIndex = 0
+        Me.btnSourceKijiLink1.Size = New System.Drawing.Size(158, 25)
+        Me.btnSourceKijiLink1.TabIndex = 15
+        Me.btnSourceKijiLink1.Text = "リンクセット同一ページ"
+        Me.btnSourceKijiLink1.UseVisualStyleBackColor = True
         '
         'btnSourceKijiLink2
         '
-        Me.btnSourceKijiLink2.Location = New System.Drawing.Point(0, 0)
+        Me.btnSourceKijiLink2.Location = New System.Drawing.Point(308, 561)
         Me.btnSourceKijiLink2.Name = "btnSourceKijiLink2"
-        Me.btnSourceKijiLink2.Size = New System.Drawing.Size(75, 23)
-        Me.btnSourceKijiLink2.TabIndex = 0
+        Me.btnSourceKijiLink2.Size = New System.Drawing.Size(158, 25)
+        Me.btnSourceKijiLink2.TabIndex = 16
+        Me.btnSourceKijiLink2.Text = "リンクセット別ページ"
+        Me.btnSourceKijiLink2.UseVisualStyleBackColor = True
         '
         'btnSourceKijiKaigyo
         '
-        Me.btnSourceKijiKaigyo.Location = New System.Drawing.Point(0, 0)
+        Me.btnSourceKijiKaigyo.Location = New System.Drawing.Point(472, 561)
         Me.btnSourceKijiKaigyo.Name = "btnSourceKijiKaigyo"
-        Me.btnSourceKijiKaigyo.Size = New System.Drawing.Size(75, 23)
-        Me.btnSourceKijiKaigyo.TabIndex = 0
+        Me.btnSourceKijiKaigyo.Size = New System.Drawing.Size(158, 25)
+        Me.btnSourceKijiKaigyo.TabIndex = 17
+        Me.btnSourceKijiKaigyo.Text = "改行コード  セット"
+        Me.btnSourceKijiKaigyo.UseVisualStyleBackColor = True
         '
         'btnSourceKijiReWrite
         '
-        Me.btnSourceKijiReWrite.Location = New System.Drawing.Point(0, 0)
+        Me.btnSourceKijiReWrite.Location = New System.Drawing.Point(12, 561)
         Me.btnSourceKijiReWrite.Name = "btnSourceKijiReWrite"
-        Me.btnSourceKijiReWrite.Size = New System.Drawing.Size(75, 23)
-        Me.btnSourceKijiReWrite.TabIndex = 0
+        Me.btnSourceKijiReWrite.Size = New System.Drawing.Size(126, 25)
+        Me.btnSourceKijiReWrite.TabIndex = 14
+        Me.btnSourceKijiReWrite.Text = "リライト"
+        Me.btnSourceKijiReWrite.UseVisualStyleBackColor = True
         '
         'Label10
         '
-        Me.Label10.Location = New System.Drawing.Point(0, 0)
+        Me.Label10.AutoSize = True
+        Me.Label10.Location = New System.Drawing.Point(10, 113)
         Me.Label10.Name = "Label10"
-        Me.Label10.Size = New System.Drawing.Size(100, 23)
-        Me.Label10.TabIndex = 0
+        Me.Label10.TabIndex = 3
+        Me.Label10.Text = "記事タイトル"
         '
         'txtSourceKijiTitle
         '
-        Me.txtSourceKijiTitle.Location = New System.Drawing.Point(0, 0)
+        Me.txtSourceKijiTitle.Location = New System.Drawing.Point(93, 110)
         Me.txtSourceKijiTitle.Name = "txtSourceKijiTitle"
-        Me.txtSourceKijiTitle.Size = New System.Drawing.Size(100, 19)
-        Me.txtSourceKijiTitle.TabIndex = 0
+        Me.txtSourceKijiTitle.Size = New System.Drawing.Size(280, 19)
+        Me.txtSourceKijiTitle.TabIndex = 4
         '
         'btnGetEditKiji
         '
-        Me.btnGetEditKiji.Location = New System.Drawing.Point(0, 0)
+        Me.btnGetEditKiji.Location = New System.Drawing.Point(432, 530)
         Me.btnGetEditKiji.Name = "btnGetEditKiji"
-        Me.btnGetEditKiji.Size = New System.Drawing.Size(75, 23)
-        Me.btnGetEditKiji.TabIndex = 0
+        Me.btnGetEditKiji.Size = New System.Drawing.Size(90, 25)
+        Me.btnGetEditKiji.TabIndex = 13
+        Me.btnGetEditKiji.Text = "変更反映"
+        Me.btnGetEditKiji.UseVisualStyleBackColor = True
         '
         'btnSourceKijiDelete
         '
-        Me.btnSourceKijiDelete.Location = New System.Drawing.Point(0, 0)
+        Me.btnSourceKijiDelete.Location = New System.Drawing.Point(215, 530)
         Me.btnSourceKijiDelete.Name = "btnSourceKijiDelete"
-        Me.btnSourceKijiDelete.Size = New System.Drawing.Size(75, 23)
-        Me.btnSourceKijiDelete.TabIndex = 0
+        Me.btnSourceKijiDelete.Size = New System.Drawing.Size(50, 25)
+        Me.btnSourceKijiDelete.TabIndex = 10
+        Me.btnSourceKijiDelete.Text = "削除"
+        Me.btnSourceKijiDelete.UseVisualStyleBackColor = True
         '
         'btnSourceKijiUpdate
         '
-        Me.btnSourceKijiUpdate.Location = New System.Drawing.Point(0, 0)
+        Me.btnSourceKijiUpdate.Location = New System.Drawing.Point(12, 530)
         Me.btnSourceKijiUpdate.Name = "btnSourceKijiUpdate"
-        Me.btnSourceKijiUpdate.Size = New System.Drawing.Size(75, 23)
-        Me.btnSourceKijiUpdate.TabIndex = 0
+        Me.btnSourceKijiUpdate.Size = New System.Drawing.Size(75, 25)
+        Me.btnSourceKijiUpdate.TabIndex = 8
+        Me.btnSourceKijiUpdate.Text = "上書き保存"
+        Me.btnSourceKijiUpdate.UseVisualStyleBackColor = True
         '
         'btnClear
         '
-        Me.btnClear.Location = New System.Drawing.Point(0, 0)
+        Me.btnClear.Location = New System.Drawing.Point(270, 530)
         Me.btnClear.Name = "btnClear"
-        Me.btnClear.Size = New System.Drawing.Size(75, 23)
-        Me.btnClear.TabIndex = 0
+        Me.btnClear.Size = New System.Drawing.Size(50, 25)
+        Me.btnClear.TabIndex = 11
+        Me.btnClear.Text = "クリア"
+        Me.btnClear.UseVisualStyleBackColor = True
         '
         'btnSourceKijiInsert
         '
-        Me.btnSourceKijiInsert.Location = New System.Drawing.Point(0, 0)
+        Me.btnSourceKijiInsert.Location = New System.Drawing.Point(92, 530)
         Me.btnSourceKijiInsert.Name = "btnSourceKijiInsert"
-        Me.btnSourceKijiInsert.Size = New System.Drawing.Size(75, 23)
-        Me.btnSourceKijiInsert.TabIndex = 0
+        Me.btnSourceKijiInsert.Size = New System.Drawing.Size(118, 25)
+        Me.btnSourceKijiInsert.TabIndex = 9
+        Me.btnSourceKijiInsert.Text = "名前を付けて保存"
+        Me.btnSourceKijiInsert.UseVisualStyleBackColor = True
         '
         'TabKijiSource
         '
+        Me.TabKijiSource.Controls.Add(Me.GroupBox4)
+        Me.TabKijiSource.Controls.Add(Me.GroupBox5)
+        Me.TabKijiSource.Controls.Add(Me.GroupBox6)
+        Me.TabKijiSource.Controls.Add(Me.Label10)
+        Me.TabKijiSource.Controls.Add(Me.txtSourceKijiTitle)
+        Me.TabKijiSource.Controls.Add(Me.Label12)
+        Me.TabKijiSource.Controls.Add(Me.txtSourceKijiDate)
+        Me.TabKijiSource.Controls.Add(Me.txtSourceKiji)
+        Me.TabKijiSource.Controls.Add(Me.btnSourceKijiUpdate)
+        Me.TabKijiSource.Controls.Add(Me.btnSourceKijiInsert)
+        Me.TabKijiSource.Controls.Add(Me.btnSourceKijiDelete)
+        Me.TabKijiSource.Controls.Add(Me.btnClear)
+        Me.TabKijiSource.Controls.Add(Me.btnSourcePreview)
+        Me.TabKijiSource.Controls.Add(Me.btnGetEditKiji)
+        Me.TabKijiSource.Controls.Add(Me.btnSourceKijiReWrite)
+        Me.TabKijiSource.Controls.Add(Me.btnSourceKijiLink1)
+        Me.TabKijiSource.Controls.Add(Me.btnSourceKijiLink2)
+        Me.TabKijiSource.Controls.Add(Me.btnSourceKijiKaigyo)
         Me.TabKijiSource.Location = New System.Drawing.Point(4, 21)
         Me.TabKijiSource.Name = "TabKijiSource"
         Me.TabKijiSource.Padding = New System.Windows.Forms.Padding(3)
@@ -1493,216 +1530,285 @@ Partial Class frmMain
         '
         'btnSourcePreview
         '
-        Me.btnSourcePreview.Location = New System.Drawing.Point(0, 0)
+        Me.btnSourcePreview.Location = New System.Drawing.Point(325, 530)
         Me.btnSourcePreview.Name = "btnSourcePreview"
-        Me.btnSourcePreview.Size = New System.Drawing.Size(75, 23)
-        Me.btnSourcePreview.TabIndex = 0
+        Me.btnSourcePreview.Size = New System.Drawing.Size(102, 25)
+        Me.btnSourcePreview.TabIndex = 12
+        Me.btnSourcePreview.Text = "記事の確認"
+        Me.btnSourcePreview.UseVisualStyleBackColor = True
         '
         'GroupBox6
         '
-        Me.GroupBox6.Location = New System.Drawing.Point(0, 0)
+        Me.GroupBox6.Controls.Add(Me.Label4)
+        Me.GroupBox6.Controls.Add(Me.cmbKeyAll)
+        Me.GroupBox6.Controls.Add(Me.Label11)
+        Me.GroupBox6.Controls.Add(Me.cmbEncTypeAll)
+        Me.GroupBox6.Controls.Add(Me.btnKijiAll)
+        Me.GroupBox6.Controls.Add(Me.btnYoutubeAll)
+        Me.GroupBox6.Controls.Add(Me.btnRakutenAll)
+        Me.GroupBox6.Location = New System.Drawing.Point(427, 6)
         Me.GroupBox6.Name = "GroupBox6"
-        Me.GroupBox6.Size = New System.Drawing.Size(200, 100)
-        Me.GroupBox6.TabIndex = 0
+        Me.GroupBox6.Size = New System.Drawing.Size(208, 98)
+        Me.GroupBox6.TabIndex = 2
         Me.GroupBox6.TabStop = False
+        Me.GroupBox6.Text = "キーワード１～３"
         '
         'cmbEncTypeAll
         '
-        Me.cmbEncTypeAll.Location = New System.Drawing.Point(0, 0)
+        Me.cmbEncTypeAll.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbEncTypeAll.FormattingEnabled = True
+        Me.cmbEncTypeAll.Location = New System.Drawing.Point(80, 39)
         Me.cmbEncTypeAll.Name = "cmbEncTypeAll"
-        Me.cmbEncTypeAll.Size = New System.Drawing.Size(121, 20)
-        Me.cmbEncTypeAll.TabIndex = 0
+        Me.cmbEncTypeAll.Size = New System.Drawing.Size(85, 20)
+        Me.cmbEncTypeAll.TabIndex = 3
         '
         'Label12
         '
-        Me.Label12.Location = New System.Drawing.Point(0, 0)
+        Me.Label12.AutoSize = True
+        Me.Label12.Location = New System.Drawing.Point(393, 113)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(100, 23)
-        Me.Label12.TabIndex = 0
+        Me.Label12.TabIndex = 5
+        Me.Label12.Text = "投稿日時"
         '
         'txtSourceKijiDate
         '
-        Me.txtSourceKijiDate.Location = New System.Drawing.Point(0, 0)
+        Me.txtSourceKijiDate.Location = New System.Drawing.Point(452, 110)
+        Me.txtSourceKijiDate.Mask = "0000/00/00 00:00:00"
         Me.txtSourceKijiDate.Name = "txtSourceKijiDate"
-        Me.txtSourceKijiDate.Size = New System.Drawing.Size(100, 19)
-        Me.txtSourceKijiDate.TabIndex = 0
+        Me.txtSourceKijiDate.Size = New System.Drawing.Size(134, 19)
+        Me.txtSourceKijiDate.TabIndex = 6
+        Me.txtSourceKijiDate.ValidatingType = GetType(Date)
         '
         'Label4
         '
-        Me.Label4.Location = New System.Drawing.Point(0, 0)
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(6, 18)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(100, 23)
         Me.Label4.TabIndex = 0
+        Me.Label4.Text = "取得件数:"
         '
         'cmbKeyAll
         '
-        Me.cmbKeyAll.Location = New System.Drawing.Point(0, 0)
+        Me.cmbKeyAll.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbKeyAll.FormattingEnabled = True
+        Me.cmbKeyAll.Location = New System.Drawing.Point(80, 15)
         Me.cmbKeyAll.Name = "cmbKeyAll"
-        Me.cmbKeyAll.Size = New System.Drawing.Size(121, 20)
-        Me.cmbKeyAll.TabIndex = 0
+        Me.cmbKeyAll.Size = New System.Drawing.Size(40, 20)
+        Me.cmbKeyAll.TabIndex = 1
         '
         'Label11
         '
-        Me.Label11.Location = New System.Drawing.Point(0, 0)
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(6, 42)
         Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(100, 23)
-        Me.Label11.TabIndex = 0
+        Me.Label11.TabIndex = 2
+        Me.Label11.Text = "文字コード:"
         '
         'btnRakutenAll
         '
-        Me.btnRakutenAll.Location = New System.Drawing.Point(0, 0)
+        Me.btnRakutenAll.Location = New System.Drawing.Point(144, 66)
         Me.btnRakutenAll.Name = "btnRakutenAll"
-        Me.btnRakutenAll.Size = New System.Drawing.Size(75, 23)
-        Me.btnRakutenAll.TabIndex = 0
+        Me.btnRakutenAll.Size = New System.Drawing.Size(58, 25)
+        Me.btnRakutenAll.TabIndex = 7
+        Me.btnRakutenAll.Text = "楽天"
+        Me.btnRakutenAll.UseVisualStyleBackColor = True
         '
         'btnYoutubeAll
         '
-        Me.btnYoutubeAll.Location = New System.Drawing.Point(0, 0)
+        Me.btnYoutubeAll.Location = New System.Drawing.Point(72, 66)
         Me.btnYoutubeAll.Name = "btnYoutubeAll"
-        Me.btnYoutubeAll.Size = New System.Drawing.Size(75, 23)
-        Me.btnYoutubeAll.TabIndex = 0
+        Me.btnYoutubeAll.Size = New System.Drawing.Size(68, 25)
+        Me.btnYoutubeAll.TabIndex = 6
+        Me.btnYoutubeAll.Text = "YOUTUBE"
+        Me.btnYoutubeAll.UseVisualStyleBackColor = True
         '
         'btnKijiAll
         '
-        Me.btnKijiAll.Location = New System.Drawing.Point(0, 0)
+        Me.btnKijiAll.Location = New System.Drawing.Point(6, 66)
         Me.btnKijiAll.Name = "btnKijiAll"
-        Me.btnKijiAll.Size = New System.Drawing.Size(75, 23)
-        Me.btnKijiAll.TabIndex = 0
+        Me.btnKijiAll.Size = New System.Drawing.Size(62, 25)
+        Me.btnKijiAll.TabIndex = 5
+        Me.btnKijiAll.Text = "記事取得"
+        Me.btnKijiAll.UseVisualStyleBackColor = True
         '
         'GroupBox5
         '
-        Me.GroupBox5.Location = New System.Drawing.Point(0, 0)
+        Me.GroupBox5.Controls.Add(Me.Label6)
+        Me.GroupBox5.Controls.Add(Me.txtKeyWord3)
+        Me.GroupBox5.Controls.Add(Me.Label3)
+        Me.GroupBox5.Controls.Add(Me.cmbKey3)
+        Me.GroupBox5.Controls.Add(Me.cmbEncType3)
+        Me.GroupBox5.Controls.Add(Me.btnKiji3)
+        Me.GroupBox5.Controls.Add(Me.btnYoutube3)
+        Me.GroupBox5.Controls.Add(Me.btnRakuten3)
+        Me.GroupBox5.Location = New System.Drawing.Point(215, 6)
         Me.GroupBox5.Name = "GroupBox5"
-        Me.GroupBox5.Size = New System.Drawing.Size(200, 100)
-        Me.GroupBox5.TabIndex = 0
+        Me.GroupBox5.Size = New System.Drawing.Size(208, 98)
+        Me.GroupBox5.TabIndex = 1
         Me.GroupBox5.TabStop = False
+        Me.GroupBox5.Text = "キーワード３"
         '
         'cmbEncType3
         '
-        Me.cmbEncType3.Location = New System.Drawing.Point(0, 0)
+        Me.cmbEncType3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbEncType3.FormattingEnabled = True
+        Me.cmbEncType3.Location = New System.Drawing.Point(124, 39)
         Me.cmbEncType3.Name = "cmbEncType3"
-        Me.cmbEncType3.Size = New System.Drawing.Size(121, 20)
-        Me.cmbEncType3.TabIndex = 0
+        Me.cmbEncType3.Size = New System.Drawing.Size(78, 20)
+        Me.cmbEncType3.TabIndex = 4
         '
         'Label3
         '
-        Me.Label3.Location = New System.Drawing.Point(0, 0)
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(6, 42)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(100, 23)
-        Me.Label3.TabIndex = 0
+        Me.Label3.TabIndex = 2
+        Me.Label3.Text = "取得件数:"
         '
         'cmbKey3
         '
-        Me.cmbKey3.Location = New System.Drawing.Point(0, 0)
+        Me.cmbKey3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbKey3.FormattingEnabled = True
+        Me.cmbKey3.Location = New System.Drawing.Point(80, 39)
         Me.cmbKey3.Name = "cmbKey3"
-        Me.cmbKey3.Size = New System.Drawing.Size(121, 20)
-        Me.cmbKey3.TabIndex = 0
+        Me.cmbKey3.Size = New System.Drawing.Size(40, 20)
+        Me.cmbKey3.TabIndex = 3
         '
         'btnRakuten3
         '
-        Me.btnRakuten3.Location = New System.Drawing.Point(0, 0)
+        Me.btnRakuten3.Location = New System.Drawing.Point(144, 66)
         Me.btnRakuten3.Name = "btnRakuten3"
-        Me.btnRakuten3.Size = New System.Drawing.Size(75, 23)
-        Me.btnRakuten3.TabIndex = 0
+        Me.btnRakuten3.Size = New System.Drawing.Size(58, 25)
+        Me.btnRakuten3.TabIndex = 7
+        Me.btnRakuten3.Text = "楽天"
+        Me.btnRakuten3.UseVisualStyleBackColor = True
         '
         'btnYoutube3
         '
-        Me.btnYoutube3.Location = New System.Drawing.Point(0, 0)
+        Me.btnYoutube3.Location = New System.Drawing.Point(72, 66)
         Me.btnYoutube3.Name = "btnYoutube3"
-        Me.btnYoutube3.Size = New System.Drawing.Size(75, 23)
-        Me.btnYoutube3.TabIndex = 0
+        Me.btnYoutube3.Size = New System.Drawing.Size(68, 25)
+        Me.btnYoutube3.TabIndex = 6
+        Me.btnYoutube3.Text = "YOUTUBE"
+        Me.btnYoutube3.UseVisualStyleBackColor = True
         '
         'btnKiji3
         '
-        Me.btnKiji3.Location = New System.Drawing.Point(0, 0)
+        Me.btnKiji3.Location = New System.Drawing.Point(6, 66)
         Me.btnKiji3.Name = "btnKiji3"
-        Me.btnKiji3.Size = New System.Drawing.Size(75, 23)
-        Me.btnKiji3.TabIndex = 0
+        Me.btnKiji3.Size = New System.Drawing.Size(62, 25)
+        Me.btnKiji3.TabIndex = 5
+        Me.btnKiji3.Text = "記事取得"
+        Me.btnKiji3.UseVisualStyleBackColor = True
         '
         'Label6
         '
-        Me.Label6.Location = New System.Drawing.Point(0, 0)
+        Me.Label6.AutoSize = True
+        Me.Label6.Location = New System.Drawing.Point(6, 18)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(100, 23)
         Me.Label6.TabIndex = 0
+        Me.Label6.Text = "キーワード:"
         '
         'txtKeyWord3
         '
-        Me.txtKeyWord3.Location = New System.Drawing.Point(0, 0)
+        Me.txtKeyWord3.ImeMode = System.Windows.Forms.ImeMode.Off
+        Me.txtKeyWord3.Location = New System.Drawing.Point(80, 15)
         Me.txtKeyWord3.Name = "txtKeyWord3"
-        Me.txtKeyWord3.Size = New System.Drawing.Size(100, 19)
-        Me.txtKeyWord3.TabIndex = 0
+        Me.txtKeyWord3.Size = New System.Drawing.Size(122, 19)
+        Me.txtKeyWord3.TabIndex = 1
         '
         'GroupBox4
         '
-        Me.GroupBox4.Location = New System.Drawing.Point(0, 0)
+        Me.GroupBox4.Controls.Add(Me.Label7)
+        Me.GroupBox4.Controls.Add(Me.txtKeyWord2)
+        Me.GroupBox4.Controls.Add(Me.Label2)
+        Me.GroupBox4.Controls.Add(Me.cmbKey2)
+        Me.GroupBox4.Controls.Add(Me.cmbEncType2)
+        Me.GroupBox4.Controls.Add(Me.btnKiji2)
+        Me.GroupBox4.Controls.Add(Me.btnYoutube2)
+        Me.GroupBox4.Controls.Add(Me.btnRakuten2)
+        Me.GroupBox4.Location = New System.Drawing.Point(3, 6)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(200, 100)
+        Me.GroupBox4.Size = New System.Drawing.Size(208, 98)
         Me.GroupBox4.TabIndex = 0
         Me.GroupBox4.TabStop = False
+        Me.GroupBox4.Text = "キーワード２"
         '
         'cmbEncType2
         '
-        Me.cmbEncType2.Location = New System.Drawing.Point(0, 0)
+        Me.cmbEncType2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbEncType2.FormattingEnabled = True
+        Me.cmbEncType2.Location = New System.Drawing.Point(124, 39)
         Me.cmbEncType2.Name = "cmbEncType2"
-        Me.cmbEncType2.Size = New System.Drawing.Size(121, 20)
-        Me.cmbEncType2.TabIndex = 0
+        Me.cmbEncType2.Size = New System.Drawing.Size(78, 20)
+        Me.cmbEncType2.TabIndex = 4
         '
         'Label2
         '
-        Me.Label2.Location = New System.Drawing.Point(0, 0)
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(6, 42)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(100, 23)
-        Me.Label2.TabIndex = 0
+        Me.Label2.TabIndex = 2
+        Me.Label2.Text = "取得件数:"
         '
         'cmbKey2
         '
-        Me.cmbKey2.Location = New System.Drawing.Point(0, 0)
+        Me.cmbKey2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbKey2.FormattingEnabled = True
+        Me.cmbKey2.Location = New System.Drawing.Point(80, 39)
         Me.cmbKey2.Name = "cmbKey2"
-        Me.cmbKey2.Size = New System.Drawing.Size(121, 20)
-        Me.cmbKey2.TabIndex = 0
+        Me.cmbKey2.Size = New System.Drawing.Size(40, 20)
+        Me.cmbKey2.TabIndex = 3
         '
         'btnRakuten2
         '
-        Me.btnRakuten2.Location = New System.Drawing.Point(0, 0)
+        Me.btnRakuten2.Location = New System.Drawing.Point(144, 66)
         Me.btnRakuten2.Name = "btnRakuten2"
-        Me.btnRakuten2.Size = New System.Drawing.Size(75, 23)
-        Me.btnRakuten2.TabIndex = 0
+        Me.btnRakuten2.Size = New System.Drawing.Size(58, 25)
+        Me.btnRakuten2.TabIndex = 7
+        Me.btnRakuten2.Text = "楽天"
+        Me.btnRakuten2.UseVisualStyleBackColor = True
         '
         'btnYoutube2
         '
-        Me.btnYoutube2.Location = New System.Drawing.Point(0, 0)
+        Me.btnYoutube2.Location = New System.Drawing.Point(72, 66)
         Me.btnYoutube2.Name = "btnYoutube2"
-        Me.btnYoutube2.Size = New System.Drawing.Size(75, 23)
-        Me.btnYoutube2.TabIndex = 0
+        Me.btnYoutube2.Size = New System.Drawing.Size(68, 25)
+        Me.btnYoutube2.TabIndex = 6
+        Me.btnYoutube2.Text = "YOUTUBE"
+        Me.btnYoutube2.UseVisualStyleBackColor = True
         '
         'btnKiji2
         '
-        Me.btnKiji2.Location = New System.Drawing.Point(0, 0)
+        Me.btnKiji2.Location = New System.Drawing.Point(6, 66)
         Me.btnKiji2.Name = "btnKiji2"
-        Me.btnKiji2.Size = New System.Drawing.Size(75, 23)
-        Me.btnKiji2.TabIndex = 0
+        Me.btnKiji2.Size = New System.Drawing.Size(62, 25)
+        Me.btnKiji2.TabIndex = 5
+        Me.btnKiji2.Text = "記事取得"
+        Me.btnKiji2.UseVisualStyleBackColor = True
         '
         'Label7
         '
-        Me.Label7.Location = New System.Drawing.Point(0, 0)
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(6, 18)
         Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(100, 23)
         Me.Label7.TabIndex = 0
+        Me.Label7.Text = "キーワード:"
         '
         'txtKeyWord2
         '
-        Me.txtKeyWord2.Location = New System.Drawing.Point(0, 0)
+        Me.txtKeyWord2.ImeMode = System.Windows.Forms.ImeMode.Off
+        Me.txtKeyWord2.Location = New System.Drawing.Point(80, 15)
         Me.txtKeyWord2.Name = "txtKeyWord2"
-        Me.txtKeyWord2.Size = New System.Drawing.Size(100, 19)
-        Me.txtKeyWord2.TabIndex = 0
+        Me.txtKeyWord2.Size = New System.Drawing.Size(122, 19)
+        Me.txtKeyWord2.TabIndex = 1
         '
         'txtSourceKiji
         '
-        Me.txtSourceKiji.Location = New System.Drawing.Point(0, 0)
+        Me.txtSourceKiji.Location = New System.Drawing.Point(12, 135)
         Me.txtSourceKiji.Name = "txtSourceKiji"
-        Me.txtSourceKiji.Size = New System.Drawing.Size(100, 96)
-        Me.txtSourceKiji.TabIndex = 0
+        Me.txtSourceKiji.Size = New System.Drawing.Size(624, 390)
+        Me.txtSourceKiji.TabIndex = 7
         Me.txtSourceKiji.Text = ""
         '
         'TabBlogSort
