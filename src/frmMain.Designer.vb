@@ -1110,12 +1110,14 @@ Partial Class frmMain
         '
         'txtReplace1
         '
+        Me.txtReplace1.AutoSize = False
         Me.txtReplace1.Font = New System.Drawing.Font("ＭＳ ゴシック", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtReplace1.Name = "txtReplace1"
         Me.txtReplace1.Size = New System.Drawing.Size(100, 18)
         '
         'txtReplace2
         '
+        Me.txtReplace2.AutoSize = False
         Me.txtReplace2.Font = New System.Drawing.Font("ＭＳ ゴシック", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtReplace2.Name = "txtReplace2"
         Me.txtReplace2.Size = New System.Drawing.Size(100, 18)
