@@ -36,7 +36,8 @@ Handles contextSelectAll.Click, contextCat.Click, contextCopy.Click, contextPast
             Case "contextCopy"
                 CType(txtEditKiji, RichTextBox).Copy()
             Case "contextPaste"
-                CType(txtEditKiji, RichTextBox).Paste()
+                ' The plain Unicode text is pasted: Mono's rich text copy of Japanese text pastes back garbled.
+                CType(txtEditKiji, RichTextBox).Paste(DataFormats.GetFormat(DataFormats.UnicodeText))
             Case "contextUndo"
                 CType(txtEditKiji, RichTextBox).Undo()
             Case "contextRedo"
