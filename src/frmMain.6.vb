@@ -316,7 +316,7 @@ Partial Public Class frmMain
             g_clsKijiApi.RemoveAt(m_KijiFileIndex, m_KijiInfIndex)
 
             SetKijiInfList(lstKijiFile, m_KijiFileIndex)
-            SetKijiInfList(Me.lstKijiFile_Toukou, m_KijiFileIndex)
+            SetKijiInfList(Me.lstKijiFile_Toukou, m_KijiFileToukouIndex)
             flgRetDeleteKiji = True
 
             MessageBox.Show("記事の削除処理を完了しました。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Information)
