@@ -186,9 +186,9 @@ Public Class clsKijiInf
 
                 Dim ary As ArrayList = New ArrayList()
                 objFileMan.ReadFIle(pstrAscFiles(ii), ary)
-                ' The file name is added before parsing, for every file, whatever its line count.
-                m_aryKijiFileName.Add(pstrAscFiles(ii))
-                Call AnalysisKijiInf(ary, m_aryKijiInf, m_aryKijiTitle, m_aryKijiDate)
+                ' The file name is kept only for a file that gave an article, so that position i in
+                ' the four lists stays the same article.
+                If AnalysisKijiInf(ary, m_aryKijiInf, m_aryKijiTitle, m_aryKijiDate) Then m_aryKijiFileName.Add(pstrAscFiles(ii))
 
             Next
 
@@ -278,8 +278,7 @@ Public Class clsKijiInf
         ' Exceptions raised while splitting are swallowed and True is still returned.
         Try
 
-            ' A file with fewer than two lines adds nothing to the title, date or body lists. The
-            ' callers ignore this False.
+            ' A file with fewer than two lines adds nothing to the title, date or body lists.
             If aryIn.Count < 2 Then
 
                 Return False
