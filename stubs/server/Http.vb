@@ -162,7 +162,8 @@ Public Module Http
         For Each h As String In res.ExtraHeaders
             sb.Append(h).Append(vbCrLf)
         Next
-        sb.Append("Connection: close").Append(vbCrLf).Append(vbCrLf)
+        ' Mono's client reads Proxy-Connection instead of Connection on answers it got through a proxy.
+        sb.Append("Connection: close").Append(vbCrLf).Append("Proxy-Connection: close").Append(vbCrLf).Append(vbCrLf)
         Dim headBytes As Byte() = Encoding.UTF8.GetBytes(sb.ToString())
         stream.Write(headBytes, 0, headBytes.Length)
         If Not headOnly Then stream.Write(res.Body, 0, res.Body.Length)
