@@ -2071,7 +2071,6 @@ Partial Class frmMain
         Me.mnuReWrite.Name = "mnuReWrite"
         Me.mnuReWrite.Size = New System.Drawing.Size(142, 22)
         Me.mnuReWrite.Text = "リライト設定(&R)"
-        Me.mnuReWrite.Visible = False
         '
         'ヘルプToolStripMenuItem
         '
@@ -2168,7 +2167,6 @@ Partial Class frmMain
         Me.btnSelectReWrite.TabIndex = 22
         Me.btnSelectReWrite.Text = "リライトする"
         Me.btnSelectReWrite.UseVisualStyleBackColor = True
-        Me.btnSelectReWrite.Visible = False
         '
         'btnSelectDelete
         '
