@@ -1,62 +1,8 @@
-Imports System.Collections.Generic
-Imports System.Linq
-
 ''' <summary>
 ''' The article jobs: files, both edit tabs, the source view, the toolbar, view and preview.
 ''' </summary>
 <Collection("Program")>
 Public Class ArticleTests
-
-    ''' <summary>
-    ''' Answers the modal boxes the jobs open, from a timer that ticks inside their modal loops:
-    ''' the first button (OK or Yes) of a message box, FileName in FileDialog (Mono's own dialog);
-    ''' the article view and the preview are closed. What each box showed is kept in Shown.
-    ''' </summary>
-    Private Class Answerer
-        Implements IDisposable
-        Private WithEvents m_Timer As New System.Windows.Forms.Timer With {.Interval = 50}
-        Public ReadOnly Shown As New List(Of String)
-        Public FileDialog As FileDialog
-        Public FileName As String
-
-        Public Sub New()
-            m_Timer.Start()
-        End Sub
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_Timer.Tick
-            For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If Not frm.Visible Then Continue For
-                Select Case frm.GetType().Name
-                    Case "MessageBoxForm"
-                        Shown.Add(Field(frm, "msgbox_text").ToString())
-                        frm.Controls.OfType(Of Button)().First().PerformClick()
-                    Case "dlgKijiView"
-                        Shown.Add(CType(frm, dlgKijiView).txtKijiView.Text)
-                        frm.Close()
-                    Case "frmPreview"
-                        Shown.Add(CType(frm, frmPreview).lblUrl.Text)
-                        frm.Close()
-                    Case Else
-                        If FileDialog IsNot Nothing AndAlso frm Is Field(FileDialog, "form") Then
-                            CType(Field(FileDialog, "fileNameComboBox"), ComboBox).Text = FileName
-                            CType(Field(FileDialog, "openSaveButton"), Button).PerformClick()
-                        End If
-                End Select
-            Next
-        End Sub
-
-        Private Shared Function Field(ByVal obj As Object, ByVal name As String) As Object
-            Dim t As Type = obj.GetType()
-            While t.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) Is Nothing
-                t = t.BaseType
-            End While
-            Return t.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(obj)
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            m_Timer.Dispose()
-        End Sub
-    End Class
 
     Private ReadOnly Property KijiFolder() As String
         Get
@@ -90,14 +36,14 @@ Public Class ArticleTests
     End Function
 
     Private Sub CallHandler(ByVal frm As frmMain, ByVal handler As String, ByVal sender As Object, ByVal e As EventArgs)
-        GetType(frmMain).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {sender, e})
+        GetType(frmMain).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {sender, e})
     End Sub
 
     <Fact>
     Public Sub NewArticleFileIsWrittenAndListed()
         Dim frm As frmMain = OpenMain(0)
         Try
-            Using ans As New Answerer With {.FileDialog = frm.fleSave, .FileName = Path.Combine(KijiFolder, "旅行", "new1.txt")}
+            Using ans As New ModalAnswerer With {.FileDialog = frm.fleSave, .FileName = Path.Combine(KijiFolder, "旅行", "new1.txt")}
                 frm.mnuKijiNewFile.PerformClick()
             End Using
             Dim lines() As String = ArticleLines("旅行", "new1.txt")
@@ -121,7 +67,7 @@ Public Class ArticleTests
             Dim category As String = frm.lstKijiFolder.Text
             Dim title As String = frm.lstKijiFile.Text
             Dim filePath As String = g_clsKijiApi.GetKijiItem(frm(1), frm(2), ENUM_KIJIINF.KijiFileName)
-            Using ans As New Answerer
+            Using ans As New ModalAnswerer
                 frm.btnKijiEdit.PerformClick()
                 Assert.Equal(g_clsKijiApi.GetKijiItem(frm(1), frm(2), ENUM_KIJIINF.Kiji), frm.txtEditKiji2.Text)
                 frm.txtEditKiji2.Text = "嵐山へ。"
@@ -141,7 +87,7 @@ Public Class ArticleTests
         Dim frm As frmMain = OpenMain(1)
         Try
             SelectArticle(frm, "旅行", "京都の旅")
-            Using ans As New Answerer With {.FileDialog = frm.fleSave, .FileName = Path.Combine(KijiFolder, "旅行", "kyoto2.txt")}
+            Using ans As New ModalAnswerer With {.FileDialog = frm.fleSave, .FileName = Path.Combine(KijiFolder, "旅行", "kyoto2.txt")}
                 frm.btnKijiEdit.PerformClick()
                 frm.txtEditKijiTitle.Text = "京都の旅２"
                 frm.txtEditKiji.Text = "金閣寺へ。"
@@ -163,7 +109,7 @@ Public Class ArticleTests
         Try
             frm.lstKijiFolder_Toukou.SelectedIndex = frm.lstKijiFolder_Toukou.Items.IndexOf("旅行")
             SelectArticle(frm, "料理", "カレー")
-            Using ans As New Answerer
+            Using ans As New ModalAnswerer
                 frm.btnSelectDelete.PerformClick()
                 Assert.Contains("記事の削除処理を完了しました。", ans.Shown)
             End Using
@@ -184,7 +130,7 @@ Public Class ArticleTests
             frm.btnEditKCopy2.PerformClick()
             Assert.Equal("雨でした。", Clipboard.GetText())
             frm.TabMain.SelectedIndex = 1
-            Using ans As New Answerer
+            Using ans As New ModalAnswerer
                 frm.btnTKCopy.PerformClick()
             End Using
             Assert.Equal("月曜日", frm.txtEditKijiTitle.Text)
@@ -201,7 +147,7 @@ Public Class ArticleTests
             SelectArticle(frm, "料理", "カレー")
             frm.txtEditKiji.Text = "前後"
             frm.txtEditKiji.SelectionStart = 1
-            Using ans As New Answerer
+            Using ans As New ModalAnswerer
                 frm.btnKijiAdd.PerformClick()
                 frm.btnKijiView.PerformClick()
                 Assert.Equal("玉ねぎを炒めます。" & vbCrLf, ans.Shown.Last())
@@ -297,7 +243,7 @@ Public Class ArticleTests
         Dim frm As frmMain = OpenMain(1)
         Try
             frm.txtEditKiji.Text = "<b>京都</b>"
-            Using ans As New Answerer
+            Using ans As New ModalAnswerer
                 frm.btnSelectPreview.PerformClick()
                 Assert.Equal(Path.Combine(TestFiles.ExeFolder, "tmp") & "\Preview.html", ans.Shown.Single())
             End Using
@@ -312,7 +258,7 @@ Public Class ArticleTests
         Dim frm As frmMain = OpenMain(5)
         Try
             SelectArticle(frm, "旅行", "京都の旅")
-            Using ans As New Answerer
+            Using ans As New ModalAnswerer
                 frm.btnKijiEdit.PerformClick()
                 Assert.Equal(1, frm.TabMain.SelectedIndex)
                 frm.TabMain.SelectedIndex = 5

@@ -1,6 +1,3 @@
-Imports System.Linq
-Imports System.Reflection
-
 ''' <summary>
 ''' Blog account files: open, edit in the account grid, save, delete and clear rows, the sort view,
 ''' and the rules under them (key numbers written by g_UpdateBlogInf, the header check).
@@ -45,7 +42,7 @@ Public Class BlogAccountTests
         Dim other As String = Path.Combine(TestFiles.ExeFolder, "tmp", "other", "b.csv")
         TestFiles.WriteBlogCsv(other, LDR_ROW, SEESAA_ROW)
         Try
-            Using New ModalAnswerer(frm.fleOpen, other)
+            Using New ModalAnswerer With {.FileDialog = frm.fleOpen, .FileName = other}
                 frm.mnuBlogOpenFile.PerformClick()
             End Using
 
@@ -167,51 +164,6 @@ Public Class BlogAccountTests
 
         Assert.False(blogInf.ReadBlogInf(filePath))
         Assert.Equal(message & "(" & filePath & ")", blogInf.ErrInf.LastErrorMsg)
-    End Sub
-
-End Class
-
-''' <summary>
-''' While an action runs, answers the program's modal boxes: OK on each message box, and on Mono's
-''' own file dialog the given path typed into its file-name box and its Open/Save button pressed.
-''' </summary>
-Friend Class ModalAnswerer
-    Implements IDisposable
-
-    Private ReadOnly m_timer As New System.Windows.Forms.Timer With {.Interval = 100}
-    Private ReadOnly m_dialog As FileDialog
-    Private ReadOnly m_filePath As String
-
-    Public Sub New(Optional ByVal dialog As FileDialog = Nothing, Optional ByVal filePath As String = Nothing)
-        m_dialog = dialog
-        m_filePath = filePath
-        AddHandler m_timer.Tick, AddressOf Answer
-        m_timer.Start()
-    End Sub
-
-    Private Function MonoField(ByVal owner As Object, ByVal type As Type, ByVal name As String) As Object
-        Return type.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner)
-    End Function
-
-    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
-        Dim dialogForm As Form = If(m_dialog Is Nothing, Nothing, TryCast(MonoField(m_dialog, GetType(CommonDialog), "form"), Form))
-        If dialogForm IsNot Nothing AndAlso dialogForm.Visible Then
-            CType(MonoField(m_dialog, GetType(FileDialog), "fileNameComboBox"), ComboBox).Text = m_filePath
-            CType(MonoField(m_dialog, GetType(FileDialog), "openSaveButton"), Button).PerformClick()
-            Return
-        End If
-        For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-            If frm.Modal Then
-                For Each btn As Button In frm.Controls.OfType(Of Button)()
-                    If btn.Text = "OK" Then btn.PerformClick() : Return
-                Next
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        m_timer.Stop()
-        m_timer.Dispose()
     End Sub
 
 End Class

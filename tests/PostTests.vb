@@ -1,5 +1,3 @@
-Imports System.Net
-
 ''' <summary>
 ''' The 投稿 tab: 記事投稿 opens dlgCancel, whose timer runs clsKijiToukou, against the stand-in
 ''' blog server (stubs/server), started here on a free port and used as the proxy; and the two
@@ -12,37 +10,9 @@ Public Class PostTests
     Private Const FC2_PAGE As String = "http://fc2-sample.blog.example/"
     Private Const LIVEDOOR_PAGE As String = "http://livedoor-sample.blog.example/"
 
-    Private ReadOnly m_Stub As System.Diagnostics.Process
-    Private ReadOnly m_OldProxy As IWebProxy
+    Private ReadOnly m_Server As New StubServer
 
     Public Sub New()
-        Dim listener As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        listener.Start()
-        Dim port As Integer = CType(listener.LocalEndpoint, IPEndPoint).Port
-        listener.Stop()
-
-        ' tests/bin/<Configuration>/net48 -> stubs/server/bin/<Configuration>/net48
-        Dim config As String = Path.GetFileName(Path.GetDirectoryName(TestFiles.ExeFolder))
-        Dim stubExe As String = Path.GetFullPath(Path.Combine(TestFiles.ExeFolder, "..", "..", "..", "..",
-                                                              "stubs", "server", "bin", config, "net48", "StubServer.exe"))
-        Dim psi As New System.Diagnostics.ProcessStartInfo("mono", """" & stubExe & """ --port " & port)
-        psi.UseShellExecute = False
-        psi.RedirectStandardOutput = True
-        m_Stub = System.Diagnostics.Process.Start(psi)
-        m_Stub.BeginOutputReadLine()
-        For i As Integer = 1 To 100
-            Try
-                Using c As New Sockets.TcpClient("127.0.0.1", port)
-                End Using
-                Exit For
-            Catch ex As Sockets.SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
-
-        m_OldProxy = WebRequest.DefaultWebProxy
-        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & port)
-
         TestFiles.ResetData()
         TestFiles.WriteBlogCsv(Path.Combine(TestFiles.ExeFolder, "Blog", "blog1.csv"),
             "1,FC2,FC2のブログ," & FC2_PAGE & ",http://blog.fc2.com/xmlrpc.php,fc2sample,fc2-user,fc2-pass",
@@ -57,9 +27,7 @@ Public Class PostTests
         TestFiles.CloseMainForm()
         AutoBlog.My.MyProject.Forms.dlgCancel = Nothing
         AutoBlog.My.MyProject.Forms.frmPreview = Nothing
-        WebRequest.DefaultWebProxy = m_OldProxy
-        m_Stub.Kill()
-        m_Stub.WaitForExit()
+        m_Server.Dispose()
     End Sub
 
     Private Function ShowTab(ByVal account As Integer) As frmMain
@@ -71,56 +39,27 @@ Public Class PostTests
         Return frm
     End Function
 
-    ''' <summary>Clicks btn; onTick runs every 200 ms while the modal box it opens is up.</summary>
-    Private Sub ClickWithCloser(ByVal btn As Button, ByVal onTick As Action)
-        Dim closer As New Timer With {.Interval = 200}
-        AddHandler closer.Tick, Sub() onTick()
-        closer.Start()
-        btn.PerformClick()
-        closer.Dispose()
-    End Sub
-
     ''' <summary>
     ''' Clicks 記事投稿 for the account; each time dlgCancel's run ends it clicks 再投稿 (retries
     ''' times), then 戻る. Returns what dlgCancel showed last.
     ''' </summary>
     Private Function PostFromTab(ByVal account As Integer, ByVal retries As Integer) As String
-        Dim state As String = ""
-        ClickWithCloser(ShowTab(account).btnToukou,
-            Sub()
-                Dim dlg As dlgCancel = AutoBlog.My.MyProject.Forms.dlgCancel
-                If Not dlg.Visible OrElse Not dlg.rtxtState.Text.Contains("投稿処理終了") Then Exit Sub
-                state = dlg.rtxtState.Text
-                dlg.rtxtState.Text = ""
-                If retries > 0 Then
-                    retries -= 1
-                    dlg.Retry_Button.PerformClick()
-                Else
-                    dlg.OK_Button.PerformClick()
-                End If
-            End Sub)
-        Return state
+        Using m As New ModalAnswerer With {.Retries = retries}
+            ShowTab(account).btnToukou.PerformClick()
+            Return m.Shown.Last()
+        End Using
     End Function
 
     ''' <summary>
     ''' Clicks btn and returns what the frmPreview it opens shows in lblUrl. A message box on the
-    ''' way is closed too.
+    ''' way is answered too.
     ''' </summary>
     Private Function PreviewUrl(ByVal btn As Button) As String
-        Dim url As String = ""
-        ClickWithCloser(btn,
-            Sub()
-                For Each f As Form In New ArrayList(Application.OpenForms)
-                    If TypeOf f Is frmMain OrElse Not f.Visible Then Continue For
-                    If TypeOf f Is frmPreview Then url = DirectCast(f, frmPreview).lblUrl.Text
-                    f.Close()
-                Next
-            End Sub)
-        Return url
+        Return ModalAnswerer.During(AddressOf btn.PerformClick).Last()
     End Function
 
     Private Function BlogPage(ByVal url As String) As String
-        Using wc As New WebClient
+        Using wc As New Net.WebClient
             wc.Encoding = Text.Encoding.UTF8
             Return wc.DownloadString(url)
         End Using

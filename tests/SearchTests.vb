@@ -1,9 +1,4 @@
 Imports System.Collections.Generic
-Imports System.Diagnostics
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Reflection
-Imports System.Threading
 
 ''' <summary>
 ''' Article material from the search services (RestApi_Get and frmMain's search buttons), against
@@ -15,67 +10,18 @@ Public Class SearchTests
 
     Private Const PAID_PROMPT As String = "この機能を利用するには有料版をダウンロードしてください。" & vbCrLf & "有料版を確認しますか？"
 
-    Private ReadOnly m_server As Process
-    Private ReadOnly m_requests As New List(Of String)
-    Private ReadOnly m_proxy As IWebProxy = WebRequest.DefaultWebProxy
+    Private ReadOnly m_Server As StubServer
 
     Public Sub New()
         TestFiles.ResetData()
         Assert.True(modBlogWork.g_ProcInit())
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        ' tests/bin/<Configuration>/net48 -> stubs/server/bin/<Configuration>/net48
-        Dim exe As String = Path.GetFullPath(Path.Combine(TestFiles.ExeFolder, "..", "..", "..", "..", "stubs", "server", "bin",
-                                                          Path.GetFileName(Path.GetDirectoryName(TestFiles.ExeFolder)), "net48", "StubServer.exe"))
-        Dim listening As New ManualResetEvent(False)
-        m_server = New Process()
-        m_server.StartInfo = New ProcessStartInfo("mono", """" & exe & """ --port " & port) With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        AddHandler m_server.OutputDataReceived,
-            Sub(s, e)
-                If e.Data Is Nothing Then Return
-                If e.Data.StartsWith("StubServer listening") Then listening.Set()
-                If e.Data.StartsWith("GET ") Then SyncLock m_requests : m_requests.Add(e.Data) : End SyncLock
-            End Sub
-        m_server.Start()
-        m_server.BeginOutputReadLine()
-        Assert.True(listening.WaitOne(20000), "the stand-in server did not start")
-        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & port)
+        m_Server = New StubServer
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        WebRequest.DefaultWebProxy = m_proxy
-        m_server.Kill()
-        m_server.WaitForExit()
+        m_Server.Dispose()
         TestFiles.CloseMainForm()
     End Sub
-
-    ''' <summary>Runs click while a timer answers each message box with answer; returns the boxes' texts.</summary>
-    Private Function AnswerBoxes(ByVal answer As DialogResult, ByVal click As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler t.Tick,
-            Sub()
-                ' A copy: answering a box takes it out of OpenForms at once.
-                Dim forms(Application.OpenForms.Count - 1) As Form
-                CType(Application.OpenForms, ICollection).CopyTo(forms, 0)
-                For Each f As Form In forms
-                    If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then
-                        ' Mono's message box keeps its text in this field.
-                        texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                        f.DialogResult = answer
-                    End If
-                Next
-            End Sub
-        t.Start()
-        Try
-            click()
-        Finally
-            t.Dispose()
-        End Try
-        Return texts
-    End Function
 
     Private Function ShowMainForm() As frmMain
         Dim frm As frmMain = AutoBlog.My.MyProject.Forms.frmMain
@@ -120,7 +66,7 @@ Public Class SearchTests
         frm.txtKeyWord1.Text = "ブログ"
         frm.cmbKey1.SelectedIndex = 1
 
-        Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK, AddressOf frm.btnKiji1.PerformClick)
+        Dim boxes As List(Of String) = ModalAnswerer.During(AddressOf frm.btnKiji1.PerformClick)
 
         Assert.Equal({"【ブログ】の取得結果＝2件" & vbCrLf}, boxes)
         Assert.StartsWith("ブログを始めたばかりの人のために、", frm.txtEditKiji.Text)
@@ -134,7 +80,7 @@ Public Class SearchTests
         frm.txtKeyWord1.Text = "ブログ"
         frm.cmbKey1.SelectedIndex = 4
 
-        Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK, AddressOf frm.btnAmazon2.PerformClick)
+        Dim boxes As List(Of String) = ModalAnswerer.During(AddressOf frm.btnAmazon2.PerformClick)
 
         Assert.Equal({"【ブログ】の取得結果＝2件" & vbCrLf}, boxes)
         Assert.Equal("http://www.amazon.co.jp/dp/4774100001http://www.amazon.co.jp/dp/4798100002", frm.txtEditKiji2.Text)
@@ -154,7 +100,7 @@ Public Class SearchTests
         modCom.g_clsIniInf.SetReplaceInf("特価", "text", 1, 2)
         Dim handler As MethodInfo = GetType(frmMain).GetMethod("btnNewKiji_Click", BindingFlags.NonPublic Or BindingFlags.Instance)
 
-        Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK, Sub() handler.Invoke(frm, {frm.btnRakutenAll, EventArgs.Empty}))
+        Dim boxes As List(Of String) = ModalAnswerer.During(Sub() handler.Invoke(frm, {frm.btnRakutenAll, EventArgs.Empty}))
 
         Assert.Equal({"【コーヒー】の取得結果＝1件" & vbCrLf & "【zzqx】の取得結果＝0件" & vbCrLf & "【カメラ】の取得結果＝1件" & vbCrLf}, boxes)
         Assert.Equal("素材：<a href=""http://item.rakuten.co.jp/coffee-kobo/beans500/"">【特価】スペシャルティコーヒー豆 500g<br>" &
@@ -169,18 +115,18 @@ Public Class SearchTests
         frm.txtKeyWord1.Text = "ブログ"
 
         For Each b As Button In {frm.btnYoutube1, frm.btnYoutube4, frm.btnRakuten1, frm.btnRakuten4, frm.btnAmazon1}
-            Assert.Equal({PAID_PROMPT}, AnswerBoxes(DialogResult.No, AddressOf b.PerformClick))
+            Assert.Equal({PAID_PROMPT}, ModalAnswerer.During(AddressOf b.PerformClick, DialogResult.No))
         Next
 
         ' The first request the server sees is this one, made after the gated clicks.
         Dim n As Integer = 1
         modBlogWork.RestApi_Get(2, "ブログ", n, "UTF-8")
         For i As Integer = 1 To 50
-            If m_requests.Count > 0 Then Exit For
-            Thread.Sleep(100)
+            If m_Server.Requests.Count > 0 Then Exit For
+            Threading.Thread.Sleep(100)
         Next
-        SyncLock m_requests
-            Assert.Contains("www.rssnavi.jp", Assert.Single(m_requests))
+        SyncLock m_Server.Requests
+            Assert.Contains("www.rssnavi.jp", Assert.Single(m_Server.Requests))
         End SyncLock
         Assert.Equal("", frm.txtEditKiji2.Text)
     End Sub

@@ -11,28 +11,6 @@ Public Class SettingsTests
         End Get
     End Property
 
-    ''' <summary>Runs the action and closes any message box it opens; True when one opened.</summary>
-    Private Shared Function BoxShownDuring(ByVal action As Action) As Boolean
-        Dim shown As Boolean = False
-        Dim timer As New System.Windows.Forms.Timer With {.Interval = 200}
-        AddHandler timer.Tick, Sub()
-                                   For Each frm As Form In New ArrayList(Application.OpenForms)
-                                       If frm.GetType.Name.Contains("MessageBox") Then
-                                           shown = True
-                                           frm.Close()
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Stop()
-            timer.Dispose()
-        End Try
-        Return shown
-    End Function
-
     <Fact>
     Public Sub DefaultSettingsOkIsUsedAndReadBackAfterRestart()
         Dim saved() As Byte = File.ReadAllBytes(IniPath)
@@ -49,11 +27,11 @@ Public Class SettingsTests
             dlg.txtAfeIDRakuten.Text = "rakuaff-01"
             dlg.txtTimeout.Text = "150"
             dlg.txtRetry.Text = "2"
-            Assert.False(BoxShownDuring(Sub() dlg.OK_Button.PerformClick()))
+            Assert.Empty(ModalAnswerer.During(AddressOf dlg.OK_Button.PerformClick))
 
             ' The search request carries the IDs straight away.
             Dim args() As Object = {4, 1, "京都", ""}
-            GetType(modBlogWork).GetMethod("GetRequestString", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, args)
+            GetType(modBlogWork).GetMethod("GetRequestString", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, args)
             Assert.Contains("developerId=rakuDEV3&affiliateId=rakuaff-01&", CStr(args(3)))
 
             ' A restart reads them back: the article folder and the keyword box of the main window.
@@ -92,7 +70,7 @@ Public Class SettingsTests
             dlg.txtUrlFree2.Text = "公式サイト"
             dlg.cmbUrl.SelectedIndex = 1
             dlg.chkGetKijiInf.Checked = True
-            Assert.False(BoxShownDuring(Sub() dlg.OK_Button.PerformClick()))
+            Assert.Empty(ModalAnswerer.During(AddressOf dlg.OK_Button.PerformClick))
 
             Assert.Equal("青森県の旅行記です。仙台市と石狩郡へ。詳しくは<A HREF=""http://www.example.com/"">公式サイト</A>。",
                          modBlogWork.g_ProcKijiReWrite_VAL("北海道の旅行記です。札幌市と石狩郡へ。詳しくはこちら。"))
