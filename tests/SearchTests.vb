@@ -1,5 +1,3 @@
-Imports System.Collections.Generic
-
 ''' <summary>
 ''' Article material from the search services (RestApi_Get and frmMain's search buttons), against
 ''' the stand-in server (stubs/server) started on a free port and reached as the default proxy.
