@@ -84,7 +84,7 @@ Partial Public Class frmMain
             strFolder = Path.GetDirectoryName(strFilePath)
 
             ' The last path part is the folder name. For "C:\work\travel\a.txt" or
-            ' "/work/travel/a.txt" it is "travel", and folder items are compared against this bare name.
+            ' "/data/travel/a.txt" it is "travel", and folder items are compared against this bare name.
             strChkFolder = strFolder.Split(New Char() {"\"c, "/"c})
 
             '--- 該当ファイル用
