@@ -18,11 +18,7 @@ Public Class ArticleTests
         TestFiles.WriteArticle(Path.Combine(KijiFolder, "旅行", "nara.txt"), "奈良の旅", "2010/07/10 11:00:00", "奈良で鹿を見ました。")
         File.SetLastWriteTime(Path.Combine(KijiFolder, "旅行", "kyoto.txt"), New Date(2010, 7, 9))
         Assert.True(modBlogWork.g_ProcInit())
-        Dim frm As frmMain = AutoBlog.My.MyProject.Forms.frmMain
-        frm.Show()
-        frm.TabMain.SelectedIndex = tabIndex
-        Application.DoEvents()
-        Return frm
+        Return TestFiles.ShowMainForm(tabIndex)
     End Function
 
     ''' <summary>Selects the article with the given title in the given category.</summary>

@@ -21,11 +21,7 @@ Public Class BlogAccountTests
         TestFiles.ResetData()
         TestFiles.WriteBlogCsv(BlogFile, rows)
         Assert.True(modBlogWork.g_ProcInit())
-        Dim frm As frmMain = AutoBlog.My.MyProject.Forms.frmMain
-        frm.Show()
-        frm.TabMain.SelectedIndex = tabIndex
-        Application.DoEvents()
-        Return frm
+        Return TestFiles.ShowMainForm(tabIndex)
     End Function
 
     Private Shared Sub CallHandler(ByVal frm As frmMain, ByVal name As String, ByVal ParamArray args() As Object)

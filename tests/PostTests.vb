@@ -31,9 +31,7 @@ Public Class PostTests
     End Sub
 
     Private Function ShowTab(ByVal account As Integer) As frmMain
-        Dim frm As frmMain = AutoBlog.My.MyProject.Forms.frmMain
-        frm.Show()
-        frm.TabMain.SelectedTab = frm.TabToukou
+        Dim frm As frmMain = TestFiles.ShowMainForm(ENUM_TABMAIN_PAGEINDEX.kijitoukou)
         frm.lstBlogInf_Toukou.SelectedIndex = account
         Application.DoEvents()
         Return frm

@@ -21,13 +21,6 @@ Public Class SearchTests
         TestFiles.CloseMainForm()
     End Sub
 
-    Private Function ShowMainForm() As frmMain
-        Dim frm As frmMain = AutoBlog.My.MyProject.Forms.frmMain
-        frm.Show()
-        Application.DoEvents()
-        Return frm
-    End Function
-
     <Theory>
     <InlineData(0, "ブログ", "EUC-JP", 2, 2, "コツを解説します。検索エンジンに評価", "コツを解説します。検索エンジンに評価")>
     <InlineData(1, "ブログ", "SHIFT-JIS", 2, 2, "コツを解説します。検索エンジンに評価", "コツを解説します。検索エンジンに評価")>
@@ -59,7 +52,7 @@ Public Class SearchTests
 
     <Fact>
     Public Sub KijiButtonPutsTheSnippetsIntoTheArticleBoxAndShowsTheCount()
-        Dim frm As frmMain = ShowMainForm()
+        Dim frm As frmMain = TestFiles.ShowMainForm()
         frm.TabMain.SelectedIndex = 1
         frm.txtKeyWord1.Text = "ブログ"
         frm.cmbKey1.SelectedIndex = 1
@@ -73,7 +66,7 @@ Public Class SearchTests
 
     <Fact>
     Public Sub MerumagaAmazonButtonPutsTheItemUrlsIntoTheArticleBox()
-        Dim frm As frmMain = ShowMainForm()
+        Dim frm As frmMain = TestFiles.ShowMainForm()
         frm.TabMain.SelectedIndex = 0
         frm.txtKeyWord1.Text = "ブログ"
         frm.cmbKey1.SelectedIndex = 4
@@ -86,7 +79,7 @@ Public Class SearchTests
 
     <Fact>
     Public Sub SourceTabButtonsSearchEachKeywordAndRewriteWhenReplaceTimingIs1()
-        Dim frm As frmMain = ShowMainForm()
+        Dim frm As frmMain = TestFiles.ShowMainForm()
         frm.txtKeyWord1.Text = "コーヒー"
         frm.txtKeyWord2.Text = "zzqx"
         frm.txtKeyWord3.Text = "カメラ"
@@ -109,7 +102,7 @@ Public Class SearchTests
 
     <Fact>
     Public Sub PaidEditionButtonsShowThePromptAndRunNoSearch()
-        Dim frm As frmMain = ShowMainForm()
+        Dim frm As frmMain = TestFiles.ShowMainForm()
         frm.txtKeyWord1.Text = "ブログ"
 
         For Each b As Button In {frm.btnYoutube1, frm.btnYoutube4, frm.btnRakuten1, frm.btnRakuten4, frm.btnAmazon1}

@@ -14,10 +14,8 @@ Public Class StartTests
 
         Assert.True(modBlogWork.g_ProcInit())
 
-        Dim frm As frmMain = AutoBlog.My.MyProject.Forms.frmMain
         Try
-            frm.Show()
-            System.Windows.Forms.Application.DoEvents()
+            Dim frm As frmMain = TestFiles.ShowMainForm()
             Assert.Equal(1, frm.lstBlogFile.Items.Count)
             Assert.Equal(1, frm.lstBlogFile_Toukou.Items.Count)
             Assert.Equal(1, frm.lstKijiFolder.Items.Count)

@@ -30,6 +30,15 @@ Public Module TestFiles
         File.WriteAllText(filePath, title & vbCrLf & postDate & vbCrLf & body & vbCrLf)
     End Sub
 
+    ''' <summary>Shows the default main form on the given TabMain page (-1 leaves the page it opens on).</summary>
+    Public Function ShowMainForm(Optional ByVal tabIndex As Integer = -1) As frmMain
+        Dim frm As frmMain = AutoBlog.My.MyProject.Forms.frmMain
+        frm.Show()
+        If tabIndex >= 0 Then frm.TabMain.SelectedIndex = tabIndex
+        System.Windows.Forms.Application.DoEvents()
+        Return frm
+    End Function
+
     ''' <summary>Closes the default main form without its confirmation box.</summary>
     Public Sub CloseMainForm()
         Dim frm As frmMain = AutoBlog.My.MyProject.Forms.frmMain
