@@ -10,7 +10,7 @@ Public Class PostTests
     Private Const FC2_PAGE As String = "http://fc2-sample.blog.example/"
     Private Const LIVEDOOR_PAGE As String = "http://livedoor-sample.blog.example/"
 
-    Private ReadOnly m_Server As New StubServer
+    Private ReadOnly m_Server As StubServer
 
     Public Sub New()
         TestFiles.ResetData()
@@ -21,6 +21,8 @@ Public Class PostTests
         TestFiles.WriteArticle(Path.Combine(TestFiles.ExeFolder, "Kiji", "旅行", "kiji1.txt"), "京都の旅", "2010/07/09 10:00:00", "金閣寺に<b>行きました</b>。")
         TestFiles.WriteArticle(Path.Combine(TestFiles.ExeFolder, "Kiji", "旅行", "kiji2.txt"), "大阪の旅", "2010/07/10 10:00:00", "道頓堀で食べました。")
         Assert.True(modBlogWork.g_ProcInit())
+        ' Started last, as in SearchTests: a failed step above leaves no server running.
+        m_Server = New StubServer
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
