@@ -814,7 +814,7 @@ Module modBlogWork
 
             For i = 0 To iCnt - 1
                 Dim strReplace As String = ""
-                ' Link builds an embedded player wrapped in a link, and All gives the plain URL.
+                ' g_iLnk1 builds an embedded player wrapped in a link, and g_iLnk2 gives the plain URL.
                 ' Any other value adds nothing, yet piNum still reports the count found.
                 If g_iButtonCheck = g_iLnk1 Then
                     strResult = strResult & "<a href=""" & HtmlAttr(ListUrl(i)) & """>"

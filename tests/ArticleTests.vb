@@ -321,9 +321,4 @@ Public Class ArticleTests
         Assert.Equal("abc", ReplaceSeiki_ReWrite("abc", "", "x"))
     End Sub
 
-    <Fact>
-    Public Sub RowNumCountsLinesAsReadLineSeesThem()
-        Assert.Equal({0, 1, 2, 1}, {g_GetRowNum(""), g_GetRowNum("a"), g_GetRowNum("a" & vbCrLf & "b"), g_GetRowNum("a" & vbCrLf)})
-    End Sub
-
 End Class

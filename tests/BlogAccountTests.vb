@@ -152,6 +152,7 @@ Public Class BlogAccountTests
     <InlineData(TestFiles.BLOG_HEADER, "1,FC2,a,b,c,d,e", "投稿ブログ情報フォーマット数不正")>
     Public Sub BlogFileWithAWrongHeaderOrFieldCountIsRefused(ByVal header As String, ByVal row As String, ByVal message As String)
         Dim filePath As String = Path.Combine(TestFiles.ExeFolder, "tmp", "bad.csv")
+        Directory.CreateDirectory(Path.GetDirectoryName(filePath))
         File.WriteAllText(filePath, header & vbCrLf & row & vbCrLf)
         Dim services As New Microsoft.VisualBasic.Collection
         services.Add("FC2")

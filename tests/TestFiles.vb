@@ -11,7 +11,7 @@ Public Module TestFiles
         End Get
     End Property
 
-    ''' <summary>Empties the Blog and Kiji folders and the settings file's changes.</summary>
+    ''' <summary>Empties the Blog, Kiji and tmp folders beside the exe (Setting.ini is left as it is).</summary>
     Public Sub ResetData()
         For Each name As String In {"Blog", "Kiji", "tmp"}
             Dim folder As String = Path.Combine(ExeFolder, name)

@@ -6,8 +6,7 @@
  *   kernel32: GetPrivateProfileStringA, WritePrivateProfileStringA
  *             Real work on Windows-style INI files. Strings are bytes
  *             (Mono marshals Ansi strings as UTF-8; the INI files are UTF-8).
- *   user32:   PeekMessage, DispatchMessage (plus their A/W names),
- *             ShowWindow, SetForegroundWindow
+ *   user32:   PeekMessage, DispatchMessage, ShowWindow, SetForegroundWindow
  *             Plain stand-ins: there is no Win32 message queue or window
  *             manager here. PeekMessage reports no message waiting,
  *             DispatchMessage returns 0, ShowWindow and SetForegroundWindow
@@ -26,14 +25,8 @@
 
 EXPORT int PeekMessage(void *msg, void *hwnd, unsigned lo, unsigned hi, unsigned rm)
 { (void)msg; (void)hwnd; (void)lo; (void)hi; (void)rm; return 0; }
-EXPORT int PeekMessageA(void *msg, void *hwnd, unsigned lo, unsigned hi, unsigned rm)
-{ return PeekMessage(msg, hwnd, lo, hi, rm); }
-EXPORT int PeekMessageW(void *msg, void *hwnd, unsigned lo, unsigned hi, unsigned rm)
-{ return PeekMessage(msg, hwnd, lo, hi, rm); }
 
 EXPORT long DispatchMessage(const void *msg) { (void)msg; return 0; }
-EXPORT long DispatchMessageA(const void *msg) { (void)msg; return 0; }
-EXPORT long DispatchMessageW(const void *msg) { (void)msg; return 0; }
 
 EXPORT int ShowWindow(void *hwnd, int cmd) { (void)hwnd; (void)cmd; return 1; }
 EXPORT int SetForegroundWindow(void *hwnd) { (void)hwnd; return 1; }
@@ -71,7 +64,7 @@ static int ini_load(Ini *ini, const char *path)
 {
     FILE *f;
     long sz;
-    size_t pos, cap = 0, skip = 0;
+    size_t pos, cap = 0;
 
     memset(ini, 0, sizeof *ini);
     f = fopen(path, "rb");
@@ -91,8 +84,6 @@ static int ini_load(Ini *ini, const char *path)
     fclose(f);
     ini->size = (size_t)sz;
     ini->data[sz] = '\0';
-    if (ini->size >= 3 && memcmp(ini->data, "\xEF\xBB\xBF", 3) == 0)
-        skip = 3;                    /* UTF-8 BOM: kept on rewrite, ignored when parsing */
 
     for (pos = 0; pos < ini->size; ) {
         Line *l;
@@ -112,8 +103,8 @@ static int ini_load(Ini *ini, const char *path)
         l->len = end - pos;
         if (l->len && ini->data[end - 1] == '\r') { l->len--; l->eol++; }
 
-        p = ini->data + pos + (pos == 0 ? skip : 0);
-        n = l->len - (pos == 0 ? skip : 0);
+        p = ini->data + pos;
+        n = l->len;
         trim(&p, &n);
         if (n && *p == '[') {
             l->kind = L_SECTION;
@@ -174,23 +165,6 @@ static unsigned copy_str(char *out, unsigned sz, const char *s, size_t n)
     return (unsigned)n;
 }
 
-/* Append a name to a NUL-separated, double-NUL-ended list. Returns 0 once full. */
-static int list_add(char *out, unsigned sz, unsigned *used, const char *s, size_t n)
-{
-    if (*used + n + 2 > sz) {            /* does not fit: truncate like Windows */
-        size_t room = sz - 2 - *used;
-        memcpy(out + *used, s, room);
-        *used = sz - 2;
-        out[*used] = out[*used + 1] = '\0';
-        return 0;
-    }
-    memcpy(out + *used, s, n);
-    *used += (unsigned)n;
-    out[(*used)++] = '\0';
-    out[*used] = '\0';
-    return 1;
-}
-
 /* ---------- kernel32: GetPrivateProfileStringA ---------- */
 
 EXPORT unsigned GetPrivateProfileStringA(const char *section, const char *key, const char *def,
@@ -198,34 +172,14 @@ EXPORT unsigned GetPrivateProfileStringA(const char *section, const char *key, c
 {
     Ini ini;
     unsigned used = 0;
-    size_t i, e;
     long s, k;
 
     if (!out || size == 0) return 0;
     if (!def) def = "";
     out[0] = '\0';
-    if (size >= 2) out[1] = '\0';
 
     if (!file || !ini_load(&ini, file))
         memset(&ini, 0, sizeof ini);     /* unreadable: behave as if empty */
-    if (!section || !key) {              /* list section names or key names */
-        if (size < 2) { ini_free(&ini); return 0; }
-        if (!section) {
-            for (i = 0; i < ini.n; i++)
-                if (ini.lines[i].kind == L_SECTION &&
-                    !list_add(out, size, &used, ini.lines[i].name, ini.lines[i].nlen))
-                    break;
-        } else if ((s = find_section(&ini, section)) >= 0) {
-            e = section_end(&ini, (size_t)s);
-            for (i = (size_t)s + 1; i < e; i++)
-                if (ini.lines[i].kind == L_KEY &&
-                    !list_add(out, size, &used, ini.lines[i].name, ini.lines[i].nlen))
-                    break;
-        }
-        ini_free(&ini);
-        return used;
-    }
-
     s = find_section(&ini, section);
     k = s < 0 ? -1 : find_key(&ini, (size_t)s, section_end(&ini, (size_t)s), key);
     if (k >= 0) {
@@ -253,24 +207,17 @@ EXPORT unsigned WritePrivateProfileStringA(const char *section, const char *key,
     long s, k = -1;
     int ok = 1, have_new = 0;
 
-    if (!section) return !key && !value;     /* all NULL: "flush the cache", nothing to do */
     if (!file || !ini_load(&ini, file)) return 0;
 
     if (ini.n && ini.lines[0].eol == 1) nl = "\n";   /* keep the file's own line ending */
     s = find_section(&ini, section);
     if (s >= 0) {
         e = section_end(&ini, (size_t)s);
-        if (key) k = find_key(&ini, (size_t)s, e, key);
+        k = find_key(&ini, (size_t)s, e, key);
     }
 
     at = ini.n;
-    if (!key) {                              /* delete the whole section */
-        if (s < 0) { ini_free(&ini); return 1; }
-        from = (size_t)s; to = e;
-    } else if (!value) {                     /* delete one key */
-        if (k < 0) { ini_free(&ini); return 1; }
-        from = (size_t)k; to = from + 1;
-    } else if (k >= 0) {                     /* replace the key's line in place */
+    if (k >= 0) {                            /* replace the key's line in place */
         from = (size_t)k; to = from + 1; at = from; have_new = 1;
     } else if (s >= 0) {                     /* add key after the section's last non-blank line */
         at = e;
@@ -284,8 +231,6 @@ EXPORT unsigned WritePrivateProfileStringA(const char *section, const char *key,
 
     f = fopen(file, "wb");
     if (!f) { ini_free(&ini); return 0; }
-    if (from == 0 && to > 0 && ini.size >= 3 && memcmp(ini.data, "\xEF\xBB\xBF", 3) == 0)
-        ok = put(f, ini.data, 3);            /* keep the BOM when the first line goes */
     for (i = 0; i <= ini.n && ok; i++) {
         if (i == at && have_new) {
             /* the line before must be terminated before we add text after it */
