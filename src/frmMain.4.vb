@@ -556,11 +556,11 @@ Partial Public Class frmMain
                     ' text is kept. For example, "abcd" with SelectionStart 2 and item "X" gives
                     ' "abXcd".
                     Me.txtEditKiji.Text = Me.txtEditKiji.Text.Substring(0, Me.txtEditKiji.SelectionStart) _
-                                & g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, 0) _
+                                & g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, 0).Replace(vbCrLf, vbLf) _
                                 & Me.txtEditKiji.Text.Substring(Me.txtEditKiji.SelectionStart, Me.txtEditKiji.Text.Length - Me.txtEditKiji.SelectionStart)
                 ElseIf Me.TabMain.SelectedIndex = 0 Then
                     Me.txtEditKiji2.Text = Me.txtEditKiji2.Text.Substring(0, Me.txtEditKiji2.SelectionStart) _
-                                & g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, 0) _
+                                & g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, 0).Replace(vbCrLf, vbLf) _
                                 & Me.txtEditKiji2.Text.Substring(Me.txtEditKiji2.SelectionStart, Me.txtEditKiji2.Text.Length - Me.txtEditKiji2.SelectionStart)
 
                 End If

@@ -276,7 +276,7 @@ Partial Public Class frmMain
     Private Sub SetSourceKiji(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Dim strDate As String
         Try
-            Me.txtSourceKiji.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.Kiji)
+            Me.txtSourceKiji.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.Kiji).Replace(vbCrLf, vbLf)
             Me.txtSourceKijiTitle.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiTitle)
             strDate = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiDate)
             ' An empty stored date shows the current time instead.

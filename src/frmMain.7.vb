@@ -595,7 +595,7 @@ Partial Public Class frmMain
     Private Sub SetEditKiji(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Try
             '記事内容をセット
-            txtEditKiji.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0)
+            txtEditKiji.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0).Replace(vbCrLf, vbLf)
             '記事タイトルをセット
             txtEditKijiTitle.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 1)
 
@@ -648,7 +648,7 @@ Partial Public Class frmMain
     Private Sub SetEditKiji3(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Try
             '記事内容をセット
-            txtEditKiji2.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0)
+            txtEditKiji2.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0).Replace(vbCrLf, vbLf)
 
             '記事作成予定日をセット
             Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 2)
@@ -694,7 +694,7 @@ Partial Public Class frmMain
     Private Sub SetEditKiji5(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Try
             '記事内容をセット
-            txtEditKiji.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0)
+            txtEditKiji.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0).Replace(vbCrLf, vbLf)
 
             '記事作成予定日をセット
             Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 2)
@@ -717,7 +717,7 @@ Partial Public Class frmMain
     Private Sub SetEditKiji6(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Try
             '記事内容をセット
-            txtEditKiji2.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0)
+            txtEditKiji2.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0).Replace(vbCrLf, vbLf)
             '記事タイトルをセット
             txtEditKijiTitle2.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 1)
             '記事作成予定日をセット

@@ -13,7 +13,7 @@ Public Class ArticleTests
     ''' <summary>Two categories, 料理 with one article and 旅行 with two (奈良 the newer).</summary>
     Private Function OpenMain(ByVal tabIndex As Integer) As frmMain
         TestFiles.ResetData()
-        TestFiles.WriteArticle(Path.Combine(KijiFolder, "料理", "curry.txt"), "カレー", "2010/07/11 12:00:00", "玉ねぎを炒めます。")
+        TestFiles.WriteArticle(Path.Combine(KijiFolder, "料理", "curry.txt"), "カレー", "2010/07/11 12:00:00", "玉ねぎを炒めます。" & vbCrLf & "煮込みます。")
         TestFiles.WriteArticle(Path.Combine(KijiFolder, "旅行", "kyoto.txt"), "京都の旅", "2010/07/09 10:00:00", "京都に行きました。")
         TestFiles.WriteArticle(Path.Combine(KijiFolder, "旅行", "nara.txt"), "奈良の旅", "2010/07/10 11:00:00", "奈良で鹿を見ました。")
         File.SetLastWriteTime(Path.Combine(KijiFolder, "旅行", "kyoto.txt"), New Date(2010, 7, 9))
@@ -65,7 +65,7 @@ Public Class ArticleTests
             Dim filePath As String = g_clsKijiApi.GetKijiItem(frm(1), frm(2), ENUM_KIJIINF.KijiFileName)
             Using ans As New ModalAnswerer
                 frm.btnKijiEdit.PerformClick()
-                Assert.Equal(g_clsKijiApi.GetKijiItem(frm(1), frm(2), ENUM_KIJIINF.Kiji), frm.txtEditKiji2.Text)
+                Assert.Equal(g_clsKijiApi.GetKijiItem(frm(1), frm(2), ENUM_KIJIINF.Kiji).Replace(vbCrLf, vbLf), frm.txtEditKiji2.Text)
                 frm.txtEditKiji2.Text = "嵐山へ。"
                 frm.btnSelectUpdate.PerformClick()
                 Assert.Contains("記事の更新処理を完了しました。", ans.Shown)
@@ -146,9 +146,9 @@ Public Class ArticleTests
             Using ans As New ModalAnswerer
                 frm.btnKijiAdd.PerformClick()
                 frm.btnKijiView.PerformClick()
-                Assert.Equal("玉ねぎを炒めます。" & vbCrLf, ans.Shown.Last())
+                Assert.Equal("玉ねぎを炒めます。" & vbCrLf & "煮込みます。" & vbCrLf, ans.Shown.Last())
             End Using
-            Assert.Equal("前玉ねぎを炒めます。" & vbCrLf & "後", frm.txtEditKiji.Text)
+            Assert.Equal("前玉ねぎを炒めます。" & vbLf & "煮込みます。" & vbLf & "後", frm.txtEditKiji.Text)
         Finally
             TestFiles.CloseMainForm()
         End Try
@@ -162,6 +162,22 @@ Public Class ArticleTests
             frm.btnEditKijiKaigyo.PerformClick()
             frm.btnEditKijiLink1.PerformClick()
             Assert.Equal("<a href=""http://kyoto.example/"">http://kyoto.example/</a> を見て<br>" & vbLf & "次", frm.txtEditKiji.Text)
+        Finally
+            TestFiles.CloseMainForm()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LoadedArticleTakesBreaksAtItsLineEnds()
+        Dim frm As frmMain = OpenMain(1)
+        Try
+            SelectArticle(frm, "料理", "カレー")
+            Using ans As New ModalAnswerer
+                frm.btnKijiEdit.PerformClick()
+                frm.btnEditKijiKaigyo.PerformClick()
+                frm.btnSelectUpdate.PerformClick()
+            End Using
+            Assert.Equal({"玉ねぎを炒めます。<br>", "煮込みます。<br>"}, ArticleLines("料理", "curry.txt").Skip(2).Take(2))
         Finally
             TestFiles.CloseMainForm()
         End Try
