@@ -1,3 +1,6 @@
+' AtomApi: the stand-in server's (StubServer) Atom (0.3, WSSE) posting API, as livedoor's, for
+' the program's clsKijiToukou. A GET answers the service feed, whose rel="service.post" link
+' names http://HOST/atom/BLOGID; a POST of an entry stores it. Both need a valid X-WSSE header.
 Option Strict On
 
 Imports System.IO
@@ -6,21 +9,12 @@ Imports System.Text
 Imports System.Text.RegularExpressions
 Imports System.Xml
 
-''' <summary>
-''' The Atom (0.3, WSSE) posting API (livedoor). A GET answers the service feed, whose
-''' rel="service.post" link names http://HOST/atom/BLOGID; a POST of an entry stores it.
-''' Both need a valid X-WSSE header.
-''' </summary>
 Public Module AtomApi
     Public Const AtomNs As String = "http://purl.org/atom/ns#"
 
     Public Function Handle(req As HttpRequest) As HttpResponse
         Dim a As Account = CheckWsse(req.Header("X-WSSE"))
-        If a Is Nothing Then
-            Dim res As HttpResponse = HttpResponse.Text(401, "Unauthorized", "WSSE authentication failed")
-            res.ExtraHeaders.Add("WWW-Authenticate: WSSE profile=""UsernameToken""")
-            Return res
-        End If
+        If a Is Nothing Then Return HttpResponse.Text(401, "Unauthorized", "WSSE authentication failed")
 
         ' /atom/BLOGID... must name the signed-in account's blog; /atom alone is fine.
         Dim segs As String() = req.Path.Split(New Char() {"/"c}, StringSplitOptions.RemoveEmptyEntries)
@@ -28,19 +22,14 @@ Public Module AtomApi
             Return HttpResponse.Text(403, "Forbidden", "blog " & segs(1) & " is not " & a.LoginId & "'s")
         End If
 
-        If req.Method = "GET" OrElse req.Method = "HEAD" Then
+        If req.Method <> "POST" Then
             Dim postUrl As String = "http://" & req.Authority & "/atom/" & a.BlogId
             Return HttpResponse.Xml(200, "OK", "application/x.atom+xml; charset=utf-8",
                 "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf &
                 "<feed xmlns=""" & AtomNs & """>" & vbLf &
-                "<title>" & Esc(a.BlogId) & "</title>" & vbLf &
-                "<link rel=""alternate"" type=""text/html"" href=""" & Esc(a.BlogUrl) & """/>" & vbLf &
-                "<link rel=""service.post"" type=""application/x.atom+xml"" href=""" & Esc(postUrl) &
-                """ title=""" & Esc(a.BlogId) & """/>" & vbLf &
+                "<link rel=""service.post"" href=""" & Esc(postUrl) & """/>" & vbLf &
                 "</feed>" & vbLf)
         End If
-
-        If req.Method <> "POST" Then Return HttpResponse.Text(405, "Method Not Allowed", "GET or POST only")
 
         Dim doc As New XmlDocument()
         doc.XmlResolver = Nothing
@@ -59,20 +48,10 @@ Public Module AtomApi
             If c.LocalName = "content" Then body = c.InnerText
         Next
 
-        Dim e As BlogEntry = BlogStore.AddEntry(a, title, body)
-        Dim editUrl As String = "http://" & req.Authority & "/atom/" & a.BlogId & "/article/" & e.Id
-        Dim created As HttpResponse = HttpResponse.Xml(201, "Created", "application/x.atom+xml; charset=utf-8",
+        BlogStore.AddEntry(a, title, body)
+        Return HttpResponse.Xml(201, "Created", "application/x.atom+xml; charset=utf-8",
             "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf &
-            "<entry xmlns=""" & AtomNs & """>" & vbLf &
-            "<title mode=""escaped"">" & Esc(title) & "</title>" & vbLf &
-            "<link rel=""alternate"" type=""text/html"" href=""" & Esc(a.BlogUrl & "#entry-" & e.Id) & """/>" & vbLf &
-            "<link rel=""service.edit"" type=""application/x.atom+xml"" href=""" & Esc(editUrl) & """/>" & vbLf &
-            "<id>tag:" & Esc(req.Host) & ",stub:" & Esc(a.BlogId) & "." & e.Id & "</id>" & vbLf &
-            "<issued>" & e.Posted.ToString("yyyy-MM-ddTHH:mm:ssK") & "</issued>" & vbLf &
-            "<content type=""text/html"" mode=""escaped"">" & Esc(body) & "</content>" & vbLf &
-            "</entry>" & vbLf)
-        created.ExtraHeaders.Add("Location: " & editUrl)
-        Return created
+            "<entry xmlns=""" & AtomNs & """/>" & vbLf)
     End Function
 
     ''' <summary>

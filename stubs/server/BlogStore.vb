@@ -1,10 +1,11 @@
+' BlogStore: the stand-in server's (StubServer) blog accounts, read from the accounts file, and
+' the entries posted to them (in memory only), for the blogs' pages.
 Option Strict On
 
 Imports System.IO
 Imports System.Text
 
 Public Class Account
-    Public Service As String = ""
     Public BlogUrl As String = ""
     Public BlogId As String = ""
     Public LoginId As String = ""
@@ -33,16 +34,13 @@ Public Class BlogEntry
     Public Posted As DateTime
 End Class
 
-''' <summary>
-''' The accounts read from the accounts file, and the entries posted to them (in memory only).
-''' </summary>
 Public Module BlogStore
     Public Accounts As New List(Of Account)
     Private lastId As Integer = 0
 
     ''' <summary>
-    ''' Reads "service,blogUrl,blogId,loginId,password" lines (UTF-8). A header line starting with
-    ''' "service,", blank lines and lines starting with "#" are skipped.
+    ''' Reads "service,blogUrl,blogId,loginId,password" lines (UTF-8); service is not read. A header
+    ''' line starting with "service,", blank lines and lines starting with "#" are skipped.
     ''' </summary>
     Public Sub Load(fileName As String)
         For Each raw As String In File.ReadAllLines(fileName, Encoding.UTF8)
@@ -51,9 +49,8 @@ Public Module BlogStore
                line.StartsWith("service,", StringComparison.OrdinalIgnoreCase) Then Continue For
             Dim f As String() = line.Split(","c)
             If f.Length <> 5 Then Throw New InvalidDataException("accounts line needs 5 fields: " & line)
-            Dim a As New Account With {.Service = f(0).Trim(), .BlogUrl = f(1).Trim(), .BlogId = f(2).Trim(),
+            Dim a As New Account With {.BlogUrl = f(1).Trim(), .BlogId = f(2).Trim(),
                                       .LoginId = f(3).Trim(), .Password = f(4).Trim()}
-            Dim check As Uri = New Uri(a.BlogUrl) ' throws on a malformed blog URL
             Accounts.Add(a)
         Next
     End Sub

@@ -1,3 +1,6 @@
+' Http: the stand-in server's (StubServer) small HTTP/1.1 reader and writer, for the requests the
+' program sends it as its proxy: a header block, then a Content-Length body. Each response is
+' sent with "Connection: close" and the connection is then closed.
 Option Strict On
 
 Imports System.IO
@@ -5,9 +8,8 @@ Imports System.Net.Sockets
 Imports System.Text
 
 ''' <summary>
-''' One parsed HTTP/1.1 request. Host and PathAndQuery come from an absolute-form request line
-''' ("POST http://host/path HTTP/1.1", as sent through a proxy) or from the Host header plus an
-''' origin-form target ("/path").
+''' One parsed HTTP/1.1 request. Host and PathAndQuery come from its absolute-form request line
+''' ("POST http://host/path HTTP/1.1", as sent through a proxy).
 ''' </summary>
 Public Class HttpRequest
     Public Method As String = ""
@@ -34,7 +36,6 @@ Public Class HttpResponse
     Public Reason As String = "OK"
     Public ContentType As String = "text/plain; charset=utf-8"
     Public Body As Byte() = New Byte() {}
-    Public ExtraHeaders As New List(Of String)
 
     Public Sub New(status As Integer, reason As String, contentType As String, body As Byte())
         Me.Status = status
@@ -52,14 +53,7 @@ Public Class HttpResponse
     End Function
 End Class
 
-''' <summary>
-''' A small HTTP/1.1 reader and writer: a header block, then a Content-Length body. Each response
-''' is sent with "Connection: close" and the connection is then closed.
-''' </summary>
 Public Module Http
-    Private Const MaxHeaderBytes As Integer = 64 * 1024
-    Private Const MaxBodyBytes As Integer = 16 * 1024 * 1024
-
     ''' <summary>Reads one request, or returns Nothing when the client closed without sending one.</summary>
     Public Function ReadRequest(stream As NetworkStream) As HttpRequest
         Dim head As New MemoryStream()
@@ -73,9 +67,6 @@ Public Module Http
             End If
             head.Write(buf, 0, n)
             headerEnd = FindHeaderEnd(head.GetBuffer(), CInt(head.Length))
-            If headerEnd < 0 AndAlso head.Length > MaxHeaderBytes Then
-                Throw New InvalidDataException("request header too large")
-            End If
         Loop While headerEnd < 0
 
         Dim all As Byte() = head.ToArray()
@@ -98,30 +89,16 @@ Public Module Http
             End If
         Next
 
-        ' Absolute-form (proxy) or origin-form plus Host header; both become one Uri.
-        Dim uri As Uri = Nothing
-        If req.Target.StartsWith("http://", StringComparison.OrdinalIgnoreCase) OrElse
-           req.Target.StartsWith("https://", StringComparison.OrdinalIgnoreCase) Then
-            uri = New Uri(req.Target)
-        ElseIf req.Target.StartsWith("/", StringComparison.Ordinal) Then
-            Dim hostHeader As String = req.Header("Host")
-            If hostHeader = "" Then hostHeader = "localhost"
-            uri = New Uri("http://" & hostHeader & req.Target)
-        Else
-            Throw New InvalidDataException("bad request target: " & req.Target)
-        End If
+        Dim uri As New Uri(req.Target)
         req.Host = uri.Host.ToLowerInvariant()
         req.Authority = uri.Authority.ToLowerInvariant()
         req.Path = uri.AbsolutePath
         req.PathAndQuery = uri.PathAndQuery
 
-        If req.Header("Transfer-Encoding") <> "" Then
-            Throw New InvalidDataException("Transfer-Encoding is not supported; send Content-Length")
-        End If
         Dim length As Integer = 0
         Dim lengthText As String = req.Header("Content-Length")
         If lengthText <> "" Then
-            If Not Integer.TryParse(lengthText, length) OrElse length < 0 OrElse length > MaxBodyBytes Then
+            If Not Integer.TryParse(lengthText, length) OrElse length < 0 Then
                 Throw New InvalidDataException("bad Content-Length: " & lengthText)
             End If
         End If
@@ -154,19 +131,16 @@ Public Module Http
         Return -1
     End Function
 
-    Public Sub WriteResponse(stream As NetworkStream, res As HttpResponse, headOnly As Boolean)
+    Public Sub WriteResponse(stream As NetworkStream, res As HttpResponse)
         Dim sb As New StringBuilder()
         sb.Append("HTTP/1.1 ").Append(res.Status).Append(" ").Append(res.Reason).Append(vbCrLf)
         sb.Append("Content-Type: ").Append(res.ContentType).Append(vbCrLf)
         sb.Append("Content-Length: ").Append(res.Body.Length).Append(vbCrLf)
-        For Each h As String In res.ExtraHeaders
-            sb.Append(h).Append(vbCrLf)
-        Next
         ' Mono's client reads Proxy-Connection instead of Connection on answers it got through a proxy.
         sb.Append("Connection: close").Append(vbCrLf).Append("Proxy-Connection: close").Append(vbCrLf).Append(vbCrLf)
         Dim headBytes As Byte() = Encoding.UTF8.GetBytes(sb.ToString())
         stream.Write(headBytes, 0, headBytes.Length)
-        If Not headOnly Then stream.Write(res.Body, 0, res.Body.Length)
+        stream.Write(res.Body, 0, res.Body.Length)
         stream.Flush()
     End Sub
 

@@ -1,7 +1,7 @@
 ' StubServer: a stand-in for the outside blog services (FC2-style XML-RPC, livedoor-style Atom
 ' with WSSE, the blogs' own pages, and through SearchStub the search sites), so that the program
 ' and its tests can run on this machine without a network. It listens on 127.0.0.1 only and is
-' reached as an HTTP proxy (http_proxy=http://127.0.0.1:PORT) or directly.
+' reached as an HTTP proxy (http_proxy=http://127.0.0.1:PORT).
 '
 '   mono StubServer.exe [--port 8089] [--accounts accounts.csv]
 '
@@ -68,12 +68,10 @@ Public Module Program
             client.SendTimeout = 30000
             Dim stream As NetworkStream = client.GetStream()
             Dim res As HttpResponse
-            Dim headOnly As Boolean = False
             Try
                 Dim req As HttpRequest = Http.ReadRequest(stream)
                 If req Is Nothing Then Return
                 Console.WriteLine(req.RequestLine)
-                headOnly = (req.Method = "HEAD")
                 Try
                     res = Route(req)
                 Catch ex As Exception
@@ -88,7 +86,7 @@ Public Module Program
                 res = HttpResponse.Text(400, "Bad Request", ex.Message)
             End Try
             Console.WriteLine("  -> {0} {1}", res.Status, res.Reason)
-            Http.WriteResponse(stream, res, headOnly)
+            Http.WriteResponse(stream, res)
         Catch ex As Exception
             Console.WriteLine("  connection error: " & ex.Message)
         Finally
@@ -105,10 +103,6 @@ Public Module Program
                 Return AtomApi.Handle(req)
             End If
             Return XmlRpc.Handle(req)
-        End If
-
-        If req.Method <> "GET" AndAlso req.Method <> "HEAD" Then
-            Return HttpResponse.Text(405, "Method Not Allowed", req.Method & " is not supported")
         End If
 
         If hasWsse OrElse atomPath Then Return AtomApi.Handle(req)

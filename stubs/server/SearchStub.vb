@@ -1,21 +1,20 @@
 ' SearchStub: the search services' part of the stand-in server (StubServer), for running the
 ' program and its tests on this machine, which has no network. It answers the requests that
 ' GetRequestString (src/modBlogWork.vb) builds: it searches corpus.txt (beside the exe) for the
-' request's keyword and writes up to the asked-for number of hits in the tags that each Get*Inf
-' parser reads, one record after another, with a line break between tags.
+' request's keyword and writes up to the asked-for number of hits (else 10) in the tags that each
+' Get*Inf parser reads, one record after another, with a line break between tags.
 '
-'   service  host and path                     keyword   count (default 10)  tags read (charset)
-'   Yahoo!   search.yahoo.co.jp/search         query     n           div class="yschabstr"      (EUC-JP)
-'   Google   www.google.com/search             q         num         td class="j" .. span class=a (Shift_JIS)
-'   RSSNavi  www.rssnavi.jp/rss/               kw        n           title, description
-'   YouTube  youtube.com/api2_rest             tag       per_page    url, thumbnail_url
-'   Rakuten  api.rakuten.co.jp/rws/1.10/rest   keyword   hits        itemName, affiliateUrl, mediumImageUrl
-'   Amazon   ecs.amazonaws.jp/onca/xml         Keywords  (10 a page) Title, DetailPageURL, URL
+'   service  host and path                     keyword   count  tags read (charset)
+'   Yahoo!   search.yahoo.co.jp/search         query            div class="yschabstr"      (EUC-JP)
+'   Google   www.google.com/search             q         NUM    td class="j" .. span class=a (Shift_JIS)
+'   RSSNavi  www.rssnavi.jp/rss/               kw        n      title, description
+'   YouTube  youtube.com/api2_rest             tag              url, thumbnail_url
+'   Rakuten  api.rakuten.co.jp/rws/1.10/rest   keyword          itemName, affiliateUrl, mediumImageUrl
+'   Amazon   ecs.amazonaws.jp/onca/xml         Keywords         Title, DetailPageURL, URL
 '
-' Keywords come URL-encoded as UTF-8 (HttpUtility.UrlEncode), or in the charset ie names. Yahoo!
-' and Google answer in the charset oe (else ie) names, else in their own one above; the others
-' in UTF-8. An item matches when its title or description holds each word of the keyword (case
-' and width aside).
+' Keywords come URL-encoded as UTF-8 (HttpUtility.UrlEncode). Yahoo! and Google answer in their
+' charset above, the others in UTF-8. An item matches when its title or description holds each
+' word of the keyword (case and width aside).
 ' Handle returns Nothing for any other host or path (the server then answers 404).
 Option Strict On
 
@@ -32,25 +31,22 @@ Public Module SearchStub
         Dim path As String = If(qm < 0, pathAndQuery, pathAndQuery.Substring(0, qm))
         Dim query As String = If(qm < 0, "", pathAndQuery.Substring(qm + 1))
         Dim args As NameValueCollection = HttpUtility.ParseQueryString(query)
-        Dim inEnc As Encoding = If(args("ie") Is Nothing, Encoding.UTF8, Encoding.GetEncoding(args("ie")))
-        args = HttpUtility.ParseQueryString(query, inEnc)
-        Dim outName As String = If(args("oe"), args("ie"))
         Dim sb As New StringBuilder()
         Dim enc As Encoding = Encoding.UTF8
         contentType = "text/xml"
 
         Select Case host & path
             Case "search.yahoo.co.jp/search"
-                enc = Encoding.GetEncoding(If(outName, "EUC-JP"))
+                enc = Encoding.GetEncoding("EUC-JP")
                 contentType = "text/html"
                 sb.Append("<html><head><meta http-equiv=""Content-Type"" content=""text/html; charset=").Append(enc.WebName).Append("""></head><body><ol>").Append(vbLf)
-                For Each it As String() In Find("web", args("query"), Count(args("n"), 10))
+                For Each it As String() In Find("web", args("query"), 10)
                     sb.Append("<li><a href=""").Append(Html(it(2))).Append(""">").Append(Html(it(1))).Append("</a>").Append(vbLf)
                     sb.Append("<div class=""yschabstr"">").Append(Html(it(3))).Append("...</div></li>").Append(vbLf)
                 Next
                 sb.Append("</ol></body></html>").Append(vbLf)
             Case "www.google.com/search"
-                enc = Encoding.GetEncoding(If(outName, "Shift_JIS"))
+                enc = Encoding.GetEncoding("Shift_JIS")
                 contentType = "text/html"
                 sb.Append("<html><head><meta http-equiv=""content-type"" content=""text/html; charset=").Append(enc.WebName).Append("""></head><body>").Append(vbLf)
                 For Each it As String() In Find("web", args("q"), Count(args("num"), 10))
@@ -68,13 +64,13 @@ Public Module SearchStub
                 sb.Append("</channel></rss>").Append(vbLf)
             Case "youtube.com/api2_rest"
                 sb.Append("<?xml version=""1.0"" encoding=""utf-8""?>").Append(vbLf).Append("<ut_response status=""ok""><video_list>").Append(vbLf)
-                For Each it As String() In Find("video", args("tag"), Count(args("per_page"), 10))
+                For Each it As String() In Find("video", args("tag"), 10)
                     sb.Append("<video>").Append(vbLf).Append(Tag("title", it(1))).Append(Tag("url", it(2))).Append(Tag("thumbnail_url", it(4))).Append("</video>").Append(vbLf)
                 Next
                 sb.Append("</video_list></ut_response>").Append(vbLf)
             Case "api.rakuten.co.jp/rws/1.10/rest"
                 sb.Append("<?xml version=""1.0"" encoding=""UTF-8""?>").Append(vbLf).Append("<Response><Body><Items>").Append(vbLf)
-                For Each it As String() In Find("rakuten", args("keyword"), Count(args("hits"), 10))
+                For Each it As String() In Find("rakuten", args("keyword"), 10)
                     sb.Append("<Item>").Append(vbLf).Append(Tag("itemName", it(1))).Append(Tag("affiliateUrl", it(2))).Append(Tag("mediumImageUrl", it(4))).Append("</Item>").Append(vbLf)
                 Next
                 sb.Append("</Items></Body></Response>").Append(vbLf)

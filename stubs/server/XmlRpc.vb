@@ -1,13 +1,11 @@
+' XmlRpc: the stand-in server's (StubServer) XML-RPC posting endpoint (FC2, DTI, seesaa,
+' WordPress, MovableType), for the program's clsKijiToukou. Only metaWeblog.newPost(blogid,
+' username, password, struct{title, description, ...}, publish) is known; anything else gets a fault.
 Option Strict On
 
 Imports System.IO
 Imports System.Xml
 
-''' <summary>
-''' The XML-RPC posting endpoint (FC2, DTI, seesaa, WordPress, MovableType). Only
-''' metaWeblog.newPost(blogid, username, password, struct{title, description, ...}, publish) is
-''' known; anything else gets a fault.
-''' </summary>
 Public Module XmlRpc
     Public Function Handle(req As HttpRequest) As HttpResponse
         Dim doc As New XmlDocument()
