@@ -34,7 +34,7 @@ Public Class clsBlogInf
         Dim dttBlogInf As DataTable
         Dim dtsBlogInf As DataSet
         Public Sub New(ByVal val As Integer)
-            Me.dttBlogInf.Clear()
+            Me.dttBlogInf = New DataTable()
         End Sub
     End Structure
 
@@ -115,6 +115,11 @@ Public Class clsBlogInf
         Try
             ' 値が取得できているのなら内容チェック
             If m_aryBlogInf Is Nothing = False Then
+                ' An empty file has no header line to check.
+                If m_aryBlogInf.Count = 0 Then
+                    m_clsErrorMan.LastErrorMsg = "投稿ブログ情報フォーマット数不正"
+                    Exit Function
+                End If
                 Dim aryComma() As String
                 aryComma = m_aryBlogInf(0).ToString().Split(CChar(","))
                 If aryComma.Length <> 8 Then
@@ -249,7 +254,7 @@ Public Class clsBlogInf
                 Dim aryComma() As String
                 aryComma = m_aryBlogInf(BlogIndex).ToString().Split(CChar(","))
 
-                If ItemIndex >= 0 AndAlso aryComma.Length >= ItemIndex Then
+                If ItemIndex >= 0 AndAlso aryComma.Length > ItemIndex Then
                     Return aryComma(ItemIndex)
                 End If
             End If
@@ -292,7 +297,7 @@ Public Class clsBlogInf
                 Dim aryComma() As String
                 aryComma = m_aryBlogInf(BlogIndex).ToString().Split(CChar(","))
 
-                If ItemIndex >= 0 AndAlso aryComma.Length >= ItemIndex Then
+                If ItemIndex >= 0 AndAlso aryComma.Length > ItemIndex Then
                     aryComma(ItemIndex) = val.ToString
                     m_aryBlogInf(BlogIndex) = Join(aryComma, ",")
                 End If

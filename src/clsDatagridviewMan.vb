@@ -38,6 +38,9 @@ Public Class clsDatagridviewMan
                 RemoveHandler dgvtb.KeyPress, AddressOf dataGridViewTextBox_KeyPress
                 'KeyPressイベントハンドラを追加
                 AddHandler dgvtb.KeyPress, AddressOf dataGridViewTextBox_KeyPress
+            Else
+                ' The editing control is reused for other columns, which keep their commas.
+                RemoveHandler e.Control.KeyPress, AddressOf dataGridViewTextBox_KeyPress
             End If
 
             'エディットコントロールが DataGridViewComboBoxEditingControl の時
@@ -62,7 +65,7 @@ Public Class clsDatagridviewMan
     '------------------ テキストボックスKeyPressイベント ------------------------
     Private Sub dataGridViewTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
 
-        If e.KeyChar = ","c OrElse e.KeyChar = ","c Then
+        If e.KeyChar = ","c OrElse e.KeyChar = "，"c Then
             e.Handled = True
         End If
     End Sub
@@ -94,6 +97,7 @@ Public Class clsDatagridviewMan
             If Me.CurrentCell.ColumnIndex = ENUM_DATAGRID_BLOGINF.Delete OrElse _
                 Me.CurrentCell.ColumnIndex = ENUM_DATAGRID_BLOGINF.clear Then
                 e.Handled = True
+                Return True
             Else
                 'Enterキーでセル移動できるようにする。
                 Return Me.ProcessTabKey(e.KeyCode)

@@ -28,25 +28,27 @@ Public Class clsEncryption
     ''' <param name="iv">初期化ベクタ</param>
     Public Sub EncryptByRC2(inputFileName As String, encryptedFileName As String, encryptionKey As [Byte](), iv As [Byte]())
 
-        Dim inFile As New FileStream(inputFileName, FileMode.Open, FileAccess.Read)
-        Dim outStream As New FileStream(encryptedFileName, FileMode.Create, FileAccess.Write)
+        Using inFile As New FileStream(inputFileName, FileMode.Open, FileAccess.Read)
+            Using outStream As New FileStream(encryptedFileName, FileMode.Create, FileAccess.Write)
 
-        ' RC2オブジェクトを生成
-        Dim rc2 As New RC2CryptoServiceProvider()
-        rc2.Key = encryptionKey
-        rc2.IV = iv
-        ' CryptoStream変換オブジェクトと出力ストリームオブジェクトの生成
-        Dim transform As ICryptoTransform = rc2.CreateEncryptor()
-        Dim crStream As New CryptoStream(outStream, transform, CryptoStreamMode.Write)
-        ' RC2を使用して暗号化
-        Dim intLength As Integer = CInt(inFile.Length)
-        Dim bytBuffer(intLength) As Byte
-        inFile.Read(bytBuffer, 0, intLength)
-        crStream.Write(bytBuffer, 0, intLength)
-        ' Streamオブジェクトを閉じて、内部処理を終了させる。
-        crStream.Close()
-        inFile.Close()
-        outStream.Close()
+                ' RC2オブジェクトを生成
+                Dim rc2 As New RC2CryptoServiceProvider()
+                rc2.Key = encryptionKey
+                rc2.IV = iv
+                ' CryptoStream変換オブジェクトと出力ストリームオブジェクトの生成
+                Dim transform As ICryptoTransform = rc2.CreateEncryptor()
+                Dim crStream As New CryptoStream(outStream, transform, CryptoStreamMode.Write)
+                ' RC2を使用して暗号化
+                Dim intLength As Integer = CInt(inFile.Length)
+                Dim bytBuffer(intLength) As Byte
+                inFile.Read(bytBuffer, 0, intLength)
+                crStream.Write(bytBuffer, 0, intLength)
+                ' Streamオブジェクトを閉じて、内部処理を終了させる。
+                crStream.Close()
+                inFile.Close()
+                outStream.Close()
+            End Using
+        End Using
 
     End Sub
 
@@ -58,22 +60,22 @@ Public Class clsEncryption
     ''' <param name="decryptionKey">復号化キー</param>
     ''' <param name="iv">初期化ベクタ</param>
     Public Sub DecryptByRC2(inputFileName As String, decryptedFileName As String, decryptionKey As [Byte](), iv As [Byte]())
-        Dim inFile As New FileStream(inputFileName, FileMode.Open, FileAccess.Read)
-        Dim decFile As New StreamWriter(decryptedFileName, False, System.Text.Encoding.UTF8)
+        Using inFile As New FileStream(inputFileName, FileMode.Open, FileAccess.Read)
+            Using decFile As New FileStream(decryptedFileName, FileMode.Create, FileAccess.Write)
 
-        Dim rc2 As New RC2CryptoServiceProvider()
-        rc2.Key = decryptionKey
-        rc2.IV = iv
-        Dim transform As ICryptoTransform = rc2.CreateDecryptor()
-        Dim crStream As New CryptoStream(inFile, transform, CryptoStreamMode.Read)
+                Dim rc2 As New RC2CryptoServiceProvider()
+                rc2.Key = decryptionKey
+                rc2.IV = iv
+                Dim transform As ICryptoTransform = rc2.CreateDecryptor()
+                Dim crStream As New CryptoStream(inFile, transform, CryptoStreamMode.Read)
 
-        Dim sr As New StreamReader(crStream)
+                ' The decrypted bytes are written as they are, so any file comes back byte for byte.
+                crStream.CopyTo(decFile)
 
-        decFile.Write(sr.ReadToEnd)
-
-        sr.Close()
-        crStream.Close()
-        decFile.Close()
+                crStream.Close()
+                decFile.Close()
+            End Using
+        End Using
 
     End Sub
 

@@ -18,6 +18,7 @@ Public Class clsFileMan
     Public Function FileDelete(ByVal strPath As String) As Boolean
         'ファイルを削除する
         System.IO.File.Delete(strPath)
+        Return True
     End Function
 
     'エラーログファイルパス設定
@@ -154,6 +155,8 @@ Public Class clsFileMan
             End While
 
             reader.Close()
+            ' ReadRecord and GetLength read the list that was last filled.
+            Me.aryFileData = aryFileData
 
             'オブジェクト破棄
             fileMan = Nothing

@@ -240,8 +240,8 @@ Public Class clsKijiInf
 
                     Dim ary As ArrayList = New ArrayList()
                     objFileMan.ReadFIle(strFileName, ary)
-                    m_aryKijiFileName.Add(strFileName)
-                    Call AnalysisKijiInf(ary, m_aryKijiInf, m_aryKijiTitle, m_aryKijiDate)
+                    ' As in ReadKijiInf, the file name is kept only for a file that gave an article.
+                    If AnalysisKijiInf(ary, m_aryKijiInf, m_aryKijiTitle, m_aryKijiDate) Then m_aryKijiFileName.Add(strFileName)
 
                 End If
             Next

@@ -326,6 +326,29 @@ Public Class ArticleTests
         Assert.Equal({"題b.txt", "2010/07/09 10:00:00", "本文b.txt" & vbCrLf & "二行目" & vbCrLf, Path.Combine(folder, "b.txt")},
                      {kiji(0, 1), kiji(0, 2), kiji(0, 0), kiji(0, 3)})
         Assert.Equal({"題a.txt", Path.Combine(folder, "a.txt")}, {kiji(1, 1), kiji(1, 3)})
+        ' The one-line file picked alone gives no article, and no file name for the next one to take.
+        Assert.True(kiji.ReadKijiInf_File(folder, Path.Combine(folder, "memo.txt")))
+        kiji.Add(Path.Combine(folder, "c.txt"), "本文", "題", "2010/07/09 10:00:00")
+        Assert.Equal(Path.Combine(folder, "c.txt"), kiji(0, 3))
+    End Sub
+
+    <Fact>
+    Public Sub FileHelpersKeepWhatTheyRead()
+        Dim folder As String = Path.Combine(TestFiles.ExeFolder, "tmp")
+        Directory.CreateDirectory(folder)
+        Dim plain As String = Path.Combine(folder, "plain.txt")
+        ' Shift_JIS "京都", a CR LF and a second line: not UTF-8 text.
+        Dim bytes() As Byte = {&H8B, &H9E, &H93, &H73, &HD, &HA, &H61}
+        File.WriteAllBytes(plain, bytes)
+        Dim encryption As New clsEncryption
+        encryption.Encode(plain, plain & ".enc")
+        encryption.Decode(plain & ".enc", plain & ".dec")
+        Assert.Equal(bytes, File.ReadAllBytes(plain & ".dec"))
+
+        Dim fileMan As New clsFileMan
+        Assert.True(fileMan.ReadFIle(plain, New ArrayList))
+        Assert.Equal(2, fileMan.GetLength())
+        Assert.Equal("a", fileMan.ReadRecord(1))
     End Sub
 
     <Fact>

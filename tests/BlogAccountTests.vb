@@ -105,6 +105,24 @@ Public Class BlogAccountTests
     End Sub
 
     <Fact>
+    Public Sub EnterOnADeleteButtonStaysInItsRow()
+        Dim frm As frmMain = StartWith(3, FC2_ROW, LDR_ROW)
+        Try
+            Dim grid As DataGridView = frm.gldBlogInf
+            grid.CurrentCell = grid.Rows(0).Cells(0)
+            ' A key reaches the grid through OnKeyDown: the form's KeyDown asks first, then the grid
+            ' handles the key itself.
+            Using New ModalAnswerer With {.Answer = DialogResult.Cancel}
+                GetType(DataGridView).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Enter)})
+            End Using
+            Assert.Equal({0, 0}, {grid.CurrentCell.RowIndex, grid.CurrentCell.ColumnIndex})
+            Assert.Equal(3, grid.RowCount)
+        Finally
+            TestFiles.CloseMainForm()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SortViewMovesUpResetsAndWritesTheNewOrder()
         Dim frm As frmMain = StartWith(4, FC2_ROW, LDR_ROW)
         Try
