@@ -857,7 +857,7 @@ Public Class clsBlogAPI
             'refinement
             strTitle2 = ConvertEntityTag(strTitle)
             strKiji2 = ConvertEntityTag(strKiji)
-            strData = ""
+            strData = "<dateTime.iso8601>" & dtDate.ToString("yyyyMMddTHH:mm:ss") & "</dateTime.iso8601>"
             'Create post data
             postData = CreatePostData(clsBlogInf, BlogIndex, strTitle2, strKiji2, strData, apiInf)
 
@@ -946,7 +946,7 @@ Public Class clsBlogAPI
             strRtn = strRtn.Replace("<", "&lt;")
             strRtn = strRtn.Replace(">", "&gt;")
             strRtn = strRtn.Replace("'", "&apos;")
-            strRtn = strRtn.Replace("\\\", "&quot;")
+            strRtn = strRtn.Replace("""", "&quot;")
         Catch ex
             ' 無処理
         End Try
@@ -1013,13 +1013,13 @@ Public Class clsBlogAPI
                 ' Placeholder order is {0} encoding, {1} method name, {2} to {4} blog ID, login ID
                 ' and password, then name/value pairs, and last the boolean. The boolean is filled
                 ' from e6_NumberOfPosts, so for write lines that column must be 0 or 1. Title and
-                ' body arrive escaped from KijiToukou; all values are inserted as they are.
+                ' body arrive escaped from KijiToukou; the account values are escaped here.
                 strRtn = String.Format(strRtn, _
                             useApiInf.e7_EncodingType, _
                             useApiInf.e4_MethodName, _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.blogID), _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginID), _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginPass), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.blogID)), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginID)), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginPass)), _
                             arr1(0), arr1(1), _
                             arr1(2), arr1(3), _
                             arr1(4), arr1(5), _
@@ -1033,7 +1033,8 @@ Public Class clsBlogAPI
                 '
                 arr2(0) = "title" : arr2(1) = strTitle
                 arr2(2) = "description" : arr2(3) = strKiji
-                ' dateCreated is whatever strDate holds. KijiToukou passes an empty string.
+                ' dateCreated is whatever strDate holds. KijiToukou passes the article date as an
+                ' XML-RPC dateTime.iso8601 value.
                 arr2(4) = "dateCreated" : arr2(5) = strDate
                 strRtn = "<?xml version=""1.0"" encoding=""{0}""?>" & _
                     "<methodCall>" & _
@@ -1064,9 +1065,9 @@ Public Class clsBlogAPI
                 strRtn = String.Format(strRtn, _
                             useApiInf.e7_EncodingType, _
                             useApiInf.e4_MethodName, _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.blogID), _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginID), _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginPass), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.blogID)), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginID)), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginPass)), _
                             arr2(0), arr2(1), _
                             arr2(2), arr2(3), _
                             arr2(4), arr2(5), _
@@ -1114,9 +1115,9 @@ Public Class clsBlogAPI
                 strRtn = String.Format(strRtn, _
                             useApiInf.e7_EncodingType, _
                             useApiInf.e4_MethodName, _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.blogID), _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginID), _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginPass), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.blogID)), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginID)), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginPass)), _
                             arr3(0), arr3(1), _
                             arr3(2), arr3(3), _
                             arr3(4), arr3(5), _
@@ -1156,9 +1157,9 @@ Public Class clsBlogAPI
                 strRtn = String.Format(strRtn, _
                             useApiInf.e7_EncodingType, _
                             useApiInf.e4_MethodName, _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.blogID), _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginID), _
-                            pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginPass), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.blogID)), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginID)), _
+                            ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.LoginPass)), _
                             arr4(0), arr4(1), _
                             arr4(2), arr4(3), _
                             arr4(4), arr4(5), _
@@ -1218,7 +1219,7 @@ Public Class clsBlogAPI
 
             'Create for digest password
             shaObj = New System.Security.Cryptography.SHA1CryptoServiceProvider
-            strNow = DateTime.Now
+            strNow = DateTime.UtcNow
             ' Created is both hashed into the digest and sent in the header, so it is formatted
             ' once and reused. "T" and "Z" are not format specifiers here and are copied as
             ' literal characters.
@@ -1253,6 +1254,7 @@ Public Class clsBlogAPI
             objStream = objWebRequest.GetResponse.GetResponseStream
             objStreamReader = New StreamReader(objStream, System.Text.Encoding.GetEncoding("UTF-8"))
             strEncodedString = objStreamReader.ReadToEnd()
+            objStreamReader.Close()
 
             xd = New System.Xml.XmlDocument()
             ' With no resolver, DTDs and external entities named in the response are not fetched
@@ -1284,7 +1286,7 @@ Public Class clsBlogAPI
                                     ' success signal.
                                     If xA.LocalName = "rel" AndAlso xA.InnerText.IndexOf("post") >= 0 Then
                                         ' エンドポイントから投稿時のURLを設定する
-                                        clsBlog.SetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.endpoint, xLink.Attributes.Item("href").InnerText)
+                                        clsBlog.SetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.endpoint, xLink.Attributes.ItemOf("href").InnerText)
                                         ' Return variable
                                         strRtn = strWsse
                                         ' Exit Try skips the "endpoint not found" logging below.
@@ -1342,11 +1344,17 @@ Public Class clsBlogAPI
         Dim ex2 As Exception
         Dim CurrentMethod As System.Reflection.MethodBase
 
-        ' Every exception, including the one rethrown from the response block, ends in the empty
-        ' outer Catch. Callers then get False, and LastErrorMsg is not set for that failure.
+        ' Every exception, including the one rethrown from the response block, ends in the outer
+        ' Catch, which logs it and sets LastErrorMsg. Callers then get False.
         Try
-            ' The request URL is fixed here, before LoginService runs. An endpoint that
-            ' LoginService stores in the account is used by the next call.
+            ' "atom" methods sign in first: LoginService stores the posting link it finds as the
+            ' endpoint read below.
+            If useApiInf.e4_MethodName = "atom" Then
+                strwsse = LoginService(useApiInf, clsBlog, BlogIndex)
+                If (strwsse = "") Then
+                    Return bRtn
+                End If
+            End If
             strEndpoint = clsBlog.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.endpoint)
             ' create request object
             objRequest = CType(WebRequest.Create(strEndpoint), HttpWebRequest)
@@ -1355,10 +1363,6 @@ Public Class clsBlogAPI
             ' writes a UTF-8 Atom entry only for livedoor, so a livedoor definition needs method
             ' name "atom" for the declaration and the bytes to match.
             If useApiInf.e4_MethodName = "atom" Then
-                strwsse = LoginService(useApiInf, clsBlog, BlogIndex)
-                If (strwsse = "") Then
-                    Return bRtn
-                End If
                 objRequest.ContentType = "application/x.atom+xml"
                 byteData = System.Text.Encoding.GetEncoding("UTF-8").GetBytes(strPostData)
                 objRequest.Headers.Add("X-WSSE", strwsse)
@@ -1409,9 +1413,9 @@ Public Class clsBlogAPI
 
             ' A successful XML-RPC reply has /methodResponse/params. A fault reply or any other
             ' document lacks it and is reported as a failure, together with all of the reply's
-            ' text.
+            ' text. An Atom post is answered with an entry, which has no params.
             xnd = xd.SelectSingleNode("/methodResponse/params")
-            If xnd Is Nothing Then
+            If xnd Is Nothing AndAlso useApiInf.e4_MethodName <> "atom" Then
                 CurrentMethod = System.Reflection.MethodBase.GetCurrentMethod()
                 m_clsErrorMan.LastErrorMsg = "投稿処理に失敗しました。" & vbCrLf & strReturn
                 m_clsFileMan.WriteFile(m_strErrorLogFile, Now.ToString & " " & _
@@ -1425,7 +1429,7 @@ Public Class clsBlogAPI
             ' "//member" is an absolute XPath, so it searches the whole reply, not only under
             ' params. A member named "content" is taken as an error report, and its value becomes
             ' the message.
-            For Each prmNd In xnd.SelectNodes("//member")
+            For Each prmNd In xd.SelectNodes("//member")
                 If prmNd.SelectSingleNode("name").InnerText = "content" Then
                     CurrentMethod = System.Reflection.MethodBase.GetCurrentMethod()
                     m_clsErrorMan.LastErrorMsg = prmNd.SelectSingleNode("value").InnerText & "<hr />"
@@ -1441,6 +1445,12 @@ Public Class clsBlogAPI
             bRtn = True
 
         Catch ex2
+            CurrentMethod = System.Reflection.MethodBase.GetCurrentMethod()
+            m_clsErrorMan.LastErrorMsg = "投稿処理に失敗しました。" & vbCrLf & ex2.Message
+            m_clsFileMan.WriteFile(m_strErrorLogFile, Now.ToString & " " & _
+                CurrentMethod.DeclaringType.FullName.ToString.PadRight(10) & "-" & _
+                CurrentMethod.Name.ToString.PadRight(20) & ": " & _
+                m_clsErrorMan.LastErrorMsg)
         End Try
 
         Return bRtn

@@ -90,7 +90,7 @@ Public Class clsKijiToukou
             ' Title and body are escaped because they are placed inside XML elements. A "<" or "&"
             ' in the article therefore arrives as text instead of breaking the request.
             strKiji = ConvertEntityTag(GettxtKijiToukou)
-            strDate = ""
+            strDate = "<dateTime.iso8601>" & CDate(GetdtKijiDate()).ToString("yyyyMMddTHH:mm:ss") & "</dateTime.iso8601>"
 
             '投稿データ作成
             postData = CreatePostData(clsBlogInf, GetBLogInfToukouIndex(), strTitle, strKiji, strDate, useApiInf)
@@ -335,9 +335,9 @@ Public Class clsKijiToukou
                     CreatePostData = String.Format(CreatePostData, _
                         useApiInf.e7_EncodingType, _
                         useApiInf.e4_MethodName, _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID)), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID)), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass)), _
                         postDataDefFC2DTI(0), _
                         postDataDefFC2DTI(1), _
                         postDataDefFC2DTI(2), _
@@ -400,9 +400,9 @@ Public Class clsKijiToukou
                     CreatePostData = String.Format(CreatePostData, _
                         useApiInf.e7_EncodingType, _
                         useApiInf.e4_MethodName, _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID)), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID)), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass)), _
                         postDataDefSeeSaa(0), _
                         postDataDefSeeSaa(1), _
                         postDataDefSeeSaa(2), _
@@ -472,9 +472,9 @@ Public Class clsKijiToukou
                     CreatePostData = String.Format(CreatePostData, _
                         useApiInf.e7_EncodingType, _
                         useApiInf.e4_MethodName, _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID)), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID)), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass)), _
                         postDataDefWordPress(0), _
                         postDataDefWordPress(1), _
                         postDataDefWordPress(2), _
@@ -532,9 +532,9 @@ Public Class clsKijiToukou
                     CreatePostData = String.Format(CreatePostData, _
                         useApiInf.e7_EncodingType, _
                         useApiInf.e4_MethodName, _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID), _
-                        pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.blogID)), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginID)), _
+                        ConvertEntityTag(pclsBlogInf.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.LoginPass)), _
                         postDataDefMovableType(0), _
                         postDataDefMovableType(1), _
                         postDataDefMovableType(2), _
@@ -611,7 +611,7 @@ Public Class clsKijiToukou
             Dim sha1 As New System.Security.Cryptography.SHA1CryptoServiceProvider
             ' Created goes into the digest and is also sent in the header, so the same string must
             ' be used in both places.
-            strCreated = Date.Now.ToString("yyyy-MM-ddTHH:mm:ssZ")
+            strCreated = Date.UtcNow.ToString("yyyy-MM-ddTHH:mm:ssZ")
             Dim rng As System.Security.Cryptography.RandomNumberGenerator = System.Security.Cryptography.RandomNumberGenerator.Create()
             Dim rndByte(0) As Byte
             strPassDig = ""
@@ -761,6 +761,17 @@ Public Class clsKijiToukou
         rtn = ProcPost
 
         Try
+            ' "atom" methods sign in first: LoginService stores the posting link it finds as the
+            ' endpoint read below.
+            If useApiInf.e4_MethodName = "atom" Then
+                'ログイン&セッション取得
+                strSession = LoginService(useApiInf, clsBlog, BlogIndex)
+                If strSession = "" Then
+                    ' LoginService has already set LastErrorMsg on this path.
+                    Exit Function
+                End If
+            End If
+
             'エンドポイント取得
             strEndPoint = clsBlog.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.endpoint)
 
@@ -771,12 +782,6 @@ Public Class clsKijiToukou
             ' "atom" methods sign in on every post and send the WSSE token in a header. The other
             ' methods carry the credentials inside the XML body.
             If useApiInf.e4_MethodName = "atom" Then
-                'ログイン&セッション取得
-                strSession = LoginService(useApiInf, clsBlog, BlogIndex)
-                If strSession = "" Then
-                    ' LoginService has already set LastErrorMsg on this path.
-                    Exit Function
-                End If
                 wtAccountId.ContentType = "application/x.atom+xml"
                 tweetData = System.Text.Encoding.GetEncoding("UTF-8").GetBytes(strPostData)
                 wtAccountId.Headers.Add("X-WSSE", strSession)

@@ -113,7 +113,8 @@ Public Class dlgCancel
             TouKourslt = True
 
         Catch ex As Exception
-
+            ' Kept for Timer1_Tick, which counts a try with no error message as a success.
+            clsKijiToukou.parclsErrorMan.LastErrorMsg = ex.Message
 
         Finally
 
@@ -165,9 +166,9 @@ Public Class dlgCancel
                 m_thrTimeout.Start()
                 m_thrTimeout.Join(nTimeout)
 
-                ' After Join returns, this keeps polling once a second while the thread still
-                ' runs, and stops early only when EndFlg is set.
-                Do Until m_thrTimeout.ThreadState <> Threading.ThreadState.Running
+                ' After Join returns, this keeps polling once a second while the thread is still
+                ' alive, running or waiting on the network, and stops early only when EndFlg is set.
+                Do While m_thrTimeout.IsAlive
 
                     Threading.Thread.Sleep(1000)
 

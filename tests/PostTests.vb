@@ -9,6 +9,7 @@ Public Class PostTests
 
     Private Const FC2_PAGE As String = "http://fc2-sample.blog.example/"
     Private Const LIVEDOOR_PAGE As String = "http://livedoor-sample.blog.example/"
+    Private Const AMP_PAGE As String = "http://fc2-amp.blog.example/"
 
     Private ReadOnly m_Server As StubServer
 
@@ -17,7 +18,9 @@ Public Class PostTests
         TestFiles.WriteBlogCsv(Path.Combine(TestFiles.ExeFolder, "Blog", "blog1.csv"),
             "1,FC2,FC2のブログ," & FC2_PAGE & ",http://blog.fc2.com/xmlrpc.php,fc2sample,fc2-user,fc2-pass",
             "2,livedoor,ライブドアのブログ," & LIVEDOOR_PAGE & ",http://livedoor.blogcms.jp/atom,ldsample,ld-user,ld-pass",
-            "3,FC2,FC2のブログ," & FC2_PAGE & ",http://blog.fc2.com/xmlrpc.php,fc2sample,fc2-user,wrong")
+            "3,FC2,FC2のブログ," & FC2_PAGE & ",http://blog.fc2.com/xmlrpc.php,fc2sample,fc2-user,wrong",
+            "4,livedoor,ライブドアのブログ," & LIVEDOOR_PAGE & ",,ldsample,ld-user,ld-pass",
+            "5,FC2,アンドのブログ," & AMP_PAGE & ",http://blog.fc2.com/xmlrpc.php,fc2amp,amp&user,p<a&ss")
         TestFiles.WriteArticle(Path.Combine(TestFiles.ExeFolder, "Kiji", "旅行", "kiji1.txt"), "京都の旅", "2010/07/09 10:00:00", "金閣寺に<b>行きました</b>。")
         TestFiles.WriteArticle(Path.Combine(TestFiles.ExeFolder, "Kiji", "旅行", "kiji2.txt"), "大阪の旅", "2010/07/10 10:00:00", "道頓堀で食べました。")
         Assert.True(modBlogWork.g_ProcInit())
@@ -84,8 +87,17 @@ Public Class PostTests
     End Sub
 
     <Fact>
-    Public Sub AtomPostAndRepostAreBothStored()
-        Dim state As String = PostFromTab(1, 1)
+    Public Sub XmlRpcPostCarriesAnAccountWithMarkupCharacters()
+        Assert.Contains("投稿処理正常終了しました。", PostFromTab(4, 0))
+        Assert.Equal(1, EntryCount(BlogPage(AMP_PAGE)))
+    End Sub
+
+    ''' <summary>Account 3 has no endpoint yet: the sign-in finds it.</summary>
+    <Theory>
+    <InlineData(1)>
+    <InlineData(3)>
+    Public Sub AtomPostAndRepostAreBothStored(ByVal account As Integer)
+        Dim state As String = PostFromTab(account, 1)
 
         Assert.Contains("投稿処理正常終了しました。", state)
         Dim page As String = BlogPage(LIVEDOOR_PAGE)
@@ -100,6 +112,37 @@ Public Class PostTests
         Assert.Contains("投稿処理に失敗しました。", state)
         Assert.Contains("login failed for fc2-user", File.ReadAllText(modCom.g_clsIniInf.ErrorLogFilePath))
         Assert.Equal(0, EntryCount(BlogPage(FC2_PAGE)))
+    End Sub
+
+    <Fact>
+    Public Sub ATryStillWaitingPastTheTimeoutIsJudgedByItsAnswer()
+        ' A blog host that answers with a fault only after the one-second timeout.
+        Dim host As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        host.Start()
+        Dim answer As New Threading.Thread(
+            Sub()
+                Using client As Net.Sockets.TcpClient = host.AcceptTcpClient(), stream As Net.Sockets.NetworkStream = client.GetStream()
+                    Threading.Thread.Sleep(2500)
+                    Dim request(65535) As Byte
+                    While stream.DataAvailable
+                        stream.Read(request, 0, request.Length)
+                    End While
+                    Dim body As String = "<?xml version=""1.0""?><methodResponse><fault><value><string>too late</string></value></fault></methodResponse>"
+                    Dim reply() As Byte = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: text/xml" & vbCrLf &
+                        "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf & body)
+                    stream.Write(reply, 0, reply.Length)
+                End Using
+            End Sub)
+        answer.Start()
+        modCom.g_clsIniInf.SetTimeout(1)
+        modCom.g_clsIniInf.SetRetry(0)
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & CType(host.LocalEndpoint, Net.IPEndPoint).Port)
+        Try
+            Assert.Contains("投稿処理に失敗しました。", PostFromTab(0, 0))
+        Finally
+            answer.Join()
+            host.Stop()
+        End Try
     End Sub
 
     <Fact>
