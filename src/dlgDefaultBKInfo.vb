@@ -20,10 +20,11 @@ Public Class dlgDefaultBKInfo
                     g_clsIniInf.SetDefaultKijiFolder(fldOpen.SelectedPath.ToString)
                 End If
             Case "OK_Button"
-                WriteDefaultFolder()
+                ' A failed save has shown its message; the dialog stays open.
+                If Not WriteDefaultFolder() Then Exit Select
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
-            Case "CANCEL_Button"
+            Case "Cancel_Button"
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 Me.Close()
         End Select

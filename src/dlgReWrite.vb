@@ -101,15 +101,15 @@ Public Class dlgReWrite
             End Select
 
             If blnBefore Then
-                ' The saved index is restored only when it does not exceed the item count.
+                ' The saved index is restored only when it is below the item count.
                 ' Otherwise the selection stays at 0.
-                If cmb.Items.Count >= modCom.g_clsIniInf.ReplaceListBefore(index1) Then
+                If cmb.Items.Count > modCom.g_clsIniInf.ReplaceListBefore(index1) Then
                     idx = modCom.g_clsIniInf.ReplaceListBefore(index1)
                 End If
             Else
                 ' 置換後文字列
                 If index2 = 2 Then
-                    If cmb.Items.Count >= modCom.g_clsIniInf.ReplaceListAfter(index1) Then
+                    If cmb.Items.Count > modCom.g_clsIniInf.ReplaceListAfter(index1) Then
                         idx = modCom.g_clsIniInf.ReplaceListAfter(index1)
                     End If
                 End If

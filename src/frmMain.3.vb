@@ -90,8 +90,8 @@ Partial Public Class frmMain
 
             Case 1
                 TabBlog.Visible = False
-                TabReWrite.Enabled = True
-                TabToukou.Enabled = True
+                TabReWrite.Visible = True
+                TabToukou.Visible = True
                 TabMeru.Enabled = True
 
         End Select
@@ -249,8 +249,8 @@ Partial Public Class frmMain
             ' Only Cancel is ignored. Any other result goes on to use the chosen file.
             If .ShowDialog() = DialogResult.Cancel Then
             Else
-                ' The chosen full file path replaces field 0, so the next dialog starts from it.
-                strWork(0) = .FileName
+                ' The chosen file's folder replaces field 0, so the next dialog starts from it.
+                strWork(0) = System.IO.Path.GetDirectoryName(.FileName)
                 fleOpen.Tag = Join(strWork, ",")
                 ReDeawBlogList(.FileName)
             End If
@@ -277,7 +277,7 @@ Partial Public Class frmMain
             If .ShowDialog() = DialogResult.Cancel Then
             Else
                 Dim aList As New ArrayList
-                strWork(0) = .FileName
+                strWork(0) = System.IO.Path.GetDirectoryName(.FileName)
                 fleSave.Tag = Join(strWork, ",")
 
              
@@ -349,8 +349,8 @@ Partial Public Class frmMain
 
             If .ShowDialog() = DialogResult.Cancel Then
             Else
-                strWork(1) = .FileName
-                fleSave.Tag = Join(strWork, ",")
+                strWork(1) = System.IO.Path.GetDirectoryName(.FileName)
+                fleOpen.Tag = Join(strWork, ",")
 
                 ' The chosen file sits in a category folder, and that folder's parent is the
                 ' article root that gets read. For C:\Kiji\Cat1\a.txt, strWork(0) becomes
@@ -389,8 +389,8 @@ Partial Public Class frmMain
 
             If .ShowDialog() = DialogResult.Cancel Then
             Else
-                strWork(1) = .FileName
-                fleOpen.Tag = Join(strWork, ",")
+                strWork(1) = System.IO.Path.GetDirectoryName(.FileName)
+                fleSave.Tag = Join(strWork, ",")
                 ' The file is written empty first so it exists on disk before AddKiji runs and
                 ' before the folder is re-read below.
                 g_clsFileMan.WriteFile(.FileName, "")

@@ -44,8 +44,8 @@ Partial Public Class frmMain
                 If .ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
                 ' Only the article entry is replaced, so the next dialog opens from the last
-                ' article path and the blog entry is kept.
-                strTag(1) = .FileName
+                ' article folder and the blog entry is kept.
+                strTag(1) = Path.GetDirectoryName(.FileName)
                 fleSave.Tag = Join(strTag, ",")
                 ' The chosen file is first written with a single space. AddKiji then writes the
                 ' article into it.
@@ -97,7 +97,7 @@ Partial Public Class frmMain
                 .InitialDirectory = strTag(0)
                 If .ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
-                strTag(0) = .FileName
+                strTag(0) = Path.GetDirectoryName(.FileName)
                 fleSave.Tag = Join(strTag, ",")
                 g_clsFileMan.WriteFile(.FileName, " ")
                 AddBlogInf(.FileName)
@@ -717,6 +717,7 @@ Partial Public Class frmMain
 
             'ブログ情報の再読込
             Call ReDeawBlogList(strFilePath)
+            AddBlogInf = True
 
         Catch ex As Exception
             Throw ex

@@ -149,8 +149,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub BlogListItemDown(ByVal list1 As ListBox, ByVal ary1 As ArrayList)
-        ' The last row cannot move further down.
-        If list1.SelectedIndex < (list1.Items.Count - 1) Then
+        ' The last row cannot move further down, and with no selection (-1) nothing moves.
+        If list1.SelectedIndex >= 0 AndAlso list1.SelectedIndex < (list1.Items.Count - 1) Then
             Dim iSelect As Integer
             Dim strChange As String
 
@@ -297,7 +297,8 @@ Partial Public Class frmMain
 
     Private Sub txtSourceKiji_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSourceKiji.KeyDown
         If e.KeyCode = Keys.Enter Then
-            Me.txtEditKiji.Text.Insert(Me.txtEditKiji.SelectionStart, "<br>")
+            ' The tag goes in at the caret, before the line break that the key then adds.
+            Me.txtSourceKiji.SelectedText = "<br>"
         End If
     End Sub
 
@@ -427,6 +428,7 @@ Partial Public Class frmMain
 
             GetKijiData = strRet
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
 
         End Try

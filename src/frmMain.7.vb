@@ -48,7 +48,7 @@ Partial Public Class frmMain
             'ボタンのカーソルを標準に戻す
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         End Try
-        ' Exceptions from any branch are caught and dropped without a message, and the Finally
+        ' Exceptions from any branch are caught and shown in a message, and the Finally
         ' restores the form and cursor either way.
         Try
 
@@ -128,7 +128,7 @@ Partial Public Class frmMain
 
                 ' With Tag "yahoo", search mode 0 runs. An empty result switches the Tag to
                 ' "google", so the next click uses mode 1. A Tag holding any other text runs no
-                ' search. A Tag of Nothing makes ToString throw, and the Catch below drops it.
+                ' search. A Tag of Nothing makes ToString throw, and the Catch below shows it.
                 Case "btnKiji1"
                     'キーワードをリストに追加する
                     alKeyList.Add(txtKeyWord1.Text)
@@ -452,7 +452,7 @@ Partial Public Class frmMain
             End Select
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             'フォームを有効にする
             Me.Enabled = True

@@ -98,6 +98,7 @@ Partial Public Class frmMain
             End Select
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             Me.Enabled = True
             Cursor.Current = Cursors.Default
@@ -134,8 +135,8 @@ Partial Public Class frmMain
             Do While i < end_num
                 intStart = BuildStr.ToString.IndexOf("http://", i)
                 If intStart = -1 Then Exit Do
-                intEnd = BuildStr.ToString.IndexOf(" ", intStart)
-                If intEnd = -1 Then intEnd = BuildStr.ToString.IndexOf(vbLf, intStart)
+                ' The URL ends at the first space or line feed after it.
+                intEnd = BuildStr.ToString.IndexOfAny(New Char() {" "c, ControlChars.Lf}, intStart)
                 If Not intEnd = 0 Then
                     If Not intEnd = -1 Then
                         strBefore = BuildStr.ToString.Substring(intStart, intEnd - intStart)
@@ -190,8 +191,8 @@ Partial Public Class frmMain
             Do While i < end_num
                 intStart = BuildStr.ToString.IndexOf("http://", i)
                 If intStart = -1 Then Exit Do
-                intEnd = BuildStr.ToString.IndexOf(" ", intStart)
-                If intEnd = -1 Then intEnd = BuildStr.ToString.IndexOf(vbLf, intStart)
+                ' The URL ends at the first space or line feed after it.
+                intEnd = BuildStr.ToString.IndexOfAny(New Char() {" "c, ControlChars.Lf}, intStart)
                 If Not intEnd = 0 Then
                     If Not intEnd = -1 Then
                         strBefore = BuildStr.ToString.Substring(intStart, intEnd - intStart)

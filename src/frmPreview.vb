@@ -37,7 +37,7 @@ Public Class frmPreview
                         ProcEditPreview()
                     Case 2  '確認画面の場合
                         ProcKakunin()
-                        WebBrowser1.Refresh()
+                        Me.WebBrowser1.Refresh()
                 End Select
             End Using
 

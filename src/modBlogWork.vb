@@ -22,7 +22,7 @@ Module modBlogWork
     ''' i, and both have 8 entries.
     ''' </summary>
     Public g_ColorWord() As String = "黒,赤,オレンジ,黄,緑,青,紫,白".Split(",")
-    Public g_ColorValue() As String = "#000000,#FF0000,FFA500,#FFFF00,#00FF00,#0000FF,#A020F0,#FFFFFF".Split(",")
+    Public g_ColorValue() As String = "#000000,#FF0000,#FFA500,#FFFF00,#00FF00,#0000FF,#A020F0,#FFFFFF".Split(",")
 
     Public g_iButtonCheck As Integer
 
@@ -440,7 +440,6 @@ Module modBlogWork
         strResult = ""
 
         Try
-            Dim res As WebResponse
             Dim req As WebRequest
             Dim st As Stream
             Dim sr As StreamReader
@@ -449,17 +448,19 @@ Module modBlogWork
 
             req = System.Net.WebRequest.Create(strRequest)
             req.Proxy.Credentials = New System.Net.NetworkCredential("ユーザ名", "パスワード")
-            res = req.GetResponse()
+            ' The response is closed on every path, an error included.
+            Using res As WebResponse = req.GetResponse()
 
-            st = res.GetResponseStream()
-            ' strEncChar must be a name GetEncoding accepts. An unknown name throws
-            ' ArgumentException, which is logged and rethrown like a network error.
-            enc = System.Text.Encoding.GetEncoding(strEncChar)
-            sr = New StreamReader(st, enc)
-            val = sr.ReadToEnd()
-            sr.Close()
-            st.Close()
-            strResult = val
+                st = res.GetResponseStream()
+                ' strEncChar must be a name GetEncoding accepts. An unknown name throws
+                ' ArgumentException, which is logged and rethrown like a network error.
+                enc = System.Text.Encoding.GetEncoding(strEncChar)
+                sr = New StreamReader(st, enc)
+                val = sr.ReadToEnd()
+                sr.Close()
+                st.Close()
+                strResult = val
+            End Using
         Catch ex As WebException
             Dim mth As System.Reflection.MethodBase = System.Reflection.MethodBase.GetCurrentMethod
             g_clsFileMan.WriteFile(g_clsIniInf.ErrorLogFilePath, _
@@ -589,7 +590,7 @@ Module modBlogWork
                 ' This drops a trailing "..." only. For "abc..." k is 3, which equals 6 - 3, so
                 ' "abc" is kept; a "..." inside the text stays.
                 k = List(j).LastIndexOf("...")
-                If k = List(j).Length - 3 Then
+                If k >= 0 AndAlso k = List(j).Length - 3 Then
                     List(j) = List(j).Substring(0, k)
                 End If
                 strResult = strResult & HtmlText(List(j))
@@ -740,7 +741,7 @@ Module modBlogWork
             For j = 0 To iCnt - 1
                 List(j) = ReplaceSeiki(List(j), "</[a-zA-Z]+.*?>|<[a-zA-Z]+.*?>", "")
                 k = List(j).LastIndexOf("...")
-                If k = List(j).Length - 3 Then
+                If k >= 0 AndAlso k = List(j).Length - 3 Then
                     List(j) = List(j).Substring(0, k)
                 End If
                 strResult = strResult & HtmlText(List(j))

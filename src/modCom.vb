@@ -361,7 +361,7 @@ Module modCom
     ''' the same place.
     ''' </summary>
     Public Const COLORWORD_TABLE As String = "黒,赤,オレンジ,黄,緑,青,紫,白"
-    Public Const COLORVALUE_TABLE As String = "#000000,#FF0000,FFA500,#FFFF00,#00FF00,#0000FF,#A020F0,#FFFFFF"
+    Public Const COLORVALUE_TABLE As String = "#000000,#FF0000,#FFA500,#FFFF00,#00FF00,#0000FF,#A020F0,#FFFFFF"
     Public Const COMBO_TOP_NOTSELECT As String = "▼選択してください"
 
     '投稿処理　置換リスト削除用正規表現
@@ -565,13 +565,15 @@ Module modCom
     '現在日時の日時取得
     Public Function g_GetNow() As String
 
+        ' One reading of the clock, so every field comes from the same instant.
+        Dim dtNow As Date = Now
         '%00%00%00%00/%00%00/%00%00
-        g_GetNow = Now.Year.ToString.PadLeft(4, "0") + "/" + _
-                   Now.Month.ToString.PadLeft(2, "0") + "/" + _
-                   Now.Day.ToString.PadLeft(2, "0") + " " + _
-                   Now.Hour.ToString.PadLeft(2, "0") + ":" + _
-                   Now.Minute.ToString.PadLeft(2, "0") + ":" + _
-                   Now.Second.ToString.PadLeft(2, "0")
+        g_GetNow = dtNow.Year.ToString.PadLeft(4, "0") + "/" + _
+                   dtNow.Month.ToString.PadLeft(2, "0") + "/" + _
+                   dtNow.Day.ToString.PadLeft(2, "0") + " " + _
+                   dtNow.Hour.ToString.PadLeft(2, "0") + ":" + _
+                   dtNow.Minute.ToString.PadLeft(2, "0") + ":" + _
+                   dtNow.Second.ToString.PadLeft(2, "0")
 
     End Function
 

@@ -15,10 +15,10 @@ Module modUserDoEvents
     ''' Field order follows the Win32 MSG structure, which PeekMessage fills by layout.
     ''' </summary>
     Private Structure PAINT_MSG
-        Dim hWnd As Integer 'ウィンドウハンドル
+        Dim hWnd As IntPtr 'ウィンドウハンドル
         Dim msg As Integer 'メッセージ
-        Dim WPrm As Integer 'wパラメータ
-        Dim lPrm As Integer 'lパラメータ
+        Dim WPrm As IntPtr 'wパラメータ
+        Dim lPrm As IntPtr 'lパラメータ
         Dim TIme As Integer 'メッセージを送った時の時間を表すタイムスタンプ
         Dim point As POINTAPI 'メッセージを送った時の位置を表す座標
 
@@ -37,7 +37,7 @@ Module modUserDoEvents
     '使用目的:処理中のメッセージを確認する
     Private Declare Function PeekMessage Lib "user32.dll" _
                          (ByRef lpMsg As PAINT_MSG, _
-                          ByVal hwnd As Integer, _
+                          ByVal hwnd As IntPtr, _
                           ByVal wMsgFilterMin As Integer, _
                           ByVal wMsgFilterMax As Integer, _
                           ByVal wRemoveMsg As PeekMsgOption) _
@@ -66,7 +66,7 @@ Module modUserDoEvents
 
         'まずはwindowのメッセージをウィンドウにそのまま送る(通常どーりの流れに戻す)
         Do While PeekMessage(udtMsg, _
-                             0, _
+                             IntPtr.Zero, _
                              WM_PAINT, _
                              WM_PAINT, _
                              PeekMsgOption.PM_REMOVE) = True

@@ -162,6 +162,10 @@ Public Class ArticleTests
             frm.btnEditKijiKaigyo.PerformClick()
             frm.btnEditKijiLink1.PerformClick()
             Assert.Equal("<a href=""http://kyoto.example/"">http://kyoto.example/</a> を見て<br>" & vbLf & "次", frm.txtEditKiji.Text)
+            ' A URL at a line's end stops there, whatever spaces come later.
+            frm.txtEditKiji.Text = "http://nara.example/" & vbLf & "鹿 と寺"
+            frm.btnEditKijiLink1.PerformClick()
+            Assert.Equal("<a href=""http://nara.example/"">http://nara.example/</a>" & vbLf & "鹿 と寺", frm.txtEditKiji.Text)
         Finally
             TestFiles.CloseMainForm()
         End Try
@@ -286,6 +290,23 @@ Public Class ArticleTests
             Assert.Equal({"<html>京都に行きました。<br>", "嵐山</html>"}, File.ReadAllLines(Path.Combine(TestFiles.ExeFolder, "tmp", "Preview.html")))
             frm.btnClear.PerformClick()
             Assert.Equal("", frm.txtSourceKiji.Text)
+            ' Enter in the source box puts a line break tag at the caret.
+            frm.txtSourceKiji.Text = "嵐山"
+            frm.txtSourceKiji.SelectionStart = 2
+            CallHandler(frm, "txtSourceKiji_KeyDown", frm.txtSourceKiji, New KeyEventArgs(Keys.Enter))
+            Assert.Equal("嵐山<br>", frm.txtSourceKiji.Text)
+        Finally
+            TestFiles.CloseMainForm()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PreviewThatCannotBeWrittenSaysSo()
+        Dim frm As frmMain = OpenMain(5)
+        Try
+            Directory.Delete(Path.Combine(TestFiles.ExeFolder, "tmp"), True)
+            frm.txtSourceKiji.Text = "京都"
+            Assert.Contains("tmp", ModalAnswerer.During(AddressOf frm.btnSourcePreview.PerformClick).Single())
         Finally
             TestFiles.CloseMainForm()
         End Try
@@ -301,6 +322,9 @@ Public Class ArticleTests
             frm.btnSourceKijiReWrite.PerformClick()
             frm.btnSourceKijiLink2.PerformClick()
             Assert.Equal("古都は京だ。<a href=""http://kyoto.example/"" target=""_blank"">http://kyoto.example/</a>", frm.txtSourceKiji.Text)
+            frm.txtSourceKiji.Text = "http://nara.example/" & vbLf & "鹿 と寺"
+            frm.btnSourceKijiLink2.PerformClick()
+            Assert.Equal("<a href=""http://nara.example/"" target=""_blank"">http://nara.example/</a>" & vbLf & "鹿 と寺", frm.txtSourceKiji.Text)
         Finally
             TestFiles.CloseMainForm()
         End Try
