@@ -211,8 +211,8 @@ Partial Public Class frmMain
         Try
             '記事データファイル一覧リストの初期化
             SetBlogFileList(Me.lstBlogFile)
-            ' The combos and lists are filled inside this Try. If any step throws, the empty Catch
-            ' leaves the rest unset.
+            ' The combos and lists are filled inside this Try. If any step throws, the Catch
+            ' passes it on, so the start fails.
             m_BlogFileIndex = Me.lstBlogFile.SelectedIndex + 1
 
             '記事フォルダー一覧リストの初期化
@@ -251,7 +251,7 @@ Partial Public Class frmMain
 
 
         Catch ex As Exception
-
+            Throw ex
         End Try
     End Sub
 #End Region
@@ -584,7 +584,7 @@ Partial Public Class frmMain
                     strTemp = .GetBlogInf(i).ToString.Split(",")
                     ' Fields 3 and 4 of each comma-split record are shown, joined with a
                     ' full-width colon. A record with fewer than five fields throws, and the list
-                    ' is left partly filled.
+                    ' is left partly filled; the exception is passed on to the caller.
                     Me.lstBlogFile.Items.Add(strTemp(3) & "：" & strTemp(4))
                 Next
             End With
@@ -592,7 +592,7 @@ Partial Public Class frmMain
                 Me.lstBlogFile.SelectedIndex = 0
             End If
         Catch ex As Exception
-
+            Throw ex
         End Try
     End Sub
 #End Region
