@@ -40,13 +40,13 @@ Public Class clsBlogAPI
         ''' CopyClsBlogInf copies exactly these eight, so a new item must be added there too.
         ''' </summary>
         keycode = 0
-        Service = keycode + 1
-        Title = keycode + 2
-        url = keycode + 3
-        endpoint = keycode + 4
-        blogID = keycode + 5
-        LoginID = keycode + 6
-        LoginPass = keycode + 7
+        Service = 1
+        Title = 2
+        url = 3
+        endpoint = 4
+        blogID = 5
+        LoginID = 6
+        LoginPass = 7
 
     End Enum 'ENUM_BLOGINF
 
@@ -522,14 +522,14 @@ Public Class clsBlogAPI
     Public Sub CopyClsBlogInf(ByVal intBlogIndex1 As Integer, ByRef clsbloginf1 As clsBlogInf, ByVal intBlogIndex2 As Integer, ByRef clsbloginf2 As clsBlogInf)
         Dim cls As clsBlogInf
         cls = clsbloginf1
-        cls.SetBlogItem(intBlogIndex1, 0, clsbloginf2.GetBlogItem(intBlogIndex2, 0))
-        cls.SetBlogItem(intBlogIndex1, 1, clsbloginf2.GetBlogItem(intBlogIndex2, 1))
-        cls.SetBlogItem(intBlogIndex1, 2, clsbloginf2.GetBlogItem(intBlogIndex2, 2))
-        cls.SetBlogItem(intBlogIndex1, 3, clsbloginf2.GetBlogItem(intBlogIndex2, 3))
-        cls.SetBlogItem(intBlogIndex1, 4, clsbloginf2.GetBlogItem(intBlogIndex2, 4))
-        cls.SetBlogItem(intBlogIndex1, 5, clsbloginf2.GetBlogItem(intBlogIndex2, 5))
-        cls.SetBlogItem(intBlogIndex1, 6, clsbloginf2.GetBlogItem(intBlogIndex2, 6))
-        cls.SetBlogItem(intBlogIndex1, 7, clsbloginf2.GetBlogItem(intBlogIndex2, 7))
+        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.keycode, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.keycode))
+        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.Service, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.Service))
+        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.Title, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.Title))
+        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.url, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.url))
+        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.endpoint, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.endpoint))
+        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.blogID, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.blogID))
+        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.LoginID, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.LoginID))
+        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.LoginPass, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.LoginPass))
         cls = Nothing
     End Sub
 

@@ -30,7 +30,7 @@ Public Class clsDatagridviewMan
                 CType(sender, DataGridView)
 
             '表示されているコントロールが4列目の時
-            If dgv.CurrentCell.ColumnIndex = 4 Then
+            If dgv.CurrentCell.ColumnIndex = ENUM_DATAGRID_BLOGINF.Title Then
                 'エディットコントロールを取得する
                 Dim dgvtb As DataGridViewTextBoxEditingControl = _
                     CType(e.Control, DataGridViewTextBoxEditingControl)

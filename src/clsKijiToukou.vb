@@ -66,7 +66,7 @@ Public Class clsKijiToukou
             clsBlogInf = g_colBlogInf_Toukou.Item(GetBlogFileToukouIndex)
             ' This value is compared as the service name against each e1_Service, exactly and
             ' case-sensitively.
-            strService = clsBlogInf.GetBlogItem(GetBLogInfToukouIndex(), 1)
+            strService = clsBlogInf.GetBlogItem(GetBLogInfToukouIndex(), clsBlogInf.ENUM_BLOGINF.Service)
 
             'サービスチェック
             If CheckService(strService) = False Then

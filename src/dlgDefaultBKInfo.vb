@@ -69,38 +69,37 @@ Public Class dlgDefaultBKInfo
                 End If
                 .SetKeyWord(txtKeyWord3.Text, 3)
                 frmMain.txtKeyWord3.Text = txtKeyWord3.Text
-                ' These DEV_ID slots must match the ones read in dlgDefaultBKInfo_Load: 0 Yahoo, 3
-                ' YouTube, 4 Rakuten developer, 5 Rakuten affiliate, 6 Amazon, 7 Amazon affiliate.
-                If Not .WriteDEVID(txtAfeIDRakuten.Text, 5) Then '楽天アフェリエイトＩＤ
+                ' These DEV_ID slots must match the ones read in dlgDefaultBKInfo_Load.
+                If Not .WriteDEVID(txtAfeIDRakuten.Text, ENUM_RESTAPIINDEX.rakuten_aff) Then '楽天アフェリエイトＩＤ
                     strError = "定義の書き込み処理に失敗しました。"
                     Exit Try
                 End If
-                .SetDEVID(txtAfeIDRakuten.Text, 5)
-                If Not .WriteDEVID(txtIDRakuten.Text, 4) Then '楽天デベロッパーＩＤ
+                .SetDEVID(txtAfeIDRakuten.Text, ENUM_RESTAPIINDEX.rakuten_aff)
+                If Not .WriteDEVID(txtIDRakuten.Text, ENUM_RESTAPIINDEX.rakuten) Then '楽天デベロッパーＩＤ
                     strError = "定義の書き込み処理に失敗しました。"
                     Exit Try
                 End If
-                .SetDEVID(txtIDRakuten.Text, 4)
-                If Not .WriteDEVID(txtIDYoutube.Text, 3) Then 'YoutubeデべロッパーＩＤ
+                .SetDEVID(txtIDRakuten.Text, ENUM_RESTAPIINDEX.rakuten)
+                If Not .WriteDEVID(txtIDYoutube.Text, ENUM_RESTAPIINDEX.youtube) Then 'YoutubeデべロッパーＩＤ
                     strError = "定義の書き込み処理に失敗しました。"
                     Exit Try
                 End If
-                .SetDEVID(txtIDYoutube.Text, 3)
-                If Not .WriteDEVID(txtIDYahoo.Text, 0) Then 'ヤフーデべロッパーＩＤ
+                .SetDEVID(txtIDYoutube.Text, ENUM_RESTAPIINDEX.youtube)
+                If Not .WriteDEVID(txtIDYahoo.Text, ENUM_RESTAPIINDEX.yahoo) Then 'ヤフーデべロッパーＩＤ
                     strError = "定義の書き込み処理に失敗しました。"
                     Exit Try
                 End If
-                .SetDEVID(txtIDYahoo.Text, 0)
-                If Not .WriteDEVID(txtIDAmazon.Text, 6) Then 'アマゾンデべロッパーＩＤ
+                .SetDEVID(txtIDYahoo.Text, ENUM_RESTAPIINDEX.yahoo)
+                If Not .WriteDEVID(txtIDAmazon.Text, ENUM_RESTAPIINDEX.amazon) Then 'アマゾンデべロッパーＩＤ
                     strError = "定義の書き込み処理に失敗しました。"
                     Exit Try
                 End If
-                .SetDEVID(txtIDAmazon.Text, 6)
-                If Not .WriteDEVID(txtAfeIDAmazon.Text, 7) Then 'アマゾンアフェリエイトＩＤ
+                .SetDEVID(txtIDAmazon.Text, ENUM_RESTAPIINDEX.amazon)
+                If Not .WriteDEVID(txtAfeIDAmazon.Text, ENUM_RESTAPIINDEX.amazon_aff) Then 'アマゾンアフェリエイトＩＤ
                     strError = "定義の書き込み処理に失敗しました。"
                     Exit Try
                 End If
-                .SetDEVID(txtAfeIDAmazon.Text, 7)
+                .SetDEVID(txtAfeIDAmazon.Text, ENUM_RESTAPIINDEX.amazon_aff)
                 ' An empty or non-numeric timeout falls back to 60. CInt rounds a decimal, so
                 ' "1.5" becomes 2.
                 Dim intWork As Integer = 60
@@ -142,12 +141,12 @@ Public Class dlgDefaultBKInfo
         txtKeyWord1.Text = g_clsIniInf.Keyword(1)
         txtKeyWord2.Text = g_clsIniInf.Keyword(2)
         txtKeyWord3.Text = g_clsIniInf.Keyword(3)
-        txtAfeIDRakuten.Text = g_clsIniInf.DEV_ID(5)
-        txtIDRakuten.Text = g_clsIniInf.DEV_ID(4)
-        txtIDYoutube.Text = g_clsIniInf.DEV_ID(3)
-        txtIDYahoo.Text = g_clsIniInf.DEV_ID(0)
-        txtAfeIDAmazon.Text = g_clsIniInf.DEV_ID(7)
-        txtIDAmazon.Text = g_clsIniInf.DEV_ID(6)
+        txtAfeIDRakuten.Text = g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.rakuten_aff)
+        txtIDRakuten.Text = g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.rakuten)
+        txtIDYoutube.Text = g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.youtube)
+        txtIDYahoo.Text = g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.yahoo)
+        txtAfeIDAmazon.Text = g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.amazon_aff)
+        txtIDAmazon.Text = g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.amazon)
         ' Padding right-aligns the value in the box, e.g. 60 shows as " 60"; IsNumeric and CInt
         ' accept the leading spaces when it is saved.
         txtTimeout.Text = g_clsIniInf.Timeout.ToString.PadLeft(3, " "c) '投稿処理

@@ -15,7 +15,7 @@ Public Class dlgKijiView
     Private Sub dlgKijiView_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Reads the selected category and article on the default frmMain instance, the same
         ' selection that btnKijiAdd inserts.
-        txtKijiView.Text = g_clsKijiApi.GetKijiItem(frmMain(1), frmMain(2), ENUM_KIJIINF.Kiji)
+        txtKijiView.Text = g_clsKijiApi.GetKijiItem(frmMain(ENUM_LISTSELECTEDINDEX.kijifile), frmMain(ENUM_LISTSELECTEDINDEX.kijiinf), ENUM_KIJIINF.Kiji)
     End Sub
 
 

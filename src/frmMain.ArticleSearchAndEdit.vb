@@ -19,7 +19,7 @@ Partial Public Class frmMain
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
         'ボタンチェックカウントを初期化
-        g_iButtonCheck = 0
+        g_iButtonCheck = g_iLnk1
         ' This block only gates the paid-edition buttons. The Return inside the Try still runs the
         ' Finally, so the form and cursor are restored before leaving, but the focus call at the
         ' end of the method is skipped on that path.
@@ -78,7 +78,7 @@ Partial Public Class frmMain
                     '記事情報が選択されているかチェックを行う
                     If m_KijiFileIndex > 0 AndAlso m_KijiInfIndex >= 0 Then
                         '更新を行う
-                        UpdateSourceKiji(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, 3))
+                        UpdateSourceKiji(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, ENUM_KIJIINF.KijiFileName))
 
                     Else
                         '記事ファイルを新規作成
@@ -121,7 +121,7 @@ Partial Public Class frmMain
                     '記事プレビュー表示ボタンの場合
 
                     'プレビュー用のデータを作成する
-                    m_PreviewFilePath = CeratePreviewFile(txtSourceKiji.Text, "Preview.html")
+                    m_PreviewFilePath = CeratePreviewFile(txtSourceKiji.Text, PREVIEW_FILENAME)
 
                     'プレビューを表示する
                     frmPreview.ShowDialog()
@@ -142,7 +142,7 @@ Partial Public Class frmMain
                     'タグ文字がyahooの場合
                     If btnKiji1.Tag.ToString = "yahoo" Then
                         'キーワード検索(Yahooの検索セットは初期検索でNGならgoogleで検索する)
-                        If GetKijiData(alKeyList, 0, alKanrenKeyList, strEncType) = "" Then
+                        If GetKijiData(alKeyList, ENUM_RESTAPIINDEX.yahoo, alKanrenKeyList, strEncType) = "" Then
                             ' The switch lasts for the life of the form because nothing here sets
                             ' the Tag back. This click does not retry with the new engine.
                             btnKiji1.Tag = "google"   '検索エンジン切り替え
@@ -151,7 +151,7 @@ Partial Public Class frmMain
                         'Tagがgoogleの場合処理
                     ElseIf btnKiji1.Tag.ToString = "google" Then
                         '仮:Searchエラーまでネット検索
-                        If GetKijiData(alKeyList, 1, alKanrenKeyList, strEncType) = "" Then
+                        If GetKijiData(alKeyList, ENUM_RESTAPIINDEX.google, alKanrenKeyList, strEncType) = "" Then
                         End If
                     End If
 
@@ -170,14 +170,14 @@ Partial Public Class frmMain
                     'タグ文字がyahooの場合
                     If btnKiji2.Tag.ToString = "yahoo" Then
                         'キーワード検索(Yahooの検索セットは初期検索でNGならgoogleで検索する)
-                        If GetKijiData(alKeyList, 0, alKanrenKeyList, strEncType) = "" Then
+                        If GetKijiData(alKeyList, ENUM_RESTAPIINDEX.yahoo, alKanrenKeyList, strEncType) = "" Then
                             btnKiji2.Tag = "google"   '検索エンジン切り替え
                         End If
 
                         'Tagがgoogleの場合処理
                     ElseIf btnKiji2.Tag.ToString = "google" Then
                         '仮:Searchエラーまでネット検索
-                        If GetKijiData(alKeyList, 1, alKanrenKeyList, strEncType) = "" Then
+                        If GetKijiData(alKeyList, ENUM_RESTAPIINDEX.google, alKanrenKeyList, strEncType) = "" Then
 
                         End If
                     End If
@@ -197,14 +197,14 @@ Partial Public Class frmMain
                     'タグ文字がyahooの場合
                     If btnKiji3.Tag.ToString = "yahoo" Then
                         'キーワード検索(Yahooの検索セットは初期検索でNGならgoogleで検索する)
-                        If GetKijiData(alKeyList, 0, alKanrenKeyList, strEncType) = "" Then
+                        If GetKijiData(alKeyList, ENUM_RESTAPIINDEX.yahoo, alKanrenKeyList, strEncType) = "" Then
                             btnKiji3.Tag = "google"   '検索エンジン切り替え
                         End If
 
                         'Tagがgoogleの場合処理
                     ElseIf btnKiji3.Tag.ToString = "google" Then
                         '仮:Searchエラーまでネット検索
-                        If GetKijiData(alKeyList, 1, alKanrenKeyList, strEncType) = "" Then
+                        If GetKijiData(alKeyList, ENUM_RESTAPIINDEX.google, alKanrenKeyList, strEncType) = "" Then
 
                         End If
                     End If
@@ -230,14 +230,14 @@ Partial Public Class frmMain
                     'タグ文字がyahooの場合
                     If btnKijiAll.Tag.ToString = "yahoo" Then
                         'キーワード検索(Yahooの検索セットは初期検索でNGならgoogleで検索する)
-                        If GetKijiData(alKeyList, 0, alKanrenKeyList, strEncType) = "" Then
+                        If GetKijiData(alKeyList, ENUM_RESTAPIINDEX.yahoo, alKanrenKeyList, strEncType) = "" Then
                             btnKijiAll.Tag = "google"   '検索エンジン切り替え
                         End If
 
                         'Tagがgoogleの場合処理
                     ElseIf btnKijiAll.Tag.ToString = "google" Then
                         '仮:Searchエラーまでネット検索
-                        If GetKijiData(alKeyList, 1, alKanrenKeyList, strEncType) = "" Then
+                        If GetKijiData(alKeyList, ENUM_RESTAPIINDEX.google, alKanrenKeyList, strEncType) = "" Then
 
                         End If
                     End If
@@ -245,7 +245,7 @@ Partial Public Class frmMain
                 ' Mode 3 runs the YouTube search. The encoding is fixed to UTF-8 and ignores the
                 ' encoding combo boxes.
                 Case "btnYoutube1"
-                    g_iButtonCheck = 0
+                    g_iButtonCheck = g_iLnk1
 
                     'キーワードをリストに追加する
                     alKeyList.Add(txtKeyWord1.Text)
@@ -257,11 +257,11 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Youtube検索
-                    GetKijiData(alKeyList, 3, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.youtube, alKanrenKeyList, strEncType)
 
                 ' Same search as btnYoutube1, except g_iButtonCheck is 1 instead of 0.
                 Case "btnYoutube4"
-                    g_iButtonCheck = 1
+                    g_iButtonCheck = g_iLnk2
 
                     'キーワードをリストに追加する
                     alKeyList.Add(txtKeyWord1.Text)
@@ -272,7 +272,7 @@ Partial Public Class frmMain
                     'エンコードタイプの取得
                     strEncType = "UTF-8"
                     '5回分Youtube検索
-                    GetKijiData(alKeyList, 3, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.youtube, alKanrenKeyList, strEncType)
 
                 ' g_iButtonCheck is not set here, so this branch relies on the reset to 0 at the
                 ' top of the method.
@@ -287,7 +287,7 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Youtube検索
-                    GetKijiData(alKeyList, 3, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.youtube, alKanrenKeyList, strEncType)
 
                 Case "btnYoutube3"
                     'キーワードをリストに追加する
@@ -300,7 +300,7 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Youtube検索
-                    GetKijiData(alKeyList, 3, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.youtube, alKanrenKeyList, strEncType)
 
                 ' Three keywords with one related keyword, the same pattern as btnKijiAll, but
                 ' with search mode 3.
@@ -321,13 +321,13 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Youtube検索
-                    GetKijiData(alKeyList, 3, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.youtube, alKanrenKeyList, strEncType)
 
                 '楽天
                 Case "btnRakuten1"
                     ' Mode 4 runs the Rakuten search. g_iButtonCheck is 0 here and 1 in the
                     ' btnRakuten4 branch.
-                    g_iButtonCheck = 0
+                    g_iButtonCheck = g_iLnk1
 
                     'キーワードをリストに追加する
                     alKeyList.Add(txtKeyWord1.Text)
@@ -339,10 +339,10 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Rakuten検索
-                    GetKijiData(alKeyList, 4, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.rakuten, alKanrenKeyList, strEncType)
 
                 Case "btnRakuten4"
-                    g_iButtonCheck = 1
+                    g_iButtonCheck = g_iLnk2
 
                     'キーワードをリストに追加する
                     alKeyList.Add(txtKeyWord1.Text)
@@ -354,7 +354,7 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Rakuten検索
-                    GetKijiData(alKeyList, 4, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.rakuten, alKanrenKeyList, strEncType)
 
                 ' g_iButtonCheck keeps the 0 set at the top of the method.
                 Case "btnRakuten2"
@@ -368,7 +368,7 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Rakuten検索
-                    GetKijiData(alKeyList, 4, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.rakuten, alKanrenKeyList, strEncType)
 
                 Case "btnRakuten3"
                     'キーワードをリストに追加する
@@ -381,7 +381,7 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Rakuten検索
-                    GetKijiData(alKeyList, 4, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.rakuten, alKanrenKeyList, strEncType)
 
                 ' Three keywords with one related keyword, using search mode 4.
                 Case "btnRakutenAll"
@@ -402,7 +402,7 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Rakuten検索
-                    GetKijiData(alKeyList, 4, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.rakuten, alKanrenKeyList, strEncType)
 
                 ' The rewrite works on the text box in place. The text and selection it changes
                 ' belong to the source article.
@@ -420,7 +420,7 @@ Partial Public Class frmMain
                 ' Mode 6 runs the Amazon search. g_iButtonCheck is 0 here and 1 in the btnAmazon2
                 ' branch.
                 Case "btnAmazon1"
-                    g_iButtonCheck = 0
+                    g_iButtonCheck = g_iLnk1
 
                     'キーワードをリストに追加する
                     alKeyList.Add(txtKeyWord1.Text)
@@ -432,10 +432,10 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Amazon検索
-                    GetKijiData(alKeyList, 6, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.amazon, alKanrenKeyList, strEncType)
 
                 Case "btnAmazon2"
-                    g_iButtonCheck = 1
+                    g_iButtonCheck = g_iLnk2
 
                     'キーワードをリストに追加する
                     alKeyList.Add(txtKeyWord1.Text)
@@ -447,7 +447,7 @@ Partial Public Class frmMain
                     strEncType = "UTF-8"
 
                     '5回分Amazon検索
-                    GetKijiData(alKeyList, 6, alKanrenKeyList, strEncType)
+                    GetKijiData(alKeyList, ENUM_RESTAPIINDEX.amazon, alKanrenKeyList, strEncType)
 
             End Select
 
@@ -508,7 +508,7 @@ Partial Public Class frmMain
                 Exit Function
             End If
             '記事情報の更新を行う
-            If g_clsKijiApi.SetKijiItem(CInt(m_KijiFileIndex), strFilePath, txtEditKiji.Text, Title, txtEditKijiDate.Text) = False Then
+            If g_clsKijiApi.SetKijiItem(m_KijiFileIndex, strFilePath, txtEditKiji.Text, Title, txtEditKijiDate.Text) = False Then
                 'エラーがあった
                 MessageBox.Show("記事情報の更新に失敗しました。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 g_clsErrorMan.LastErrorMsg = g_clsKijiApi.ErrInf.LastErrorMsg
@@ -562,7 +562,7 @@ Partial Public Class frmMain
                 Exit Function
             End If
             '記事情報の更新を行う
-            If g_clsKijiApi.SetKijiItem(CInt(m_KijiFileIndex), strFilePath, txtEditKiji2.Text, Title, txtEditKijiDate2.Text) = False Then
+            If g_clsKijiApi.SetKijiItem(m_KijiFileIndex, strFilePath, txtEditKiji2.Text, Title, txtEditKijiDate2.Text) = False Then
                 'エラーがあった
                 MessageBox.Show("記事情報の更新に失敗しました。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 g_clsErrorMan.LastErrorMsg = g_clsKijiApi.ErrInf.LastErrorMsg
@@ -595,12 +595,12 @@ Partial Public Class frmMain
     Private Sub SetEditKiji(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Try
             '記事内容をセット
-            txtEditKiji.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0).Replace(vbCrLf, vbLf)
+            txtEditKiji.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.Kiji).Replace(vbCrLf, vbLf)
             '記事タイトルをセット
-            txtEditKijiTitle.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 1)
+            txtEditKijiTitle.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiTitle)
 
             '記事作成予定日をセット
-            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 2)
+            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiDate)
 
             ' A stored date that is empty is shown as the current time. It is only written back to
             ' storage if the user later updates the article.
@@ -625,10 +625,10 @@ Partial Public Class frmMain
     Private Sub SetEditKiji2(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Try
             '記事タイトルをセット
-            txtEditKijiTitle2.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 1)
+            txtEditKijiTitle2.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiTitle)
 
             '記事作成予定日をセット
-            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 2)
+            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiDate)
 
             If strKijiDate = "" Then
                 strKijiDate = g_GetNow()
@@ -648,10 +648,10 @@ Partial Public Class frmMain
     Private Sub SetEditKiji3(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Try
             '記事内容をセット
-            txtEditKiji2.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0).Replace(vbCrLf, vbLf)
+            txtEditKiji2.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.Kiji).Replace(vbCrLf, vbLf)
 
             '記事作成予定日をセット
-            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 2)
+            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiDate)
 
             If strKijiDate = "" Then
                 strKijiDate = g_GetNow()
@@ -671,10 +671,10 @@ Partial Public Class frmMain
     Private Sub SetEditKiji4(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Try
             '記事タイトルをセット
-            txtEditKijiTitle.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 1)
+            txtEditKijiTitle.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiTitle)
 
             '記事作成予定日をセット
-            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 2)
+            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiDate)
 
             If strKijiDate = "" Then
                 strKijiDate = g_GetNow()
@@ -694,10 +694,10 @@ Partial Public Class frmMain
     Private Sub SetEditKiji5(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Try
             '記事内容をセット
-            txtEditKiji.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0).Replace(vbCrLf, vbLf)
+            txtEditKiji.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.Kiji).Replace(vbCrLf, vbLf)
 
             '記事作成予定日をセット
-            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 2)
+            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiDate)
 
             If strKijiDate = "" Then
                 strKijiDate = g_GetNow()
@@ -717,11 +717,11 @@ Partial Public Class frmMain
     Private Sub SetEditKiji6(ByVal fileIndex As Integer, ByVal infIndex As Integer)
         Try
             '記事内容をセット
-            txtEditKiji2.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 0).Replace(vbCrLf, vbLf)
+            txtEditKiji2.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.Kiji).Replace(vbCrLf, vbLf)
             '記事タイトルをセット
-            txtEditKijiTitle2.Text = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 1)
+            txtEditKijiTitle2.Text = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiTitle)
             '記事作成予定日をセット
-            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(CInt(fileIndex), CInt(infIndex), 2)
+            Dim strKijiDate As String = g_clsKijiApi.GetKijiItem(fileIndex, infIndex, ENUM_KIJIINF.KijiDate)
 
             If strKijiDate = "" Then
                 strKijiDate = g_GetNow()

@@ -120,7 +120,7 @@ Partial Public Class frmMain
             ' path whose file name is compared.
             For cnt = 0 To g_clsKijiApi.GetKijiFileCount(m_KijiFileIndex) - 1
 
-                strF = Path.GetFileName(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, cnt, 3))
+                strF = Path.GetFileName(g_clsKijiApi.GetKijiItem(m_KijiFileIndex, cnt, ENUM_KIJIINF.KijiFileName))
 
                 If strF = strFile Then
 
@@ -206,7 +206,7 @@ Partial Public Class frmMain
                 '--- グリッドコントロール用 'DELETE'
                 Dim cnDelete As New DataGridViewButtonColumn()
                 With cnDelete
-                    .DataPropertyName = "colDelete"
+                    .DataPropertyName = DATAGRID_COL_DELETE
                     .HeaderText = "削除"
                     .MinimumWidth = 40
                     .AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
@@ -222,7 +222,7 @@ Partial Public Class frmMain
                 '--- グリッドコントロール用 'CLEAR'
                 Dim cnClear As New DataGridViewButtonColumn()
                 With cnClear
-                    .DataPropertyName = "colClear"
+                    .DataPropertyName = DATAGRID_COL_CLEAR
                     .HeaderText = "クリア"
                     .MinimumWidth = 60
                     .AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
@@ -430,14 +430,14 @@ Partial Public Class frmMain
                     ' Entries are read from position 1 to count - 1, so entry 0 never appears. A
                     ' count of 1 or less gives an empty table. A key that CInt cannot convert
                     ' fails the whole load.
-                    row("colKey") = CInt(g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.keycode))
-                    row("colService") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.Service)
-                    row("colTitle") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.Title)
-                    row("colUrl") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.url)
-                    row("colEndPoint") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.endpoint)
-                    row("colBlogID") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.blogID)
-                    row("colLoginID") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.LoginID)
-                    row("colLoginPass") = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.LoginPass)
+                    row(DATAGRID_COL_KEY) = CInt(g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.keycode))
+                    row(DATAGRID_COL_SERVICE) = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.Service)
+                    row(DATAGRID_COL_TITLE) = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.Title)
+                    row(DATAGRID_COL_URL) = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.url)
+                    row(DATAGRID_COL_ENDPOINT) = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.endpoint)
+                    row(DATAGRID_COL_BLOGID) = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.blogID)
+                    row(DATAGRID_COL_LOGINID) = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.LoginID)
+                    row(DATAGRID_COL_LOGINPASS) = g_clsBLogAPI.GetBlogItem(index, i, ENUM_BLOGINF.LoginPass)
 
                     '--- DataRow をテーブルに追加します。
                     m_DataTable.Rows.Add(row)
@@ -476,7 +476,7 @@ Partial Public Class frmMain
         Dim Row As DataRow
 
         Row = m_DataTable.NewRow()
-        Row("colService") = g_clsIniInf(1)
+        Row(DATAGRID_COL_SERVICE) = g_clsIniInf(1)
 
         m_DataTable.Rows.Add(Row)
     End Sub
@@ -491,12 +491,12 @@ Partial Public Class frmMain
 
         cell = Me.gldBlogInf.Rows.Item(intRow).Cells
 
-        cell.Item(4).Value = ""
-        cell.Item(5).Value = ""
-        cell.Item(6).Value = ""
-        cell.Item(7).Value = ""
-        cell.Item(8).Value = ""
-        cell.Item(9).Value = ""
+        cell.Item(ENUM_DATAGRID_BLOGINF.Title).Value = ""
+        cell.Item(ENUM_DATAGRID_BLOGINF.url).Value = ""
+        cell.Item(ENUM_DATAGRID_BLOGINF.endpoint).Value = ""
+        cell.Item(ENUM_DATAGRID_BLOGINF.blogID).Value = ""
+        cell.Item(ENUM_DATAGRID_BLOGINF.LoginID).Value = ""
+        cell.Item(ENUM_DATAGRID_BLOGINF.LoginPass).Value = ""
 
     End Sub
 
@@ -515,12 +515,12 @@ Partial Public Class frmMain
 
             row = Me.gldBlogInf.Rows.Item(iRow)
 
-            If row.Cells.Item(4).Value.ToString() <> "" Then Exit Try
-            If row.Cells.Item(5).Value.ToString() <> "" Then Exit Try
-            If row.Cells.Item(6).Value.ToString() <> "" Then Exit Try
-            If row.Cells.Item(7).Value.ToString() <> "" Then Exit Try
-            If row.Cells.Item(8).Value.ToString() <> "" Then Exit Try
-            If row.Cells.Item(9).Value.ToString() <> "" Then Exit Try
+            If row.Cells.Item(ENUM_DATAGRID_BLOGINF.Title).Value.ToString() <> "" Then Exit Try
+            If row.Cells.Item(ENUM_DATAGRID_BLOGINF.url).Value.ToString() <> "" Then Exit Try
+            If row.Cells.Item(ENUM_DATAGRID_BLOGINF.endpoint).Value.ToString() <> "" Then Exit Try
+            If row.Cells.Item(ENUM_DATAGRID_BLOGINF.blogID).Value.ToString() <> "" Then Exit Try
+            If row.Cells.Item(ENUM_DATAGRID_BLOGINF.LoginID).Value.ToString() <> "" Then Exit Try
+            If row.Cells.Item(ENUM_DATAGRID_BLOGINF.LoginPass).Value.ToString() <> "" Then Exit Try
 
             ret = True
 
@@ -582,11 +582,11 @@ Partial Public Class frmMain
 
         Me.gldBlogInf.Tag = "no"
         Try
-            If e.ColumnIndex = 3 Then
+            If e.ColumnIndex = ENUM_DATAGRID_BLOGINF.Service Then
 
                 '--- 選択されたサービス名
                 Dim strService As String
-                strService = Me.gldBlogInf.Rows.Item(e.RowIndex).Cells.Item(3).Value.ToString()
+                strService = Me.gldBlogInf.Rows.Item(e.RowIndex).Cells.Item(ENUM_DATAGRID_BLOGINF.Service).Value.ToString()
 
                 '--- サービス名に一致するサービスインデックスを求める
                 '--- サービスインデックス
@@ -606,12 +606,12 @@ Partial Public Class frmMain
 
                 ' Endpoint and blog ID are filled only when empty, so values the user typed are
                 ' kept when the service changes later.
-                If Me.gldBlogInf.Rows.Item(e.RowIndex).Cells.Item(6).Value.ToString() = "" Then
-                    Me.gldBlogInf.Rows.Item(e.RowIndex).Cells.Item(6).Value = g_clsBLogAPI.GetAPIEndpoint(index)
+                If Me.gldBlogInf.Rows.Item(e.RowIndex).Cells.Item(ENUM_DATAGRID_BLOGINF.endpoint).Value.ToString() = "" Then
+                    Me.gldBlogInf.Rows.Item(e.RowIndex).Cells.Item(ENUM_DATAGRID_BLOGINF.endpoint).Value = g_clsBLogAPI.GetAPIEndpoint(index)
                 End If
 
-                If Me.gldBlogInf.Rows.Item(e.RowIndex).Cells.Item(7).Value.ToString() = "" Then
-                    Me.gldBlogInf.Rows.Item(e.RowIndex).Cells.Item(7).Value = g_clsBLogAPI.GetAPIBlogID(index)
+                If Me.gldBlogInf.Rows.Item(e.RowIndex).Cells.Item(ENUM_DATAGRID_BLOGINF.blogID).Value.ToString() = "" Then
+                    Me.gldBlogInf.Rows.Item(e.RowIndex).Cells.Item(ENUM_DATAGRID_BLOGINF.blogID).Value = g_clsBLogAPI.GetAPIBlogID(index)
                 End If
 
             End If
@@ -653,7 +653,7 @@ Partial Public Class frmMain
             Dim gridview As DataGridView
             gridview = CType(sender, DataGridView)
             Select Case gridview.CurrentCell.ColumnIndex
-                Case Is = 0
+                Case ENUM_DATAGRID_BLOGINF.Delete
                     '--- 'DELETE'ボタン
                     '--- 最終行は処理を行わない
                     If gridview.CurrentCell.RowIndex > Me.gldBlogInf.RowCount - 2 Then Exit Sub
@@ -663,7 +663,7 @@ Partial Public Class frmMain
                         Me.m_DataTable.Rows.RemoveAt(gridview.CurrentCell.RowIndex)
                     End If
 
-                Case Is = 1
+                Case ENUM_DATAGRID_BLOGINF.clear
                     '--- 'CLEAR'ボタン
 
                     '--- 項目消去
@@ -688,7 +688,7 @@ Partial Public Class frmMain
                 Dim gridview As DataGridView
                 gridview = CType(sender, DataGridView)
                 Select Case gridview.CurrentCell.ColumnIndex
-                    Case Is = 0
+                    Case ENUM_DATAGRID_BLOGINF.Delete
                         '--- 'DELETE'ボタン
                         '--- 最終行は処理を行わない
                         If gridview.CurrentCell.RowIndex > Me.gldBlogInf.RowCount - 2 Then Exit Sub
@@ -698,7 +698,7 @@ Partial Public Class frmMain
                             Me.m_DataTable.Rows.RemoveAt(gridview.CurrentCell.RowIndex)
                         End If
 
-                    Case Is = 1
+                    Case ENUM_DATAGRID_BLOGINF.clear
                         '--- 'CLEAR'ボタン
 
                         '--- 項目消去

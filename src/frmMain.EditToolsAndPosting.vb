@@ -79,7 +79,7 @@ Partial Public Class frmMain
                     txtEditKijiDate.Text = txtSourceKijiDate.Text
 
                 Case "btnEditPreview"
-                    m_PreviewFilePath = CeratePreviewFile(txtEditKiji.Text, "Preview.html")
+                    m_PreviewFilePath = CeratePreviewFile(txtEditKiji.Text, PREVIEW_FILENAME)
                     frmPreview.ShowDialog()
 
                 Case "btnEditKijiReWrite"
@@ -285,14 +285,14 @@ Partial Public Class frmMain
         m_KijiFileToukouIndex = lstKijiFolder_Toukou.SelectedIndex + 1
         SetKijiInfList(lstKijiFile_Toukou, m_KijiFileToukouIndex)
         m_KijiInfToukouIndex = lstKijiFile_Toukou.SelectedIndex
-        SetToukouInf(0)
-        SetToukouInf(1)
+        SetToukouInf(ENUM_TOUKOULIST.blog)
+        SetToukouInf(ENUM_TOUKOULIST.kiji)
 
     End Sub
 
     Private Sub SetToukouInf(ByVal index As Integer)
         Select Case index
-            Case 0
+            Case ENUM_TOUKOULIST.blog
                 lblService.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.Service)
                 lblTitle.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.Title)
                 lblurl.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.url)
@@ -300,7 +300,7 @@ Partial Public Class frmMain
                 lblLogInId.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.LoginID)
                 lblLoginpass.Text = g_clsBLogAPI.GetBlogItem(m_BlogFileToukouIndex, m_BLogInfToukouIndex, ENUM_BLOGINF.LoginPass)
 
-            Case 1
+            Case ENUM_TOUKOULIST.kiji
                 txtKijiToukou.Text = g_clsKijiApi.GetKijiItem(m_KijiFileToukouIndex, m_KijiInfToukouIndex, ENUM_KIJIINF.Kiji)
                 lblKijiTitle.Text = g_clsKijiApi.GetKijiItem(m_KijiFileToukouIndex, m_KijiInfToukouIndex, ENUM_KIJIINF.KijiTitle)
         End Select
@@ -340,7 +340,7 @@ Partial Public Class frmMain
             lstKijiFolder_Toukou.Enabled = True
             lstKijiFile_Toukou.Enabled = True
         End If
-        SetToukouInf(1)
+        SetToukouInf(ENUM_TOUKOULIST.kiji)
 
     End Sub
 
@@ -359,13 +359,13 @@ Partial Public Class frmMain
                     ' The check page is built from empty text, and the article preview path is
                     ' cleared.
                     m_PreviewFilePath = ""
-                    m_NoUrlFilePath = CeratePreviewFile("", "Illegal_URL.html")
+                    m_NoUrlFilePath = CeratePreviewFile("", NOURL_FILENAME)
                     frmPreview.ShowDialog()
                 Case "btnToukouKijiPreview"
                     ' Only one of the two preview paths is set before the dialog opens, and the
                     ' other is cleared.
                     m_NoUrlFilePath = ""
-                    m_PreviewFilePath = CeratePreviewFile(txtKijiToukou.Text, "Preview.html")
+                    m_PreviewFilePath = CeratePreviewFile(txtKijiToukou.Text, PREVIEW_FILENAME)
                     frmPreview.ShowDialog()
             End Select
         Catch ex As Exception
@@ -494,14 +494,14 @@ Partial Public Class frmMain
                 Case "btnSelectPreview"
                     ' Each tab previews its own text box, and other tabs open no preview.
                     If TabMain.SelectedIndex = 1 Then
-                        m_PreviewFilePath = CeratePreviewFile(txtEditKiji.Text, "Preview.html")
+                        m_PreviewFilePath = CeratePreviewFile(txtEditKiji.Text, PREVIEW_FILENAME)
                         frmPreview.ShowDialog()
                     ElseIf TabMain.SelectedIndex = 2 Then
                         m_NoUrlFilePath = ""
-                        m_PreviewFilePath = CeratePreviewFile(txtKijiToukou.Text, "Preview.html")
+                        m_PreviewFilePath = CeratePreviewFile(txtKijiToukou.Text, PREVIEW_FILENAME)
                         frmPreview.ShowDialog()
                     ElseIf TabMain.SelectedIndex = 0 Then
-                        m_PreviewFilePath = CeratePreviewFile(txtEditKiji2.Text, "Preview.html")
+                        m_PreviewFilePath = CeratePreviewFile(txtEditKiji2.Text, PREVIEW_FILENAME)
                         frmPreview.ShowDialog()
                     End If
 
@@ -511,7 +511,7 @@ Partial Public Class frmMain
                     End If
                 Case "btnSelectKakunin"
                     m_PreviewFilePath = ""
-                    m_NoUrlFilePath = CeratePreviewFile("", "Illegal_URL.html")
+                    m_NoUrlFilePath = CeratePreviewFile("", NOURL_FILENAME)
                     frmPreview.ShowDialog()
                 Case "btnSelectToukou"
                     ProcKijiToukou()

@@ -358,13 +358,13 @@ Partial Public Class frmMain
                 Case "lstBlogInf_Toukou"
                     m_BLogInfToukouIndex = lst.SelectedIndex + 1
                     ' 0 refreshes from the selected blog and 1 from the selected article.
-                    Call SetToukouInf(0)
+                    Call SetToukouInf(ENUM_TOUKOULIST.blog)
                 Case "lstKijiFolder_Toukou"
                     m_KijiFileToukouIndex = lst.SelectedIndex + 1
                     Call SetKijiInfList(Me.lstKijiFile_Toukou, m_KijiFileToukouIndex)
                 Case "lstKijiFile_Toukou"
                     m_KijiInfToukouIndex = lst.SelectedIndex
-                    Call SetToukouInf(1)
+                    Call SetToukouInf(ENUM_TOUKOULIST.kiji)
             End Select
         Catch ex As Exception
 
@@ -556,11 +556,11 @@ Partial Public Class frmMain
                     ' text is kept. For example, "abcd" with SelectionStart 2 and item "X" gives
                     ' "abXcd".
                     Me.txtEditKiji.Text = Me.txtEditKiji.Text.Substring(0, Me.txtEditKiji.SelectionStart) _
-                                & g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, 0).Replace(vbCrLf, vbLf) _
+                                & g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, ENUM_KIJIINF.Kiji).Replace(vbCrLf, vbLf) _
                                 & Me.txtEditKiji.Text.Substring(Me.txtEditKiji.SelectionStart, Me.txtEditKiji.Text.Length - Me.txtEditKiji.SelectionStart)
                 ElseIf Me.TabMain.SelectedIndex = 0 Then
                     Me.txtEditKiji2.Text = Me.txtEditKiji2.Text.Substring(0, Me.txtEditKiji2.SelectionStart) _
-                                & g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, 0).Replace(vbCrLf, vbLf) _
+                                & g_clsKijiApi.GetKijiItem(m_KijiFileIndex, m_KijiInfIndex, ENUM_KIJIINF.Kiji).Replace(vbCrLf, vbLf) _
                                 & Me.txtEditKiji2.Text.Substring(Me.txtEditKiji2.SelectionStart, Me.txtEditKiji2.Text.Length - Me.txtEditKiji2.SelectionStart)
 
                 End If
@@ -633,13 +633,13 @@ Partial Public Class frmMain
                     ' keys 1 and 3.
                     strInf = _
                         (i + 1).ToString & "," & _
-                        dgvrowData.Cells(3).Value.ToString & "," & _
-                        dgvrowData.Cells(4).Value.ToString & "," & _
-                        dgvrowData.Cells(5).Value.ToString & "," & _
-                        dgvrowData.Cells(6).Value.ToString & "," & _
-                        dgvrowData.Cells(7).Value.ToString & "," & _
-                        dgvrowData.Cells(8).Value.ToString & "," & _
-                        dgvrowData.Cells(9).Value.ToString
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.Service).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.Title).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.url).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.endpoint).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.blogID).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.LoginID).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.LoginPass).Value.ToString
                     alUpdate.Add(strInf)
                 End If
             Next
@@ -696,13 +696,13 @@ Partial Public Class frmMain
                     ' The line layout matches BlogUpdate, so both write the same file format.
                     strInf = _
                         (i + 1).ToString & "," & _
-                        dgvrowData.Cells(3).Value.ToString & "," & _
-                        dgvrowData.Cells(4).Value.ToString & "," & _
-                        dgvrowData.Cells(5).Value.ToString & "," & _
-                        dgvrowData.Cells(6).Value.ToString & "," & _
-                        dgvrowData.Cells(7).Value.ToString & "," & _
-                        dgvrowData.Cells(8).Value.ToString & "," & _
-                        dgvrowData.Cells(9).Value.ToString
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.Service).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.Title).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.url).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.endpoint).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.blogID).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.LoginID).Value.ToString & "," & _
+                        dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.LoginPass).Value.ToString
                     g_alData.Add(strInf)
 
                 End If

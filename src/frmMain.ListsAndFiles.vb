@@ -12,19 +12,19 @@ Partial Public Class frmMain
     Default Public ReadOnly Property GetListSelectedIndex(ByVal index As Integer) As Integer
     Get
         Select Case index
-            Case 0
+            Case ENUM_LISTSELECTEDINDEX.blogfile
                 GetListSelectedIndex = m_BlogFileIndex
-            Case 1
+            Case ENUM_LISTSELECTEDINDEX.kijifile
                 GetListSelectedIndex = m_KijiFileIndex
-            Case 2
+            Case ENUM_LISTSELECTEDINDEX.kijiinf
                 GetListSelectedIndex = m_KijiInfIndex
-            Case 3
+            Case ENUM_LISTSELECTEDINDEX.blogfiletoukou
                 GetListSelectedIndex = m_BlogFileToukouIndex
-            Case 4
+            Case ENUM_LISTSELECTEDINDEX.bloginftoukou
                 GetListSelectedIndex = m_BLogInfToukouIndex
-            Case 5
+            Case ENUM_LISTSELECTEDINDEX.kijifiletoukou
                 GetListSelectedIndex = m_KijiFileToukouIndex
-            Case 6
+            Case ENUM_LISTSELECTEDINDEX.kijiinftoukou
                 GetListSelectedIndex = m_KijiInfToukouIndex
         End Select
 
@@ -202,7 +202,7 @@ Partial Public Class frmMain
                 ' Article indices here are 0-based, unlike the 1-based category loop in
                 ' SetKijiFileList. Column 1 of each item is what the list shows.
                 For i = 0 To g_clsKijiApi.GetKijiFileCount(index) - 1
-                    .Items.Add(g_clsKijiApi.GetKijiItem(index, i, 1))
+                    .Items.Add(g_clsKijiApi.GetKijiItem(index, i, ENUM_KIJIINF.KijiTitle))
                 Next
 
                 If .Items.Count > 0 Then

@@ -84,7 +84,7 @@ Partial Public Class frmMain
             ' avoids deleting a real row.
             If aryWork1.Count > 0 Then
                 Dim aryHeader() As String = aryWork1(0).ToString.Split(","c)
-                If aryHeader(0) = "キー番号" Then
+                If aryHeader(0) = CHECK_BLOGFILEINF_1 Then
                     aryWork1.Remove(g_clsBLogAPI.GetBLogInf(m_BlogFileIndex, 0))
                 End If
             End If

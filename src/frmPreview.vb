@@ -105,7 +105,7 @@ Public Class frmPreview
         Dim strUrl As String = ""
         Try
             '投稿先プレビューの場合投稿済みブログのURLを取得する
-            strUrl = g_clsBLogAPI.GetBlogItem(frmMain(3), frmMain(4), 3)
+            strUrl = g_clsBLogAPI.GetBlogItem(frmMain(ENUM_LISTSELECTEDINDEX.blogfiletoukou), frmMain(ENUM_LISTSELECTEDINDEX.bloginftoukou), ENUM_BLOGINF.url)
             Me.lblUrl.Text = strUrl
             Me.WebBrowser1.Navigate(New Uri(strUrl))
 

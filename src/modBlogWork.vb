@@ -16,13 +16,13 @@ Module modBlogWork
     ''' <summary>
     ''' Seven size values, "1" to "7".
     ''' </summary>
-    Public g_Size() As String = "1,2,3,4,5,6,7".Split(",")
+    Public g_Size() As String = SIZE_TABLE.Split(",")
     ''' <summary>
     ''' g_ColorWord and g_ColorValue are parallel: the name at index i goes with the value at index
     ''' i, and both have 8 entries.
     ''' </summary>
-    Public g_ColorWord() As String = "黒,赤,オレンジ,黄,緑,青,紫,白".Split(",")
-    Public g_ColorValue() As String = "#000000,#FF0000,#FFA500,#FFFF00,#00FF00,#0000FF,#A020F0,#FFFFFF".Split(",")
+    Public g_ColorWord() As String = COLORWORD_TABLE.Split(",")
+    Public g_ColorValue() As String = COLORVALUE_TABLE.Split(",")
 
     Public g_iButtonCheck As Integer
 
@@ -155,7 +155,7 @@ Module modBlogWork
                     ' Every row but the header (first field キー番号) gets a key from its position:
                     ' the row at index 2 gets 3, whatever it had. Split and Join use the same
                     ' comma, so the other fields come back as they were.
-                    If strTrim(0) <> "キー番号" Then
+                    If strTrim(0) <> CHECK_BLOGFILEINF_1 Then
                         strTrim(0) = (i + 1).ToString
                         aryList(i) = Join(strTrim, ",")
                     End If
@@ -302,20 +302,19 @@ Module modBlogWork
             ' the hits to iNum, and iNum comes back as the count found.
             GetRequestString(index, iNum, strKeyword, strRequestString)
             Dim val As String = ProcGet(index, strRequestString, strEncCode)
-            ' index is compared with string labels, which VB converts, so 0 matches "0". There is
-            ' no case for 5 here or in GetRequestString.
+            ' There is no case for rakuten_aff here or in GetRequestString.
             Select Case index
-                Case "0"
+                Case ENUM_RESTAPIINDEX.yahoo
                     strResult = GetYahooInf(val, iNum)
-                Case "1"
+                Case ENUM_RESTAPIINDEX.google
                     strResult = GetGoogleInf(val, iNum)
-                Case "2"
+                Case ENUM_RESTAPIINDEX.RssNavi
                     strResult = GetRSSNAVIInf(val, iNum)
-                Case "3"
+                Case ENUM_RESTAPIINDEX.youtube
                     strResult = GetYoutubeInf(val, iNum)
-                Case "4"
+                Case ENUM_RESTAPIINDEX.rakuten
                     strResult = GetRakutenInf(val, iNum)
-                Case "6"
+                Case ENUM_RESTAPIINDEX.amazon
                     strResult = GetAmazonInf(val, iNum)
             End Select
 
@@ -360,61 +359,61 @@ Module modBlogWork
             strTag = ""
 
             Select Case index
-                Case "0" 'Yahoo!ウェブ検索
-                    strHead = "http://search.yahoo.co.jp/search?fr=yjdnqp&"
-                    strDevID = "appid=" & g_clsIniInf.DEV_ID(0)
-                    strKeywordName = "query=" & HttpUtility.UrlEncode(strKeyWord)
+                Case ENUM_RESTAPIINDEX.yahoo 'Yahoo!ウェブ検索
+                    strHead = YAHOO_ENDPOINT
+                    strDevID = YAHOO_ID & g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.yahoo)
+                    strKeywordName = YAHOO_KEYWORD & HttpUtility.UrlEncode(strKeyWord)
                     strRequest = strHead & strDevID & "&" & strKeywordName
-                Case "1" 'Google
-                    strHead = "http://www.google.com/search?hl=ja&"
-                    strKeywordName = "q=" & HttpUtility.UrlEncode(strKeyWord)
+                Case ENUM_RESTAPIINDEX.google 'Google
+                    strHead = GOOGLE_ENDPOINT
+                    strKeywordName = GOOGLE_KEYWORD & HttpUtility.UrlEncode(strKeyWord)
                     strRequest = strHead & "NUM=100&" & strKeywordName & "&as_qdr=d&lr=lang_ja"
-                Case "2" 'RSSNAVI
-                    strHead = "http://www.rssnavi.jp/rss/?k=srch_feed"
-                    strKeywordName = "kw=" & HttpUtility.UrlEncode(strKeyWord)
-                    strNum = "n=" & iNum.ToString
+                Case ENUM_RESTAPIINDEX.RssNavi 'RSSNAVI
+                    strHead = RSSNAVI_ENDPOINT
+                    strKeywordName = RSSNAVI_KEYWORD & HttpUtility.UrlEncode(strKeyWord)
+                    strNum = RSSNAVI_NUM & iNum.ToString
                     strRequest = strHead & "&" & strNum & "&" & strKeywordName
-                Case "3" 'Youtube
-                    strHead = "http://youtube.com/api2_rest?"
-                    strDevID = "method=youtube.videos.list_by_tag"
+                Case ENUM_RESTAPIINDEX.youtube 'Youtube
+                    strHead = YOUTUBE_ENDPOINT
+                    strDevID = YOUTUBE_METHOD
                     ' An empty configured DEV_ID falls back to DEV_ID_DUMMY for the same slot.
-                    If g_clsIniInf.DEV_ID(3) = "" Then
-                        strAffiliateID = "dev_id=" & g_clsIniInf.DEV_ID_DUMMY(3)
+                    If g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.youtube) = "" Then
+                        strAffiliateID = YOUTUBE_ID & g_clsIniInf.DEV_ID_DUMMY(ENUM_RESTAPIINDEX.youtube)
                     Else
-                        strAffiliateID = "dev_id=" & g_clsIniInf.DEV_ID(3)
+                        strAffiliateID = YOUTUBE_ID & g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.youtube)
                     End If
                     strVer = ""
-                    strKeywordName = "tag=" & System.Web.HttpUtility.UrlEncode(strKeyWord)
+                    strKeywordName = YOUTUBE_KEYWORD & System.Web.HttpUtility.UrlEncode(strKeyWord)
                     strRequest = strHead & strDevID & "&" & strAffiliateID & "&" & strKeywordName
-                Case "4" '楽天
-                    strHead = "http://api.rakuten.co.jp/rws/1.10/rest?"
-                    strDevID = "operation=ItemSearch"
-                    If g_clsIniInf.DEV_ID(4) = "" Then
-                        strAffiliateID = "developerId=" & g_clsIniInf.DEV_ID_DUMMY(4)
+                Case ENUM_RESTAPIINDEX.rakuten '楽天
+                    strHead = RAKUTEN_ENDPOINT
+                    strDevID = RAKUTEN_METHOD
+                    If g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.rakuten) = "" Then
+                        strAffiliateID = RAKUTEN_ID & g_clsIniInf.DEV_ID_DUMMY(ENUM_RESTAPIINDEX.rakuten)
                     Else
-                        strAffiliateID = "developerId=" & g_clsIniInf.DEV_ID(4)
+                        strAffiliateID = RAKUTEN_ID & g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.rakuten)
                     End If
-                    ' DEV_ID(5) is read only as this extra parameter of case 4, just as DEV_ID(7)
-                    ' is for case 6.
-                    strVer = "affiliateId=" & g_clsIniInf.DEV_ID(5)
+                    ' The rakuten_aff slot is read only as this extra parameter of the rakuten case,
+                    ' just as amazon_aff is for the amazon case.
+                    strVer = RAKUTEN_AFFILIATEID & g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.rakuten_aff)
                     ' Here strNum carries the version. In this method the variable names only mark
                     ' positions in the query.
                     strNum = "version=2007-03-28"
-                    strKeywordName = "keyword=" & System.Web.HttpUtility.UrlEncode(strKeyWord)
-                    strSort = "sort=" & System.Web.HttpUtility.UrlEncode("random")
+                    strKeywordName = RAKUTEN_KEYWORD & System.Web.HttpUtility.UrlEncode(strKeyWord)
+                    strSort = RAKUTEN_SORT & System.Web.HttpUtility.UrlEncode("random")
                     strRequest = strHead & strAffiliateID & "&" & strVer & "&" & strDevID & "&" & strNum & "&" & strKeywordName & "&" & strSort
 
-                Case "6" 'Amazon商品検索API
-                    strHead = "http://ecs.amazonaws.jp/onca/xml?"
-                    strDevID = "Service=AWSECommerceService"
-                    If g_clsIniInf.DEV_ID(6) = "" Then
-                        strAffiliateID = "AWSAccessKeyId=" & g_clsIniInf.DEV_ID_DUMMY(6)
+                Case ENUM_RESTAPIINDEX.amazon 'Amazon商品検索API
+                    strHead = AMAZON_ENDPOINT
+                    strDevID = AMAZON_METHOD
+                    If g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.amazon) = "" Then
+                        strAffiliateID = AMAZON_ID & g_clsIniInf.DEV_ID_DUMMY(ENUM_RESTAPIINDEX.amazon)
                     Else
-                        strAffiliateID = "AWSAccessKeyId=" & g_clsIniInf.DEV_ID(6)
+                        strAffiliateID = AMAZON_ID & g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.amazon)
                     End If
                     strVer = "Version=2007-10-29"
-                    strTag = "AssociateTag=" & g_clsIniInf.DEV_ID(7)
-                    strKeywordName = "Keywords=" & System.Web.HttpUtility.UrlEncode(strKeyWord)
+                    strTag = AMAZON_AFFILIATEID & g_clsIniInf.DEV_ID(ENUM_RESTAPIINDEX.amazon_aff)
+                    strKeywordName = AMAZON_KEYWORD & System.Web.HttpUtility.UrlEncode(strKeyWord)
                     strRequest = strHead & strDevID & "&" & strAffiliateID & "&" & strVer & "&" & _
                         strTag & "&" & "Operation=ItemSearch&SearchIndex=Blended&" & strKeywordName & "&" & "ResponseGroup=Medium"
 
@@ -507,26 +506,26 @@ Module modBlogWork
 
 
             For i As Integer = 0 To piNum - 1
-                Start = val.IndexOf("<title>", glPos)
+                Start = val.IndexOf(RSSNAVI_TAG_TITLE_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<title>".Length
+                Start = Start + RSSNAVI_TAG_TITLE_S.Length
 
-                Ende = val.IndexOf("</title>", Start)
+                Ende = val.IndexOf(RSSNAVI_TAG_TITLE_E, Start)
                 If Ende < 0 Then Exit For
                 strTitle(i) = val.Substring(Start, Ende - Start)
                 ' glPos skips the closing tag plus one more character before the next search.
-                glPos = Ende + "</title>".Length + 1
+                glPos = Ende + RSSNAVI_TAG_TITLE_E.Length + 1
 
-                Start = val.IndexOf("<description>", glPos)
+                Start = val.IndexOf(RSSNAVI_TAG_DESCRIPTION_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<description>".Length
+                Start = Start + RSSNAVI_TAG_DESCRIPTION_S.Length
 
-                Ende = val.IndexOf("</description>", Start)
+                Ende = val.IndexOf(RSSNAVI_TAG_DESCRIPTION_E, Start)
                 If Ende < 0 Then Exit For
                 strDesc(i) = val.Substring(Start, Ende - Start)
 
                 iCnt = iCnt + 1
-                glPos = Ende + "</description>".Length + 1
+                glPos = Ende + RSSNAVI_TAG_DESCRIPTION_E.Length + 1
             Next
             For i As Integer = 0 To iCnt - 1
                 strResult = strResult & HtmlText(strTitle(i)) & "<br>" & vbNewLine
@@ -569,16 +568,16 @@ Module modBlogWork
             ReDim List(piNum)
 
             For i = 0 To piNum - 1
-                Start = val.IndexOf("<td class=""j"">", glPos)
+                Start = val.IndexOf(GOOGLE_TAG_CLASS_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<td class=""j"">".Length
+                Start = Start + GOOGLE_TAG_CLASS_S.Length
 
-                Ende = val.IndexOf("<span class=a>", Start)
+                Ende = val.IndexOf(GOOGLE_TAG_CLASS_E, Start)
                 If Ende < 0 Then Exit For
 
                 List(i) = val.Substring(Start, Ende - Start)
 
-                glPos = Ende + "<span class=a>".Length + 1
+                glPos = Ende + GOOGLE_TAG_CLASS_E.Length + 1
                 iCnt = iCnt + 1
             Next
 
@@ -586,7 +585,7 @@ Module modBlogWork
             For j = 0 To iCnt - 1
                 ' Tags are stripped before entity handling, so only the text between tags reaches
                 ' HtmlText.
-                List(j) = ReplaceSeiki(List(j), "</[a-zA-Z]+.*?>|<[a-zA-Z]+.*?>", "")
+                List(j) = ReplaceSeiki(List(j), SEIKI_REPLACE_HTMLTAG, "")
                 ' This drops a trailing "..." only. For "abc..." k is 3, which equals 6 - 3, so
                 ' "abc" is kept; a "..." inside the text stays.
                 k = List(j).LastIndexOf("...")
@@ -725,21 +724,21 @@ Module modBlogWork
             ReDim List(piNum)
 
             For i = 0 To piNum - 1
-                Start = val.IndexOf("<div class=""yschabstr"">", glPos)
+                Start = val.IndexOf(YAHOO_TAG_DIV_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<div class=""yschabstr"">".Length
+                Start = Start + YAHOO_TAG_DIV_S.Length
 
-                Ende = val.IndexOf("</div>", Start)
+                Ende = val.IndexOf(YAHOO_TAG_DIV_E, Start)
                 If Ende < 0 Then Exit For
 
                 List(i) = val.Substring(Start, Ende - Start)
 
-                glPos = Ende + "</div>".Length + 1
+                glPos = Ende + YAHOO_TAG_DIV_E.Length + 1
                 iCnt = iCnt + 1
             Next
             k = 0
             For j = 0 To iCnt - 1
-                List(j) = ReplaceSeiki(List(j), "</[a-zA-Z]+.*?>|<[a-zA-Z]+.*?>", "")
+                List(j) = ReplaceSeiki(List(j), SEIKI_REPLACE_HTMLTAG, "")
                 k = List(j).LastIndexOf("...")
                 If k >= 0 AndAlso k = List(j).Length - 3 Then
                     List(j) = List(j).Substring(0, k)
@@ -789,28 +788,28 @@ Module modBlogWork
             Dim i As Integer
 
             For i = 0 To piNum - 1
-                Start = val.IndexOf("<url>", glPos)
+                Start = val.IndexOf(YOUTUBE_TAG_URL_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<url>".Length
+                Start = Start + YOUTUBE_TAG_URL_S.Length
 
-                Ende = val.IndexOf("</url>", Start)
+                Ende = val.IndexOf(YOUTUBE_TAG_URL_E, Start)
                 If Ende < 0 Then Exit For
 
                 ListUrl(i) = val.Substring(Start, Ende - Start)
 
-                glPos = Ende + "</url>".Length + 1
+                glPos = Ende + YOUTUBE_TAG_URL_E.Length + 1
 
-                Start = val.IndexOf("<thumbnail_url>", glPos)
+                Start = val.IndexOf(YOUTUBE_TAG_IMG_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<thumbnail_url>".Length
+                Start = Start + YOUTUBE_TAG_IMG_S.Length
 
-                Ende = val.IndexOf("</thumbnail_url>", Start)
+                Ende = val.IndexOf(YOUTUBE_TAG_IMG_E, Start)
                 If Ende < 0 Then Exit For
 
                 ListImg(i) = val.Substring(Start, Ende - Start)
                 iCnt = iCnt + 1
 
-                glPos = Ende + "</thumbnail_url>".Length + 1
+                glPos = Ende + YOUTUBE_TAG_IMG_E.Length + 1
             Next
 
             For i = 0 To iCnt - 1
@@ -866,39 +865,39 @@ Module modBlogWork
             Dim i As Integer
 
             For i = 0 To piNum - 1
-                Start = val.IndexOf("<itemName>", glPos)
+                Start = val.IndexOf(RAKUTEN_TAG_TITLE_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<itemName>".Length
+                Start = Start + RAKUTEN_TAG_TITLE_S.Length
 
-                Ende = val.IndexOf("</itemName>", Start)
+                Ende = val.IndexOf(RAKUTEN_TAG_TITLE_E, Start)
                 If Ende < 0 Then Exit For
 
                 Listtitle(i) = val.Substring(Start, Ende - Start)
 
-                glPos = Ende + "</itemName>".Length + 1
+                glPos = Ende + RAKUTEN_TAG_TITLE_E.Length + 1
 
-                Start = val.IndexOf("<affiliateUrl>", glPos)
+                Start = val.IndexOf(RAKUTEN_TAG_AFFILIATEURL_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<affiliateUrl>".Length
+                Start = Start + RAKUTEN_TAG_AFFILIATEURL_S.Length
 
-                Ende = val.IndexOf("</affiliateUrl>", Start)
+                Ende = val.IndexOf(RAKUTEN_TAG_AFFILIATEURL_E, Start)
                 If Ende < 0 Then Exit For
 
                 ListUrl(i) = val.Substring(Start, Ende - Start)
 
-                glPos = Ende + "</affiliateUrl>".Length + 1
+                glPos = Ende + RAKUTEN_TAG_AFFILIATEURL_E.Length + 1
 
-                Start = val.IndexOf("<mediumImageUrl>", glPos)
+                Start = val.IndexOf(RAKUTEN_TAG_IMG_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<mediumImageUrl>".Length
+                Start = Start + RAKUTEN_TAG_IMG_S.Length
 
-                Ende = val.IndexOf("</mediumImageUrl>", Start)
+                Ende = val.IndexOf(RAKUTEN_TAG_IMG_E, Start)
                 If Ende < 0 Then Exit For
 
                 ListImg(i) = val.Substring(Start, Ende - Start)
                 iCnt = iCnt + 1
 
-                glPos = Ende + "</mediumImageUrl>".Length + 1
+                glPos = Ende + RAKUTEN_TAG_IMG_E.Length + 1
             Next
 
             For i = 0 To iCnt - 1
@@ -942,39 +941,39 @@ Module modBlogWork
             Dim i As Integer
 
             For i = 0 To piNum - 1
-                Start = val.IndexOf("<Title>", glPos)
+                Start = val.IndexOf(AMAZON_TAG_TITLE_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<Title>".Length
+                Start = Start + AMAZON_TAG_TITLE_S.Length
 
-                Ende = val.IndexOf("</Title>", Start)
+                Ende = val.IndexOf(AMAZON_TAG_TITLE_E, Start)
                 If Ende < 0 Then Exit For
 
                 Listtitle(i) = val.Substring(Start, Ende - Start)
 
                 ' This search starts from glPos, not from the end of the Title. So the URL taken
                 ' is the first one after the previous record.
-                Start = val.IndexOf("<DetailPageURL>", glPos)
+                Start = val.IndexOf(AMAZON_TAG_AFFILIATEURL_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<DetailPageURL>".Length
+                Start = Start + AMAZON_TAG_AFFILIATEURL_S.Length
 
-                Ende = val.IndexOf("</DetailPageURL>", Start)
+                Ende = val.IndexOf(AMAZON_TAG_AFFILIATEURL_E, Start)
                 If Ende < 0 Then Exit For
 
                 ListUrl(i) = val.Substring(Start, Ende - Start)
 
-                glPos = Ende + "</DetailPageURL>".Length + 1
+                glPos = Ende + AMAZON_TAG_AFFILIATEURL_E.Length + 1
 
-                Start = val.IndexOf("<URL>", glPos)
+                Start = val.IndexOf(AMAZON_TAG_IMG_S, glPos)
                 If Start < 0 Then Exit For
-                Start = Start + "<URL>".Length
+                Start = Start + AMAZON_TAG_IMG_S.Length
 
-                Ende = val.IndexOf("</URL>", Start)
+                Ende = val.IndexOf(AMAZON_TAG_IMG_E, Start)
                 If Ende < 0 Then Exit For
 
                 ListImg(i) = val.Substring(Start, Ende - Start)
                 iCnt = iCnt + 1
 
-                glPos = Ende + "</URL>".Length + 1
+                glPos = Ende + AMAZON_TAG_IMG_E.Length + 1
             Next
 
             For i = 0 To iCnt - 1
@@ -1007,7 +1006,7 @@ Module modBlogWork
         Dim aryList As New ArrayList()
         ' Element 0 is the prompt, so file rows start at index 1. That is why saved indices below
         ' 1 mean nothing is selected.
-        aryList.Add("▼選択してください")
+        aryList.Add(COMBO_TOP_NOTSELECT)
         ' Any error, such as a file name shorter than five characters, ends the search. The method
         ' then returns what aryList holds, which is at least the prompt.
         Try

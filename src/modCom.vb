@@ -350,7 +350,7 @@ Module modCom
     Public Const DATAGRID_COL_LOGINPASS As String = "colLoginPass"
 
     '共通　プレビューファイル名
-    Public Const PREVIE_FILENAME As String = "Preview.html"
+    Public Const PREVIEW_FILENAME As String = "Preview.html"
     Public Const NOURL_FILENAME As String = "Illegal_URL.html"
 
     '共通　ツールバー使用テーブル
