@@ -28,7 +28,6 @@ Public Class clsBlogAPI
             e6_NumberOfPosts = 0
             e7_EncodingType = ""
             e8_postData = ""
-            Return
         End Sub
     End Structure 'APIINF
 
@@ -381,7 +380,7 @@ Public Class clsBlogAPI
                 For Each strFileName In strFiles             'For all files of blog.
                     cls.InitProc(m_strErrorLogFile, m_colServiceName)
                     If Not cls.ReadBlogInf(strBlogFile) Then
-                        m_clsErrorMan.LastErrorMsg() = cls.ErrInf.LastErrorMsg
+                        m_clsErrorMan.LastErrorMsg = cls.ErrInf.LastErrorMsg
                         Exit Try
                     End If
                     Exit For
@@ -663,7 +662,7 @@ Public Class clsBlogAPI
 
             If index > 0 And m_colApiInf.Count >= index Then
                 clsApiInf = m_colApiInf(index)
-                strItem = clsApiInf.e1_Service.ToString.Split(",")
+                strItem = clsApiInf.e1_Service.Split(",")
                 strVal = strItem(0)
             End If
 
@@ -679,7 +678,7 @@ Public Class clsBlogAPI
 
             If index > 0 And m_colApiInf.Count >= index Then
                 apiInf = m_colApiInf(index)
-                strItem = apiInf.e3_RequestUrl.ToString.Split(",")
+                strItem = apiInf.e3_RequestUrl.Split(",")
                 strVal = strItem(0)
             End If
 
@@ -695,7 +694,7 @@ Public Class clsBlogAPI
 
             If index > 0 And m_colApiInf.Count >= index Then
                 apiInf = m_colApiInf(index)
-                strItem = apiInf.e5_BlogID.ToString.Split(",")
+                strItem = apiInf.e5_BlogID.Split(",")
                 strVal = strItem(0)
             End If
 
@@ -838,13 +837,13 @@ Public Class clsBlogAPI
             clsBlogInf = m_colBlogInf(FIleIndex)
             strService = clsBlogInf.GetBlogItem(BlogIndex, clsBlogAPI.ENUM_BLOGINF.Service)
 
-            ' check 1
+            'サービスチェック
             If Not CheckService(strService) Then
                 Me.m_clsErrorMan.LastErrorMsg = "不正なサービス元です。" & vbCrLf & "サービス元を確認後再度登録処理を行ってください。"
                 Return bRtn
             End If
 
-            ' check 2
+            'Api情報の取得
             apiInf = New APIINF
             If Not GetAPiInf(strService, "w", apiInf) Then
                 Me.m_clsErrorMan.LastErrorMsg = "記事投稿処理に関する定義情報が不正です。"
@@ -937,7 +936,6 @@ Public Class clsBlogAPI
         ' Exceptions from the Replace calls are ignored. With Nothing as input, Nothing is
         ' returned.
         Dim strRtn As String = strKiji
-        Dim ex As Exception
 
         Try
             ' "&" must be replaced first. If done later, the "&" inside an already produced "&lt;"
@@ -947,7 +945,7 @@ Public Class clsBlogAPI
             strRtn = strRtn.Replace(">", "&gt;")
             strRtn = strRtn.Replace("'", "&apos;")
             strRtn = strRtn.Replace("""", "&quot;")
-        Catch ex
+        Catch ex As Exception
             ' 無処理
         End Try
 
@@ -963,7 +961,6 @@ Public Class clsBlogAPI
                                     ByRef useApiInf As APIINF) As String
         Dim strRtn As String = ""
         Dim arr1(9), arr2(5), arr3(5), arr4(5) As String
-        Dim ex As Exception
         Dim CurrentMethod As System.Reflection.MethodBase
         Dim strService As String
 
@@ -1165,7 +1162,7 @@ Public Class clsBlogAPI
                             arr4(4), arr4(5), _
                             useApiInf.e6_NumberOfPosts)
             End If
-        Catch ex
+        Catch ex As Exception
             CurrentMethod = System.Reflection.MethodBase.GetCurrentMethod()
             m_clsFileMan.WriteFile(m_strErrorLogFile, Now.ToString & " " & _
                 CurrentMethod.DeclaringType.FullName.ToString.PadRight(10) & "-" & _
@@ -1201,8 +1198,6 @@ Public Class clsBlogAPI
         Dim xNodes As System.Collections.IEnumerator, xLink As System.Xml.XmlNode
         Dim yNodes As System.Collections.IEnumerator, xA As System.Xml.XmlAttribute
         Dim objWebRequest As System.Net.HttpWebRequest
-        Dim ex As Exception
-        Dim ex2 As Exception
         Dim CurrentMethod As System.Reflection.MethodBase
 
         Try
@@ -1305,10 +1300,10 @@ Public Class clsBlogAPI
                     CurrentMethod.DeclaringType.FullName.ToString.PadRight(10) & "-" & _
                     CurrentMethod.Name.ToString.PadRight(20) & ": " & _
                     m_clsErrorMan.LastErrorMsg)
-            Catch ex
+            Catch ex As Exception
             End Try
 
-        Catch ex2
+        Catch ex2 As Exception
             ' Network, HTTP status and XML parse errors from the login request end here. The
             ' exception text is placed before the fixed message so the cause reaches the user.
             CurrentMethod = System.Reflection.MethodBase.GetCurrentMethod()
@@ -1317,7 +1312,6 @@ Public Class clsBlogAPI
                 CurrentMethod.DeclaringType.FullName.ToString.PadRight(10) & "-" & _
                 CurrentMethod.Name.ToString.PadRight(20) & ": " & _
                 m_clsErrorMan.LastErrorMsg)
-            m_clsErrorMan.LastErrorMsg = m_clsErrorMan.LastErrorMsg
         End Try
 
         ' An empty string means failure, and ProcPost tests for exactly that. Any other value is
@@ -1340,8 +1334,6 @@ Public Class clsBlogAPI
         Dim strEndpoint As String
         Dim strwsse As String
         Dim resStream As Stream
-        Dim ex As Exception
-        Dim ex2 As Exception
         Dim CurrentMethod As System.Reflection.MethodBase
 
         ' Every exception, including the one rethrown from the response block, ends in the outer
@@ -1400,7 +1392,7 @@ Public Class clsBlogAPI
 
                 xd.Load(resStream)
 
-            Catch ex
+            Catch ex As Exception
                 Throw ex
 
             Finally
@@ -1409,7 +1401,7 @@ Public Class clsBlogAPI
                 End If
             End Try
 
-            strReturn = xd.InnerText.ToString
+            strReturn = xd.InnerText
 
             ' A successful XML-RPC reply has /methodResponse/params. A fault reply or any other
             ' document lacks it and is reported as a failure, together with all of the reply's
@@ -1422,7 +1414,6 @@ Public Class clsBlogAPI
                     CurrentMethod.DeclaringType.FullName.ToString.PadRight(10) & "-" & _
                     CurrentMethod.Name.ToString.PadRight(20) & ": " & _
                     m_clsErrorMan.LastErrorMsg)
-                m_clsErrorMan.LastErrorMsg = m_clsErrorMan.LastErrorMsg
                 Exit Try
             End If
 
@@ -1437,14 +1428,13 @@ Public Class clsBlogAPI
                         CurrentMethod.DeclaringType.FullName.ToString.PadRight(10) & "-" & _
                         CurrentMethod.Name.ToString.PadRight(20) & ": " & _
                         m_clsErrorMan.LastErrorMsg)
-                    m_clsErrorMan.LastErrorMsg = m_clsErrorMan.LastErrorMsg
                     Exit Try
                 End If
             Next
 
             bRtn = True
 
-        Catch ex2
+        Catch ex2 As Exception
             CurrentMethod = System.Reflection.MethodBase.GetCurrentMethod()
             m_clsErrorMan.LastErrorMsg = "投稿処理に失敗しました。" & vbCrLf & ex2.Message
             m_clsFileMan.WriteFile(m_strErrorLogFile, Now.ToString & " " & _

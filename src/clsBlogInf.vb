@@ -298,7 +298,7 @@ Public Class clsBlogInf
                 aryComma = m_aryBlogInf(BlogIndex).ToString().Split(CChar(","))
 
                 If ItemIndex >= 0 AndAlso aryComma.Length > ItemIndex Then
-                    aryComma(ItemIndex) = val.ToString
+                    aryComma(ItemIndex) = val
                     m_aryBlogInf(BlogIndex) = Join(aryComma, ",")
                 End If
             End If

@@ -140,7 +140,6 @@ Public Class clsFileMan
 
         Dim blnRet As Boolean = False
         Try
-            Dim fileMan As Microsoft.VisualBasic.MyServices.FileSystemProxy = My.Computer.FileSystem
             Dim reader As System.IO.StreamReader     'ファイルを読み込むためのStreamReader
 
             Dim strLine As String
@@ -157,9 +156,6 @@ Public Class clsFileMan
             reader.Close()
             ' ReadRecord and GetLength read the list that was last filled.
             Me.aryFileData = aryFileData
-
-            'オブジェクト破棄
-            fileMan = Nothing
 
             blnRet = True
 
@@ -194,7 +190,6 @@ Public Class clsFileMan
             ' Only a path equal to the one given to SetErrorLogFilePath, compared as exact text,
             ' is size-checked; past 1,000,000 bytes it is deleted and the append below starts a
             ' new file.
-            Dim fileMan As Microsoft.VisualBasic.MyServices.FileSystemProxy = My.Computer.FileSystem
 
             'エラーログの場合
             If strSourceFilePath = m_ErrorLogFilePath Then
@@ -212,9 +207,6 @@ Public Class clsFileMan
             ' each entry with a line break.
             writer.WriteLine(strText)
             writer.Close()
-
-            'オブジェクト破棄
-            fileMan = Nothing
 
             blnRet = True
 

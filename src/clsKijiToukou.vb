@@ -572,7 +572,7 @@ Public Class clsKijiToukou
                                                 ByRef clsBlog As clsBlogInf, _
                                                 ByVal BlogIndex As Integer) As String
         ' On success, returns the X-WSSE header value and also stores the found link's href as the
-        ' blog's SendEndPoint. Returns "" when no matching link exists. Network and parse errors
+        ' blog's endpoint. Returns "" when no matching link exists. Network and parse errors
         ' are logged, copied to LastErrorMsg and rethrown.
         LoginService = ""
 
@@ -758,7 +758,7 @@ Public Class clsKijiToukou
         Dim objResponseStream As System.IO.Stream
         Dim rtn As Boolean
         ' rtn stays False until every check has passed, so each Exit Try path ends with False.
-        rtn = ProcPost
+        rtn = False
 
         Try
             ' "atom" methods sign in first: LoginService stores the posting link it finds as the
@@ -839,7 +839,7 @@ Public Class clsKijiToukou
 
             ' InnerText joins every text node, for example the text of an XML-RPC fault, for use
             ' in the error message.
-            strResponse = xDoc2.InnerText.ToString
+            strResponse = xDoc2.InnerText
 
             'XML解析
             objNode = xDoc2.SelectSingleNode("/methodResponse/params")

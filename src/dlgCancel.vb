@@ -104,13 +104,11 @@ Public Class dlgCancel
     ''' </summary>
     Private Shared Sub procKijiToukou_Thread()
 
-        Dim TouKourslt As Boolean = False
         Try
 
             If clsKijiToukou.KijiToukou() = False Then
                 Exit Sub
             End If
-            TouKourslt = True
 
         Catch ex As Exception
             ' Kept for Timer1_Tick, which counts a try with no error message as a success.

@@ -9,15 +9,15 @@ Public Class dlgDefaultBKInfo
         Select Case btn.Name
             Case "btnBlog"
                 If fldOpen.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    txtBlogDefaultFolder.Text = fldOpen.SelectedPath.ToString
+                    txtBlogDefaultFolder.Text = fldOpen.SelectedPath
                     ' Picking a folder changes the in-memory setting straight away; the file is
                     ' written only on OK.
-                    g_clsIniInf.SetDefaultBlogFolder(fldOpen.SelectedPath.ToString)
+                    g_clsIniInf.SetDefaultBlogFolder(fldOpen.SelectedPath)
                 End If
             Case "btnKiji"
                 If fldOpen.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    txtKijiDefaultFolder.Text = fldOpen.SelectedPath.ToString
-                    g_clsIniInf.SetDefaultKijiFolder(fldOpen.SelectedPath.ToString)
+                    txtKijiDefaultFolder.Text = fldOpen.SelectedPath
+                    g_clsIniInf.SetDefaultKijiFolder(fldOpen.SelectedPath)
                 End If
             Case "OK_Button"
                 ' A failed save has shown its message; the dialog stays open.

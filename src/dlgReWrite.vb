@@ -160,7 +160,6 @@ Public Class dlgReWrite
             With modCom.g_clsIniInf
                 Dim idx1 As Integer = 0
 
-                idx1 = 0
                 If Me.chkGetKijiInf.Checked Then idx1 = 1
                 ' Each value is cached with SetReplaceInf only after its file write succeeds, so
                 ' the in-memory settings never get ahead of the file. The first failure stops the
@@ -248,7 +247,7 @@ Public Class dlgReWrite
                 End If
 
                 idx1 = Me.cmbUrl.SelectedIndex
-                If Not .WriteReplaceIndex(cmbUrl.SelectedIndex, "list", 5, 0) Then
+                If Not .WriteReplaceIndex(idx1, "list", 5, 0) Then
                     strMessage = "定義の書き込み処理に失敗しました。"
                     Exit Try
                 Else

@@ -1,5 +1,4 @@
 Imports AutoBlog.modCom
-Imports Win32API
 Imports Microsoft.Win32.SafeHandles
 Imports System.Runtime.InteropServices
 Partial Public Class frmMain
@@ -12,36 +11,30 @@ Partial Public Class frmMain
     Private Sub contextCat_Click(ByVal sender As Object, ByVal e As EventArgs) _
 Handles contextSelectAll.Click, contextCat.Click, contextCopy.Click, contextPaste.Click, contextUndo.Click, contextRedo.Click
 
-        Dim tsmiTmp As System.Windows.Forms.ToolStripMenuItem = CType(sender, System.Windows.Forms.ToolStripMenuItem)
-        Dim strEditKiji As String = ""
-        Dim icnt As Integer = 0
+        Dim tsmiItem As System.Windows.Forms.ToolStripMenuItem = CType(sender, System.Windows.Forms.ToolStripMenuItem)
         ' Tab 1 edits txtEditKiji and tab 0 edits txtEditKiji2; on any other tab the commands act
-        ' on txtEditKiji. Both tabs use m_aryEditKiji.
-        Dim txtEditKiji As RichTextBox = Me.txtEditKiji
-        Dim _EditKijiAry As ArrayList = m_aryEditKiji
+        ' on txtEditKiji.
+        Dim txtTarget As RichTextBox = Me.txtEditKiji
         If Me.TabMain.SelectedIndex = 1 Then  '第二編集画面
-            txtEditKiji = Me.txtEditKiji
-            _EditKijiAry = m_aryEditKiji
+            txtTarget = Me.txtEditKiji
         ElseIf Me.TabMain.SelectedIndex = 0 Then   '第一編集
-            txtEditKiji = Me.txtEditKiji2
-            _EditKijiAry = m_aryEditKiji
+            txtTarget = Me.txtEditKiji2
         End If
-        icnt = CType(txtEditKiji, RichTextBox).SelectionStart
         '選択項目によって分岐
-        Select Case tsmiTmp.Name
+        Select Case tsmiItem.Name
             Case "contextSelectAll"
-                CType(txtEditKiji, RichTextBox).SelectAll()
+                txtTarget.SelectAll()
             Case "contextCat"
-                CType(txtEditKiji, RichTextBox).Cut()
+                txtTarget.Cut()
             Case "contextCopy"
-                CType(txtEditKiji, RichTextBox).Copy()
+                txtTarget.Copy()
             Case "contextPaste"
                 ' The plain Unicode text is pasted: Mono's rich text copy of Japanese text pastes back garbled.
-                CType(txtEditKiji, RichTextBox).Paste(DataFormats.GetFormat(DataFormats.UnicodeText))
+                txtTarget.Paste(DataFormats.GetFormat(DataFormats.UnicodeText))
             Case "contextUndo"
-                CType(txtEditKiji, RichTextBox).Undo()
+                txtTarget.Undo()
             Case "contextRedo"
-                CType(txtEditKiji, RichTextBox).Redo()
+                txtTarget.Redo()
         End Select
 
     End Sub

@@ -12,16 +12,14 @@ Partial Public Class frmMain
                 If Not txtEditKiji.Text = "" Then
                     ' An empty search text makes String.Replace throw; the Catch below swallows
                     ' it, so nothing changes.
-                    txtEditKiji.Text = txtEditKiji.Text.ToString.Replace(strBefore, strAfter)
+                    txtEditKiji.Text = txtEditKiji.Text.Replace(strBefore, strAfter)
                 End If
 
             Else
 
                 If Not txtEditKiji.SelectedText = "" Then
-                    Dim text As String
-                    text = txtEditKiji.SelectedText
                     ' Assigning SelectedText replaces just the selected range.
-                    txtEditKiji.SelectedText = text.Replace(strBefore, strAfter)
+                    txtEditKiji.SelectedText = txtEditKiji.SelectedText.Replace(strBefore, strAfter)
                 End If
             End If
         Catch ex As Exception
@@ -112,7 +110,7 @@ Partial Public Class frmMain
         Dim strArray() As String
         ' Splitting on line feeds and joining with them again rebuilds the same text in the
         ' builder that the scan below edits.
-        strArray = sText.Text.ToString.Split(vbLf)
+        strArray = sText.Text.Split(vbLf)
         Dim strBefore As String
         Dim strAfter As String
         Dim intStart As Integer
@@ -168,7 +166,7 @@ Partial Public Class frmMain
     Private Sub SetLink2(ByRef sText As RichTextBox)
         Dim BuildStr As New StringBuilder
         Dim strArray() As String
-        strArray = sText.Text.ToString.Split(vbLf)
+        strArray = sText.Text.Split(vbLf)
         Dim strBefore As String
         Dim strAfter As String
         Dim intStart As Integer
@@ -308,7 +306,6 @@ Partial Public Class frmMain
 
     Private Function ProcKijiToukou() As Boolean
         Dim flgDialog As Boolean = False
-        Dim flgResult As Boolean = flgDialog
         Try
             ' These are set before ShowDialog because the modal dialog runs before any later
             ' assignment would take effect.
@@ -324,8 +321,7 @@ Partial Public Class frmMain
             flgDialog = True
         Catch ex As Exception
         End Try
-        flgResult = flgDialog
-        Return flgResult
+        Return flgDialog
     End Function
     Private Sub chkWriteKiji_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 

@@ -234,7 +234,7 @@ Partial Public Class frmMain
 
             'フォントサイズコンボの値をセット
             For i = 0 To g_Size.Length - 1
-                Me.cmbFontSize.Items.Add(g_Size(i).ToString)
+                Me.cmbFontSize.Items.Add(g_Size(i))
             Next
             ' If g_Size is empty, setting index 0 throws and the color combos are not filled.
             Me.cmbFontSize.SelectedIndex = 0
@@ -243,8 +243,8 @@ Partial Public Class frmMain
             For i = 0 To g_ColorWord.Length - 1
                 ' Both color combos get the same list, so the same index gives the same color
                 ' word.
-                Me.cmbFontColor.Items.Add(g_ColorWord(i).ToString)
-                Me.cmbBackColor.Items.Add(g_ColorWord(i).ToString)
+                Me.cmbFontColor.Items.Add(g_ColorWord(i))
+                Me.cmbBackColor.Items.Add(g_ColorWord(i))
             Next
             Me.cmbFontColor.SelectedIndex = 0
             Me.cmbBackColor.SelectedIndex = 0
@@ -269,7 +269,7 @@ Partial Public Class frmMain
             With Me.lstBlogFile
                 .Items.Clear()
                 For i = 0 To g_clsBLogAPI.GetBlogFileCount - 1
-                    .Items.Add(g_clsBLogAPI(i).ToString)
+                    .Items.Add(g_clsBLogAPI(i))
                 Next
                 If .Items.Count > 0 Then
                     ' The first item is selected when there is one, and none otherwise.

@@ -70,7 +70,6 @@ Public Class frmPreview
     '確認画面の場合
     Private Sub ProcKakunin()
         Dim strUrlFileName As String
-        Dim strDefHtml As String = ""
 
         strUrlFileName = frmMain.GetNoUrlFileName '投稿先プレビュー
 

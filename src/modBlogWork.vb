@@ -349,15 +349,6 @@ Module modBlogWork
             Dim strSort As String = ""
             Dim strTag As String = ""
 
-            strHead = ""
-            strDevID = ""
-            strAffiliateID = ""
-            strKeywordName = ""
-            strVer = ""
-            strNum = ""
-            strSort = ""
-            strTag = ""
-
             Select Case index
                 Case ENUM_RESTAPIINDEX.yahoo 'Yahoo!ウェブ検索
                     strHead = YAHOO_ENDPOINT
@@ -1147,14 +1138,12 @@ Module modBlogWork
     Public Function g_ProcKijiReWrite_TXT(ByVal txt As RichTextBox) As String
 
         Dim KijiBuff As String = txt.Text
-        Dim strConv As String = KijiBuff
         Dim strBuff As String = ""
 
         txt.BackColor = Color.White
         txt.ForeColor = Color.Black
 
         SetReplaceInf()
-        Dim aryList As New ArrayList()
 
         ' The order is fixed: lists 1 to 4, then free texts 1 to 3, then the anchor text. Each
         ' pass works on the output of the one before.
@@ -1178,8 +1167,7 @@ Module modBlogWork
         txt.Text = ReplaceSeiki_ReWrite(txt.Text, g_ReplaceInf.unkerurltextB, strBuff)
         ' The box now holds the rewritten text, but the value returned is the text from before the
         ' rewrite.
-        strConv = KijiBuff
-        Return strConv
+        Return KijiBuff
     End Function
 
     '***********************************************
