@@ -40,7 +40,7 @@ Public Class clsApiMan
     '       TRUE            :値の設定に成功した
     '       FALSE           :値の設定に失敗した
     '*********************************************************************************************************************
-    Public Declare Ansi Function WritePrivateProfileString Lib "Kernel32" Alias "WritePrivateProfileStringA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpDefault As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As UInteger
+    Public Declare Ansi Function WritePrivateProfileString Lib "Kernel32" Alias "WritePrivateProfileStringA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpString As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As UInteger
 
     '/////////////////////////////////////////////////////////////////////////////////////////////////////////////////////
     '//

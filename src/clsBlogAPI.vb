@@ -413,7 +413,7 @@ Public Class clsBlogAPI
         Dim clsBlogTarget As clsBlogInf
         Dim colBlogInf As Collection
         Dim i As Integer
-        Dim Index1 As Integer
+        Dim intOldIndex As Integer
         Dim CurrentMethod As System.Reflection.MethodBase
 
         Try
@@ -429,8 +429,8 @@ Public Class clsBlogAPI
 
             ' Replace value
             For i = 0 To clsBlogTarget.GetBlogCount - 1
-                Index1 = CType(arySort(i), Integer)
-                clsBlogSort.SetBlogItem(i, clsBlogTarget.GetBlogItem(Index1))
+                intOldIndex = CType(arySort(i), Integer)
+                clsBlogSort.SetBlogItem(i, clsBlogTarget.GetBlogItem(intOldIndex))
             Next
 
             ' Set sorted data
@@ -515,21 +515,18 @@ Public Class clsBlogAPI
     End Function
 
     ''' <summary>
-    ''' Copies items 0 to 7, keycode through LoginPass, from entry intBlogIndex2 of clsbloginf2 into
-    ''' entry intBlogIndex1 of clsbloginf1. Both may be the same object.
+    ''' Copies items 0 to 7, keycode through LoginPass, from entry intBlogIndexSrc of clsBlogInfSrc
+    ''' into entry intBlogIndexDest of clsBlogInfDest. Both may be the same object.
     ''' </summary>
-    Public Sub CopyClsBlogInf(ByVal intBlogIndex1 As Integer, ByRef clsbloginf1 As clsBlogInf, ByVal intBlogIndex2 As Integer, ByRef clsbloginf2 As clsBlogInf)
-        Dim cls As clsBlogInf
-        cls = clsbloginf1
-        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.keycode, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.keycode))
-        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.Service, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.Service))
-        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.Title, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.Title))
-        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.url, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.url))
-        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.endpoint, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.endpoint))
-        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.blogID, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.blogID))
-        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.LoginID, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.LoginID))
-        cls.SetBlogItem(intBlogIndex1, ENUM_BLOGINF.LoginPass, clsbloginf2.GetBlogItem(intBlogIndex2, ENUM_BLOGINF.LoginPass))
-        cls = Nothing
+    Public Sub CopyClsBlogInf(ByVal intBlogIndexDest As Integer, ByRef clsBlogInfDest As clsBlogInf, ByVal intBlogIndexSrc As Integer, ByRef clsBlogInfSrc As clsBlogInf)
+        clsBlogInfDest.SetBlogItem(intBlogIndexDest, ENUM_BLOGINF.keycode, clsBlogInfSrc.GetBlogItem(intBlogIndexSrc, ENUM_BLOGINF.keycode))
+        clsBlogInfDest.SetBlogItem(intBlogIndexDest, ENUM_BLOGINF.Service, clsBlogInfSrc.GetBlogItem(intBlogIndexSrc, ENUM_BLOGINF.Service))
+        clsBlogInfDest.SetBlogItem(intBlogIndexDest, ENUM_BLOGINF.Title, clsBlogInfSrc.GetBlogItem(intBlogIndexSrc, ENUM_BLOGINF.Title))
+        clsBlogInfDest.SetBlogItem(intBlogIndexDest, ENUM_BLOGINF.url, clsBlogInfSrc.GetBlogItem(intBlogIndexSrc, ENUM_BLOGINF.url))
+        clsBlogInfDest.SetBlogItem(intBlogIndexDest, ENUM_BLOGINF.endpoint, clsBlogInfSrc.GetBlogItem(intBlogIndexSrc, ENUM_BLOGINF.endpoint))
+        clsBlogInfDest.SetBlogItem(intBlogIndexDest, ENUM_BLOGINF.blogID, clsBlogInfSrc.GetBlogItem(intBlogIndexSrc, ENUM_BLOGINF.blogID))
+        clsBlogInfDest.SetBlogItem(intBlogIndexDest, ENUM_BLOGINF.LoginID, clsBlogInfSrc.GetBlogItem(intBlogIndexSrc, ENUM_BLOGINF.LoginID))
+        clsBlogInfDest.SetBlogItem(intBlogIndexDest, ENUM_BLOGINF.LoginPass, clsBlogInfSrc.GetBlogItem(intBlogIndexSrc, ENUM_BLOGINF.LoginPass))
     End Sub
 
     Public Function GetBlogFileCount() As Integer
@@ -829,7 +826,7 @@ Public Class clsBlogAPI
         Dim bRtn As Boolean = False
         Dim clsBlogInf As clsBlogInf
         Dim postData As String, strService As String
-        Dim strData As String, strKiji2 As String, strTitle2 As String
+        Dim strDate As String, strKiji2 As String, strTitle2 As String
         Dim apiInf As APIINF
         Dim CurrentMethod As System.Reflection.MethodBase
 
@@ -856,9 +853,9 @@ Public Class clsBlogAPI
             'refinement
             strTitle2 = ConvertEntityTag(strTitle)
             strKiji2 = ConvertEntityTag(strKiji)
-            strData = "<dateTime.iso8601>" & dtDate.ToString("yyyyMMddTHH:mm:ss") & "</dateTime.iso8601>"
+            strDate = "<dateTime.iso8601>" & dtDate.ToString("yyyyMMddTHH:mm:ss") & "</dateTime.iso8601>"
             'Create post data
-            postData = CreatePostData(clsBlogInf, BlogIndex, strTitle2, strKiji2, strData, apiInf)
+            postData = CreatePostData(clsBlogInf, BlogIndex, strTitle2, strKiji2, strDate, apiInf)
 
             ' 投稿処理
             If Not ProcPost(clsBlogInf, apiInf, postData, BlogIndex) Then
@@ -1183,14 +1180,14 @@ Public Class clsBlogAPI
         Dim strUserName As String
         Dim strPassword As String
         Dim strWsse As String
-        Dim strShaObj As String
+        Dim strPasswordDigest As String
         Dim shaObj As System.Security.Cryptography.SHA1CryptoServiceProvider
         Dim objStreamReader As StreamReader
         Dim objStream As Stream
-        Dim strEncodedString As String
+        Dim strResult As String
         Dim strNonce As String
-        Dim strNow As Date
-        Dim strCreate As String
+        Dim dtNow As Date
+        Dim strCreated As String
         Dim rand As System.Security.Cryptography.RNGCryptoServiceProvider
         Dim randByte(0) As Byte
         Dim xd As System.Xml.XmlDocument
@@ -1214,11 +1211,11 @@ Public Class clsBlogAPI
 
             'Create for digest password
             shaObj = New System.Security.Cryptography.SHA1CryptoServiceProvider
-            strNow = DateTime.UtcNow
+            dtNow = DateTime.UtcNow
             ' Created is both hashed into the digest and sent in the header, so it is formatted
             ' once and reused. "T" and "Z" are not format specifiers here and are copied as
             ' literal characters.
-            strCreate = strNow.ToString("yyyy-MM-ddTHH:mm:ssZ")
+            strCreated = dtNow.ToString("yyyy-MM-ddTHH:mm:ssZ")
             rand = New System.Security.Cryptography.RNGCryptoServiceProvider
             strNonce = ""
             ' The nonce is 20 decimal digits. Each digit is one random byte reduced Mod 9, so
@@ -1231,31 +1228,31 @@ Public Class clsBlogAPI
             ' Base64-encoded. The server repeats this with the values taken from the header, so
             ' the Nonce and Created sent below must be exactly the strings hashed here. SHA-1
             ' gives 20 bytes, so the digest is always 28 Base64 characters.
-            strShaObj = System.Convert.ToBase64String( _
+            strPasswordDigest = System.Convert.ToBase64String( _
                             shaObj.ComputeHash( _
                                 System.Text.Encoding.UTF8.GetBytes( _
-                                    strNonce & strCreate & strPassword)))
+                                    strNonce & strCreated & strPassword)))
             strWsse = "UsernameToken Username=""" & strUserName & """, " & _
                       "PasswordDigest=""" & _
-                            strShaObj & _
+                            strPasswordDigest & _
                       """, Nonce=""" & _
                             System.Convert.ToBase64String(System.Text.Encoding.ASCII.GetBytes(strNonce)) & _
                       """, Created=""" & _
-                            strCreate & _
+                            strCreated & _
                       """"
 
             ' set value to wsse
             objWebRequest.Headers.Add("X-WSSE", strWsse)
             objStream = objWebRequest.GetResponse.GetResponseStream
             objStreamReader = New StreamReader(objStream, System.Text.Encoding.GetEncoding("UTF-8"))
-            strEncodedString = objStreamReader.ReadToEnd()
+            strResult = objStreamReader.ReadToEnd()
             objStreamReader.Close()
 
             xd = New System.Xml.XmlDocument()
             ' With no resolver, DTDs and external entities named in the response are not fetched
             ' while parsing.
             xd.XmlResolver = Nothing
-            xd.LoadXml(strEncodedString)
+            xd.LoadXml(strResult)
             oNodes = xd.ChildNodes().GetEnumerator()
             ' Any exception while scanning the feed, such as a matching link with no href, is
             ' swallowed by the inner Catch. The function then returns an empty string and leaves

@@ -2,7 +2,7 @@ Public Class clsFileMan
 
 #Region "フィールド"
 
-    Private aryFileData As New ArrayList          'ファイルデータ
+    Private m_aryFileData As New ArrayList          'ファイルデータ
     Private m_ErrorLogFilePath As String = ""     'エラーログファイルパス
 
 #End Region
@@ -11,7 +11,7 @@ Public Class clsFileMan
 
     'データ件数取得
     Public Function GetLength() As Integer
-        Return aryFileData.Count
+        Return m_aryFileData.Count
     End Function
 
     'ファイル削除
@@ -155,7 +155,7 @@ Public Class clsFileMan
 
             reader.Close()
             ' ReadRecord and GetLength read the list that was last filled.
-            Me.aryFileData = aryFileData
+            m_aryFileData = aryFileData
 
             blnRet = True
 
@@ -172,15 +172,15 @@ Public Class clsFileMan
     'データ取得
     Public Function ReadRecord(ByVal index As Integer) As String
         ' A negative index is not caught here and makes the ArrayList throw.
-        If index < aryFileData.Count Then
-            Return aryFileData.Item(index).ToString
+        If index < m_aryFileData.Count Then
+            Return m_aryFileData.Item(index).ToString
         Else
             Return ""
         End If
     End Function
 
     'ファイル書き込み
-    Public Function WriteFile(ByVal strSourceFilePath As String, _
+    Public Function WriteFile(ByVal strFilePath As String, _
                               ByVal strText As String) As Boolean
 
         Dim blnRet As Boolean = False
@@ -192,16 +192,16 @@ Public Class clsFileMan
             ' new file.
 
             'エラーログの場合
-            If strSourceFilePath = m_ErrorLogFilePath Then
+            If strFilePath = m_ErrorLogFilePath Then
                 'ログファイルのサイズを確認する
-                If GetFileSize(strSourceFilePath) > 1000000 Then
+                If GetFileSize(strFilePath) > 1000000 Then
                     'ファイルのサイズが一定以上なら古い情報を消す
-                    DeleteFile(strSourceFilePath)
+                    DeleteFile(strFilePath)
                 End If
             End If
 
             '最後の行の後ろにぴったりつくような形でstrSourceFilePathに付け加えて書く。
-            writer = My.Computer.FileSystem.OpenTextFileWriter(strSourceFilePath, True, System.Text.Encoding.Default)
+            writer = My.Computer.FileSystem.OpenTextFileWriter(strFilePath, True, System.Text.Encoding.Default)
 
             ' The file is opened for append in the system default encoding, and WriteLine ends
             ' each entry with a line break.

@@ -96,11 +96,11 @@ Public Class clsKijiApi
     End Property
 
     ''' <summary>
-    ''' FolderIndex is the 1-based category, CatecoryIndex the 0-based article and itemindex an
+    ''' FolderIndex is the 1-based category, KijiIndex the 0-based article and itemindex an
     ''' ENUM_KIJIINF value. For example, (1, 0, KijiTitle) gives the title of the newest article in
     ''' the first category.
     ''' </summary>
-    Public ReadOnly Property GetKijiItem(ByVal FolderIndex As Integer, ByVal CatecoryIndex As Integer, ByVal itemindex As Integer) As String
+    Public ReadOnly Property GetKijiItem(ByVal FolderIndex As Integer, ByVal KijiIndex As Integer, ByVal itemindex As Integer) As String
         Get
             Dim strRc As String = ""
             If (m_colKijiInf Is Nothing = False) Then
@@ -109,7 +109,7 @@ Public Class clsKijiApi
                     Dim objKiji As clsKijiInf
                     objKiji = CType(m_colKijiInf(FolderIndex), clsKijiInf)
 
-                    strRc = objKiji.GetItem(CatecoryIndex, itemindex)
+                    strRc = objKiji.GetItem(KijiIndex, itemindex)
 
                 End If
 

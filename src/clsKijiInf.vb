@@ -25,7 +25,7 @@ Public Class clsKijiInf
     End Enum
 
 
-    Private n_strFolderName As String
+    Private m_strFolderName As String
 
     Private m_clsErrorMan As clsErrorMan
     Private m_clsFileMan As clsFileMan
@@ -44,7 +44,7 @@ Public Class clsKijiInf
     Sub New()
 
         m_strErrorLogFile = ""
-        n_strFolderName = ""
+        m_strFolderName = ""
 
         m_clsErrorMan = New clsErrorMan
         m_clsFileMan = New clsFileMan
@@ -75,7 +75,7 @@ Public Class clsKijiInf
     ''' </summary>
     Public ReadOnly Property KijiFileName() As String
         Get
-            Return n_strFolderName
+            Return m_strFolderName
         End Get
     End Property
 
@@ -98,37 +98,37 @@ Public Class clsKijiInf
             m_aryKijiFileName.Clear()
             m_aryKijiTitle.Clear()
 
-            n_strFolderName = strKijiCategory
+            m_strFolderName = strKijiCategory
 
             '記事のフォルダ(アカウント)
             Dim strFileName As String = ""
-            Dim lngFileCount As Integer = 0
+            Dim intFileCount As Integer = 0
             ' This first pass only counts files so that the arrays below can be sized.
             For Each strFileName In System.IO.Directory.GetFiles(strKijiCategory, "*.txt")
-                lngFileCount = lngFileCount + 1
+                intFileCount = intFileCount + 1
             Next
 
             ' New String(n) creates n+1 elements (0..n), so there is one spare slot. With no files
             ' each array holds one empty slot and the loops below do nothing.
-            Dim pstrFiles() As String = New String(lngFileCount) {} 'ファイル数分
-            Dim pstrDate() As String = New String(lngFileCount) {} 'ファイル数分
+            Dim pstrFiles() As String = New String(intFileCount) {} 'ファイル数分
+            Dim pstrDate() As String = New String(intFileCount) {} 'ファイル数分
 
-            Dim pstrAscFiles() As String = New String(lngFileCount) {} 'ファイル数分
-            Dim pstrAscDate() As String = New String(lngFileCount) {} 'ファイル数分
-            Dim pstrAscFiles_temp() As String = New String(lngFileCount) {} 'ファイル数分
-            Dim pstrAscDate_temp() As String = New String(lngFileCount) {} 'ファイル数分
+            Dim pstrDescFiles() As String = New String(intFileCount) {} 'ファイル数分
+            Dim pstrDescDate() As String = New String(intFileCount) {} 'ファイル数分
+            Dim pstrDescFiles_temp() As String = New String(intFileCount) {} 'ファイル数分
+            Dim pstrDescDate_temp() As String = New String(intFileCount) {} 'ファイル数分
 
-            lngFileCount = 0
+            intFileCount = 0
             For Each strFileName In System.IO.Directory.GetFiles(strKijiCategory, "*.txt")
-                pstrFiles(lngFileCount) = strFileName
+                pstrFiles(intFileCount) = strFileName
                 Dim fileTime As DateTime = System.IO.File.GetLastWriteTime(strFileName) '更新日時を取得
                 ' The stamp is fixed width and runs from the year down to the seconds, so plain
                 ' string comparison follows time order. For example, with the same leading digits,
                 ' ending 120000 compares greater than ending 115959. The write time is used only
                 ' for ordering; the date kept per article comes from the file's second line.
-                pstrDate(lngFileCount) = fileTime.ToLocalTime.ToString("yyyyMMddHHmmss")
+                pstrDate(intFileCount) = fileTime.ToLocalTime.ToString("yyyyMMddHHmmss")
 
-                lngFileCount = lngFileCount + 1
+                intFileCount = intFileCount + 1
 
             Next
 
@@ -139,41 +139,41 @@ Public Class clsKijiInf
             Dim strStock1 As String = ""
             Dim strStock2 As String = ""
 
-            ' Builds pstrAscFiles in descending stamp order. For file ii, the prefix is scanned
+            ' Builds pstrDescFiles in descending stamp order. For file ii, the prefix is scanned
             ' for the first entry with an older stamp.
-            For ii = 0 To lngFileCount - 1
+            For ii = 0 To intFileCount - 1
 
                 strStock1 = pstrDate(ii)
                 '降順にソート
-                For jj = 0 To lngFileCount - 1
+                For jj = 0 To intFileCount - 1
                     strStock2 = pstrDate(jj)
                     ' File ii is newer than entry jj, so it is inserted at jj and entries jj..ii-1
                     ' move down one slot.
                     If strStock1 > strStock2 Then
                         ' The snapshots are needed because the shift overwrites the slots it reads
                         ' from.
-                        pstrAscFiles.CopyTo(pstrAscFiles_temp, 0)
-                        pstrDate.CopyTo(pstrAscDate_temp, 0)
-                        pstrAscFiles(jj) = pstrFiles(ii)
-                        pstrAscDate(jj) = pstrDate(ii)
+                        pstrDescFiles.CopyTo(pstrDescFiles_temp, 0)
+                        pstrDate.CopyTo(pstrDescDate_temp, 0)
+                        pstrDescFiles(jj) = pstrFiles(ii)
+                        pstrDescDate(jj) = pstrDate(ii)
                         For kk = jj + 1 To ii '挿入処理
-                            pstrAscFiles(kk) = pstrAscFiles_temp(kk - 1)
-                            pstrAscDate(kk) = pstrAscDate_temp(kk - 1)
+                            pstrDescFiles(kk) = pstrDescFiles_temp(kk - 1)
+                            pstrDescDate(kk) = pstrDescDate_temp(kk - 1)
                         Next
                         ' Copies the ordered stamps back over pstrDate(0..ii) so that later passes
                         ' compare against them.
                         For kk = 0 To ii '日付の入れ替え処理
-                            pstrDate(kk) = pstrAscDate(kk)
+                            pstrDate(kk) = pstrDescDate(kk)
                         Next
 
                         Exit For
 
-                    ElseIf jj = lngFileCount - 1 Or ii = jj Then
+                    ElseIf jj = intFileCount - 1 Or ii = jj Then
 
                         ' When jj reaches ii without finding an older entry, file ii keeps slot
                         ' ii.
-                        pstrAscFiles(ii) = pstrFiles(jj)
-                        pstrAscDate(ii) = pstrDate(jj)
+                        pstrDescFiles(ii) = pstrFiles(jj)
+                        pstrDescDate(ii) = pstrDate(jj)
                         Exit For
 
                     End If
@@ -182,13 +182,13 @@ Public Class clsKijiInf
             Next
 
             ' Files are read in sorted order, so list index 0 is the newest article.
-            For ii = 0 To lngFileCount - 1
+            For ii = 0 To intFileCount - 1
 
                 Dim ary As ArrayList = New ArrayList()
-                objFileMan.ReadFIle(pstrAscFiles(ii), ary)
+                objFileMan.ReadFIle(pstrDescFiles(ii), ary)
                 ' The file name is kept only for a file that gave an article, so that position i in
                 ' the four lists stays the same article.
-                If AnalysisKijiInf(ary, m_aryKijiInf, m_aryKijiTitle, m_aryKijiDate) Then m_aryKijiFileName.Add(pstrAscFiles(ii))
+                If AnalysisKijiInf(ary, m_aryKijiInf, m_aryKijiTitle, m_aryKijiDate) Then m_aryKijiFileName.Add(pstrDescFiles(ii))
 
             Next
 
@@ -230,7 +230,7 @@ Public Class clsKijiInf
             m_aryKijiFileName.Clear()
             m_aryKijiTitle.Clear()
 
-            n_strFolderName = strKijiCategory
+            m_strFolderName = strKijiCategory
 
             '記事のフォルダ(アカウント)
             Dim strFileName As String = ""

@@ -576,7 +576,7 @@ Public Class clsKijiToukou
         ' are logged, copied to LastErrorMsg and rethrown.
         LoginService = ""
 
-        Dim strPassDig As String
+        Dim strNonceDigits As String
         Dim strRequestUrl As String
         Dim strAccountId As String
         Dim strAccountPw As String
@@ -614,22 +614,22 @@ Public Class clsKijiToukou
             strCreated = Date.UtcNow.ToString("yyyy-MM-ddTHH:mm:ssZ")
             Dim rng As System.Security.Cryptography.RandomNumberGenerator = System.Security.Cryptography.RandomNumberGenerator.Create()
             Dim rndByte(0) As Byte
-            strPassDig = ""
+            strNonceDigits = ""
             ' Twenty random bytes, each reduced Mod 9 to one digit from 0 to 8, form a
             ' 20-character nonce.
             For roop As Integer = 0 To 19
                 rng.GetBytes(rndByte)
-                strPassDig &= CStr(rndByte(0) Mod 9)
+                strNonceDigits &= CStr(rndByte(0) Mod 9)
             Next
             ' The digest input order is nonce, Created, password. The receiver repeats it with the
             ' decoded nonce, so changing the order or the encoding breaks sign-in.
-            Dim hash() As Byte = sha1.ComputeHash(System.Text.Encoding.UTF8.GetBytes(strPassDig & strCreated & strAccountPw))
+            Dim hash() As Byte = sha1.ComputeHash(System.Text.Encoding.UTF8.GetBytes(strNonceDigits & strCreated & strAccountPw))
             Dim strPasswordDigest As String
             strPasswordDigest = Convert.ToBase64String(hash)
             'nonce
             Dim strNonce As String
             ' The nonce holds only digits, so its ASCII bytes equal the UTF-8 bytes hashed above.
-            strNonce = Convert.ToBase64String(System.Text.Encoding.ASCII.GetBytes(strPassDig))
+            strNonce = Convert.ToBase64String(System.Text.Encoding.ASCII.GetBytes(strNonceDigits))
 
             Dim UserNameToken As String = "UsernameToken Username=""" & strAccountId & _
                                     """, PasswordDigest=""" & strPasswordDigest & _
@@ -746,9 +746,9 @@ Public Class clsKijiToukou
         ' link is found or params is missing. Transport and parse errors are rethrown.
         ProcPost = False
 
-        Dim wtAccountId As System.Net.HttpWebRequest
-        Dim wtlResult As System.Net.HttpWebResponse
-        Dim tweetData As Byte()
+        Dim objRequest As System.Net.HttpWebRequest
+        Dim objResponse As System.Net.HttpWebResponse
+        Dim bytPostData As Byte()
         Dim strResponse As String
 
         Dim objNode As System.Xml.XmlNode
@@ -776,48 +776,48 @@ Public Class clsKijiToukou
             strEndPoint = clsBlog.GetBlogItem(BlogIndex, clsBlogInf.ENUM_BLOGINF.endpoint)
 
             'WrbRequest作成
-            wtAccountId = System.Net.WebRequest.Create(strEndPoint)
-            wtAccountId.Method = "POST"
+            objRequest = System.Net.WebRequest.Create(strEndPoint)
+            objRequest.Method = "POST"
 
             ' "atom" methods sign in on every post and send the WSSE token in a header. The other
             ' methods carry the credentials inside the XML body.
             If useApiInf.e4_MethodName = "atom" Then
-                wtAccountId.ContentType = "application/x.atom+xml"
-                tweetData = System.Text.Encoding.GetEncoding("UTF-8").GetBytes(strPostData)
-                wtAccountId.Headers.Add("X-WSSE", strSession)
+                objRequest.ContentType = "application/x.atom+xml"
+                bytPostData = System.Text.Encoding.GetEncoding("UTF-8").GetBytes(strPostData)
+                objRequest.Headers.Add("X-WSSE", strSession)
             Else
                 ' Encoded with the same e7_EncodingType written into the XML declaration. An
                 ' unknown name makes GetEncoding throw ArgumentException.
-                tweetData = System.Text.Encoding.GetEncoding(useApiInf.e7_EncodingType).GetBytes(strPostData)
-                wtAccountId.ContentType = "text/xml"
+                bytPostData = System.Text.Encoding.GetEncoding(useApiInf.e7_EncodingType).GetBytes(strPostData)
+                objRequest.ContentType = "text/xml"
             End If
 
 
             '投稿内容を設定
-            wtAccountId.ContentLength = tweetData.Length
+            objRequest.ContentLength = bytPostData.Length
 
             ' ContentLength counts bytes, not characters; a Japanese character takes 3 bytes in
             ' UTF-8. It must be set before GetRequestStream and cannot change once the stream is
             ' open.
             Dim body As System.IO.Stream
-            body = wtAccountId.GetRequestStream()
-            body.Write(tweetData, 0, tweetData.Length)
+            body = objRequest.GetRequestStream()
+            body.Write(bytPostData, 0, bytPostData.Length)
             body.Close()
 
             ' Cleared so the Finally below can tell whether a response was obtained.
-            wtlResult = Nothing
+            objResponse = Nothing
 
             'レスポンスデータ取得
-            Dim xDoc2 As New System.Xml.XmlDocument
+            Dim xDoc As New System.Xml.XmlDocument
 
             'レスポンスを受けたら、成功かどうか、戻り値内容等を返す
             Try
-                wtlResult = wtAccountId.GetResponse
-                objResponseStream = wtlResult.GetResponseStream()
+                objResponse = objRequest.GetResponse
+                objResponseStream = objResponse.GetResponseStream()
 
                 ' An empty or non-XML answer throws here. The response is closed first, then the
                 ' error is logged and rethrown.
-                xDoc2.Load(objResponseStream)
+                xDoc.Load(objResponseStream)
 
             Catch ex As Exception
                 Dim method As System.Reflection.MethodBase = System.Reflection.MethodBase.GetCurrentMethod
@@ -832,17 +832,17 @@ Public Class clsKijiToukou
                 Throw ex
             Finally
                 ' Closes the response on success and failure alike, which releases the connection.
-                If Not wtlResult Is Nothing Then
-                    wtlResult.Close()
+                If Not objResponse Is Nothing Then
+                    objResponse.Close()
                 End If
             End Try
 
             ' InnerText joins every text node, for example the text of an XML-RPC fault, for use
             ' in the error message.
-            strResponse = xDoc2.InnerText
+            strResponse = xDoc.InnerText
 
             'XML解析
-            objNode = xDoc2.SelectSingleNode("/methodResponse/params")
+            objNode = xDoc.SelectSingleNode("/methodResponse/params")
 
             ' An XML-RPC fault reply carries /methodResponse/fault instead of params, so a missing
             ' params node means the post was refused. Atom replies skip this check, so any XML

@@ -61,7 +61,7 @@ Public Class dlgCancel
     End Property
 
 
-    Private m_thrTimeout As System.Threading.Thread
+    Private m_thrKijiToukou As System.Threading.Thread
 
 
     Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -73,7 +73,7 @@ Public Class dlgCancel
     Private Sub dlgCancel_Load(sender As Object, e As System.EventArgs) Handles Me.Load
 
         ' Taken once on load, so every try and every retry posts with the same date.
-        Dim nDate As Date = Now '投稿記事の日付作成
+        Dim dtKijiDate As Date = Now '投稿記事の日付作成
         Dim clsBLogAPI As clsBlogAPI = g_clsBLogAPI
 
         clsKijiToukou.SetcolApiInf_Toukou(clsBLogAPI.GetcolApiInf_Toukou)
@@ -87,7 +87,7 @@ Public Class dlgCancel
         clsKijiToukou.SetBLogInfToukouIndex(m_BlogInfToukouIndex)
         clsKijiToukou.SetlblKijiTitle(Me.m_KijiTitle)
         clsKijiToukou.SettxtKijiToukou(Me.m_Kiji)
-        clsKijiToukou.SetdtKijiDate(nDate)
+        clsKijiToukou.SetdtKijiDate(dtKijiDate)
 
         clsBLogAPI = Nothing
 
@@ -150,7 +150,7 @@ Public Class dlgCancel
             Do While kaisu <= g_clsIniInf.retry
 
                 '投稿処理スレッドの作成
-                m_thrTimeout = New System.Threading.Thread(AddressOf procKijiToukou_Thread)
+                m_thrKijiToukou = New System.Threading.Thread(AddressOf procKijiToukou_Thread)
                 ' The loop runs while the count is at most retry, so retry 2 allows up to 3 tries;
                 ' a negative retry allows none.
                 kaisu += 1
@@ -161,12 +161,12 @@ Public Class dlgCancel
                 ' Reset before each start so a flag left by the previous try cannot end the poll
                 ' at once.
                 clsKijiToukou.EndFlg = False
-                m_thrTimeout.Start()
-                m_thrTimeout.Join(nTimeout)
+                m_thrKijiToukou.Start()
+                m_thrKijiToukou.Join(nTimeout)
 
                 ' After Join returns, this keeps polling once a second while the thread is still
                 ' alive, running or waiting on the network, and stops early only when EndFlg is set.
-                Do While m_thrTimeout.IsAlive
+                Do While m_thrKijiToukou.IsAlive
 
                     Threading.Thread.Sleep(1000)
 

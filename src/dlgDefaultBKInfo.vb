@@ -102,25 +102,25 @@ Public Class dlgDefaultBKInfo
                 .SetDEVID(txtAfeIDAmazon.Text, ENUM_RESTAPIINDEX.amazon_aff)
                 ' An empty or non-numeric timeout falls back to 60. CInt rounds a decimal, so
                 ' "1.5" becomes 2.
-                Dim intWork As Integer = 60
+                Dim intTimeout As Integer = 60
                 If IsNumeric(txtTimeout.Text) Then
-                    intWork = CInt(txtTimeout.Text)
+                    intTimeout = CInt(txtTimeout.Text)
                 End If
-                If Not .WriteTimeout(intWork) Then 'タイムアウト
+                If Not .WriteTimeout(intTimeout) Then 'タイムアウト
                     strError = "定義の書き込み処理に失敗しました。"
                     Exit Try
                 End If
-                .SetTimeout(intWork)
+                .SetTimeout(intTimeout)
                 ' An empty or non-numeric retry count falls back to 1.
-                Dim intRet As Integer = 1
+                Dim intRetry As Integer = 1
                 If IsNumeric(txtRetry.Text) Then
-                    intRet = CInt(txtRetry.Text)
+                    intRetry = CInt(txtRetry.Text)
                 End If
-                If Not .WriteRetry(intRet) Then 'リトライ回数
+                If Not .WriteRetry(intRetry) Then 'リトライ回数
                     strError = "定義の書き込み処理に失敗しました。"
                     Exit Try
                 End If
-                .SetRetry(intRet)
+                .SetRetry(intRetry)
                 bolRtn = True
             End With
         Catch ex As Exception

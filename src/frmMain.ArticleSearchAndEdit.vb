@@ -26,10 +26,10 @@ Partial Public Class frmMain
         Try
             ' Every branch below is chosen by the control's Name string, so renaming a button in
             ' the designer quietly turns its click into a no-op. No compile error will flag it.
-            Dim temp As String = objButton.Name
+            Dim strButtonName As String = objButton.Name
             ' Buttons named here show the paid-edition prompt and return before any search runs,
             ' whichever answer the user picks.
-            If temp = "btnYoutube1" OrElse temp = "btnYoutube4" OrElse temp = "btnRakuten1" OrElse temp = "btnRakuten4" OrElse temp = "btnAmazon1" OrElse temp = "btnAmazon1" Then
+            If strButtonName = "btnYoutube1" OrElse strButtonName = "btnYoutube4" OrElse strButtonName = "btnRakuten1" OrElse strButtonName = "btnRakuten4" OrElse strButtonName = "btnAmazon1" OrElse strButtonName = "btnAmazon1" Then
                 ' Only a Yes answer opens the page. Any other answer just ends the click.
                 Dim intRes As MsgBoxResult = MsgBox("この機能を利用するには有料版をダウンロードしてください。" & vbCrLf & "有料版を確認しますか？", MsgBoxStyle.YesNo)
                 If intRes = MsgBoxResult.Yes Then
@@ -121,7 +121,7 @@ Partial Public Class frmMain
                     '記事プレビュー表示ボタンの場合
 
                     'プレビュー用のデータを作成する
-                    m_PreviewFilePath = CeratePreviewFile(txtSourceKiji.Text, PREVIEW_FILENAME)
+                    m_PreviewFilePath = CreatePreviewFile(txtSourceKiji.Text, PREVIEW_FILENAME)
 
                     'プレビューを表示する
                     frmPreview.ShowDialog()
@@ -492,15 +492,15 @@ Partial Public Class frmMain
             If MessageBox.Show("更新してもよろしいですか？", "メルブロライター", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then
                 Exit Function
             End If
-            Dim Title As String = txtEditKijiTitle.Text
+            Dim strTitle As String = txtEditKijiTitle.Text
 
             ' Only an exactly empty title gets the placeholder, and that placeholder is saved to
             ' both the file and the list. A title of spaces is kept as it is.
-            If Title = "" Then
-                Title = "記事タイトル未設定"
+            If strTitle = "" Then
+                strTitle = "記事タイトル未設定"
             End If
             '記事情報の更新を行う
-            If g_UpdateKijiInf(strFilePath, txtEditKiji.Text, Title, txtEditKijiDate.Text) = False Then
+            If g_UpdateKijiInf(strFilePath, txtEditKiji.Text, strTitle, txtEditKijiDate.Text) = False Then
                 'エラーがあった
                 MessageBox.Show("記事情報の更新に失敗しました。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 ' The error text saved for later display is taken from g_clsKijiApi.
@@ -508,7 +508,7 @@ Partial Public Class frmMain
                 Exit Function
             End If
             '記事情報の更新を行う
-            If g_clsKijiApi.SetKijiItem(m_KijiFileIndex, strFilePath, txtEditKiji.Text, Title, txtEditKijiDate.Text) = False Then
+            If g_clsKijiApi.SetKijiItem(m_KijiFileIndex, strFilePath, txtEditKiji.Text, strTitle, txtEditKijiDate.Text) = False Then
                 'エラーがあった
                 MessageBox.Show("記事情報の更新に失敗しました。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 g_clsErrorMan.LastErrorMsg = g_clsKijiApi.ErrInf.LastErrorMsg
@@ -523,7 +523,7 @@ Partial Public Class frmMain
             SetKijiFileList(lstKijiFolder)
 
             '記事リストを再表示
-            ReDeawKijiList(strFilePath)
+            ReDrawKijiList(strFilePath)
 
 
         Catch ex As Exception
@@ -548,21 +548,21 @@ Partial Public Class frmMain
             If MessageBox.Show("更新してもよろしいですか？", "メルブロライター", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then
                 Exit Function
             End If
-            Dim Title As String = txtEditKijiTitle2.Text
+            Dim strTitle As String = txtEditKijiTitle2.Text
 
             ' Same placeholder rule as UpdateEditKiji: only an exactly empty title is replaced.
-            If Title = "" Then
-                Title = "記事タイトル未設定"
+            If strTitle = "" Then
+                strTitle = "記事タイトル未設定"
             End If
             '記事情報の更新を行う
-            If g_UpdateKijiInf(strFilePath, txtEditKiji2.Text, Title, txtEditKijiDate2.Text) = False Then
+            If g_UpdateKijiInf(strFilePath, txtEditKiji2.Text, strTitle, txtEditKijiDate2.Text) = False Then
                 'エラーがあった
                 MessageBox.Show("記事情報の更新に失敗しました。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 g_clsErrorMan.LastErrorMsg = g_clsKijiApi.ErrInf.LastErrorMsg
                 Exit Function
             End If
             '記事情報の更新を行う
-            If g_clsKijiApi.SetKijiItem(m_KijiFileIndex, strFilePath, txtEditKiji2.Text, Title, txtEditKijiDate2.Text) = False Then
+            If g_clsKijiApi.SetKijiItem(m_KijiFileIndex, strFilePath, txtEditKiji2.Text, strTitle, txtEditKijiDate2.Text) = False Then
                 'エラーがあった
                 MessageBox.Show("記事情報の更新に失敗しました。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 g_clsErrorMan.LastErrorMsg = g_clsKijiApi.ErrInf.LastErrorMsg
@@ -577,7 +577,7 @@ Partial Public Class frmMain
             SetKijiFileList(lstKijiFolder)
 
             '記事リストを再表示
-            ReDeawKijiList(strFilePath)
+            ReDrawKijiList(strFilePath)
 
         Catch ex As Exception
             Throw ex

@@ -16,7 +16,7 @@ Partial Public Class frmMain
     ''' selects the entry with the same file name. On a read failure the message is shown and the
     ''' lists are left as they were. With no matching name, nothing new is selected.
     ''' </summary>
-    Private Sub ReDeawBlogList(ByVal strFilePath As String)
+    Private Sub ReDrawBlogList(ByVal strFilePath As String)
 
         Try
 
@@ -68,7 +68,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub ReDeawKijiList(ByVal strFilePath As String)
+    Private Sub ReDrawKijiList(ByVal strFilePath As String)
 
         Try
 
@@ -257,10 +257,10 @@ Partial Public Class frmMain
                 '   サービス名一覧を表にバインドする
                 '------------------------------------------------------------------------
 
-                Dim dtWeek As New DataTable("WeekTable")
+                Dim dtService As New DataTable("ServiceTable")
 
-                dtWeek.Columns.Add("Display", Type.GetType("System.String")) ' 表示値
-                dtWeek.Columns.Add("Value", Type.GetType("System.String"))   ' 実際の値
+                dtService.Columns.Add("Display", Type.GetType("System.String")) ' 表示値
+                dtService.Columns.Add("Value", Type.GetType("System.String"))   ' 実際の値
 
                 Dim cnt As Integer
                 Dim strService As String
@@ -272,14 +272,14 @@ Partial Public Class frmMain
                     '--- サービス名取得
                     strService = g_clsIniInf(cnt + 1)
 
-                    dtWeek.Rows.Add(New Object() {strService, strService})
+                    dtService.Rows.Add(New Object() {strService, strService})
                 Next
 
                 Dim cnServicecmbo As New DataGridViewComboBoxColumn()
 
                 With cnServicecmbo
                     '--- サービス一覧を設定
-                    .DataSource = dtWeek
+                    .DataSource = dtService
                     .ValueMember = "Value"
                     .DisplayMember = "Display"
 
@@ -296,8 +296,8 @@ Partial Public Class frmMain
 
                 '--- グリッドコントロール用 通常テキスト列
                 .Columns.Add(C_TITLE, System.Type.GetType("System.String"))
-                Dim cnName As New DataGridViewTextBoxColumn()
-                With cnName
+                Dim cnTitle As New DataGridViewTextBoxColumn()
+                With cnTitle
                     .DataPropertyName = C_TITLE
                     .HeaderText = "ブログタイトル"
                     ' Width をカラムの幅に合わせる
@@ -306,12 +306,12 @@ Partial Public Class frmMain
                     ' ヘッダセルのソート機能を使用不能にする
                     .SortMode = DataGridViewColumnSortMode.NotSortable
                 End With
-                gldBlogInf.Columns.Add(cnName)
+                gldBlogInf.Columns.Add(cnTitle)
 
                 '--- グリッドコントロール用 通常テキスト列
                 .Columns.Add(C_URL, System.Type.GetType("System.String"))
-                Dim cnAddress1 As New DataGridViewTextBoxColumn()
-                With cnAddress1
+                Dim cnUrl As New DataGridViewTextBoxColumn()
+                With cnUrl
                     .DataPropertyName = C_URL
                     .HeaderText = "ＵＲＬ"
                     ' Width をカラムの幅に合わせる
@@ -320,12 +320,12 @@ Partial Public Class frmMain
                     ' ヘッダセルのソート機能を使用不能にする
                     .SortMode = DataGridViewColumnSortMode.NotSortable
                 End With
-                gldBlogInf.Columns.Add(cnAddress1)
+                gldBlogInf.Columns.Add(cnUrl)
 
                 '--- グリッドコントロール用 通常テキスト列
                 .Columns.Add(C_ENDPOINT, System.Type.GetType("System.String"))
-                Dim cnAPI As New DataGridViewTextBoxColumn()
-                With cnAPI
+                Dim cnEndPoint As New DataGridViewTextBoxColumn()
+                With cnEndPoint
                     .DataPropertyName = C_ENDPOINT
                     .HeaderText = "エンドポイント"
                     ' Width をカラムの幅に合わせる
@@ -334,7 +334,7 @@ Partial Public Class frmMain
                     ' ヘッダセルのソート機能を使用不能にする
                     .SortMode = DataGridViewColumnSortMode.NotSortable
                 End With
-                gldBlogInf.Columns.Add(cnAPI)
+                gldBlogInf.Columns.Add(cnEndPoint)
 
                 '--- グリッドコントロール用 通常テキスト列
                 .Columns.Add(C_BLOG_ID, System.Type.GetType("System.String"))

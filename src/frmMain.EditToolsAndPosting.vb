@@ -77,7 +77,7 @@ Partial Public Class frmMain
                     txtEditKijiDate.Text = txtSourceKijiDate.Text
 
                 Case "btnEditPreview"
-                    m_PreviewFilePath = CeratePreviewFile(txtEditKiji.Text, PREVIEW_FILENAME)
+                    m_PreviewFilePath = CreatePreviewFile(txtEditKiji.Text, PREVIEW_FILENAME)
                     frmPreview.ShowDialog()
 
                 Case "btnEditKijiReWrite"
@@ -105,12 +105,12 @@ Partial Public Class frmMain
         ' form, but focus does not return to the button.
         btn.Focus()
     End Sub
-    Private Sub SetLink1(ByRef sText As RichTextBox)
+    Private Sub SetLink1(ByRef txtTarget As RichTextBox)
         Dim BuildStr As New StringBuilder
         Dim strArray() As String
         ' Splitting on line feeds and joining with them again rebuilds the same text in the
         ' builder that the scan below edits.
-        strArray = sText.Text.Split(vbLf)
+        strArray = txtTarget.Text.Split(vbLf)
         Dim strBefore As String
         Dim strAfter As String
         Dim intStart As Integer
@@ -161,12 +161,12 @@ Partial Public Class frmMain
                 i += 1
             Loop
         End If
-        sText.Text = BuildStr.ToString
+        txtTarget.Text = BuildStr.ToString
     End Sub
-    Private Sub SetLink2(ByRef sText As RichTextBox)
+    Private Sub SetLink2(ByRef txtTarget As RichTextBox)
         Dim BuildStr As New StringBuilder
         Dim strArray() As String
-        strArray = sText.Text.Split(vbLf)
+        strArray = txtTarget.Text.Split(vbLf)
         Dim strBefore As String
         Dim strAfter As String
         Dim intStart As Integer
@@ -216,7 +216,7 @@ Partial Public Class frmMain
                 i += 1
             Loop
         End If
-        sText.Text = BuildStr.ToString
+        txtTarget.Text = BuildStr.ToString
     End Sub
     Private Sub ToolStrip2_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolStrip2.ItemClicked
         Try
@@ -355,13 +355,13 @@ Partial Public Class frmMain
                     ' The check page is built from empty text, and the article preview path is
                     ' cleared.
                     m_PreviewFilePath = ""
-                    m_NoUrlFilePath = CeratePreviewFile("", NOURL_FILENAME)
+                    m_NoUrlFilePath = CreatePreviewFile("", NOURL_FILENAME)
                     frmPreview.ShowDialog()
                 Case "btnToukouKijiPreview"
                     ' Only one of the two preview paths is set before the dialog opens, and the
                     ' other is cleared.
                     m_NoUrlFilePath = ""
-                    m_PreviewFilePath = CeratePreviewFile(txtKijiToukou.Text, PREVIEW_FILENAME)
+                    m_PreviewFilePath = CreatePreviewFile(txtKijiToukou.Text, PREVIEW_FILENAME)
                     frmPreview.ShowDialog()
             End Select
         Catch ex As Exception
@@ -490,14 +490,14 @@ Partial Public Class frmMain
                 Case "btnSelectPreview"
                     ' Each tab previews its own text box, and other tabs open no preview.
                     If TabMain.SelectedIndex = 1 Then
-                        m_PreviewFilePath = CeratePreviewFile(txtEditKiji.Text, PREVIEW_FILENAME)
+                        m_PreviewFilePath = CreatePreviewFile(txtEditKiji.Text, PREVIEW_FILENAME)
                         frmPreview.ShowDialog()
                     ElseIf TabMain.SelectedIndex = 2 Then
                         m_NoUrlFilePath = ""
-                        m_PreviewFilePath = CeratePreviewFile(txtKijiToukou.Text, PREVIEW_FILENAME)
+                        m_PreviewFilePath = CreatePreviewFile(txtKijiToukou.Text, PREVIEW_FILENAME)
                         frmPreview.ShowDialog()
                     ElseIf TabMain.SelectedIndex = 0 Then
-                        m_PreviewFilePath = CeratePreviewFile(txtEditKiji2.Text, PREVIEW_FILENAME)
+                        m_PreviewFilePath = CreatePreviewFile(txtEditKiji2.Text, PREVIEW_FILENAME)
                         frmPreview.ShowDialog()
                     End If
 
@@ -507,7 +507,7 @@ Partial Public Class frmMain
                     End If
                 Case "btnSelectKakunin"
                     m_PreviewFilePath = ""
-                    m_NoUrlFilePath = CeratePreviewFile("", NOURL_FILENAME)
+                    m_NoUrlFilePath = CreatePreviewFile("", NOURL_FILENAME)
                     frmPreview.ShowDialog()
                 Case "btnSelectToukou"
                     ProcKijiToukou()

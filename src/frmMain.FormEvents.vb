@@ -73,7 +73,7 @@ Partial Public Class frmMain
                     ' On a read failure the list is not redrawn.
                     Exit Sub
                 End If
-                ReDeawKijiList(.FileName)
+                ReDrawKijiList(.FileName)
             End With
         Catch ex As Exception
             ' This also catches exceptions rethrown from AddKiji.
@@ -677,14 +677,14 @@ Partial Public Class frmMain
     Private Function AddBlogInf(ByVal strFilePath As String) As Boolean
         AddBlogInf = False
         Try
-            Dim g_alData As ArrayList
+            Dim alData As ArrayList
             Dim strInf As String
             Dim i As Integer
             Dim dgvrowData As DataGridViewRow
             Dim clsDgvMan As clsDatagridviewMan
 
-            g_alData = New ArrayList
-            g_alData.Add("キー番号,サービス元,タイトル,ＵＲＬ,エンドポイント,ブログＩＤ,ログインＩＤ,ログインパスワード")
+            alData = New ArrayList
+            alData.Add("キー番号,サービス元,タイトル,ＵＲＬ,エンドポイント,ブログＩＤ,ログインＩＤ,ログインパスワード")
             'データグリッドデータの追加を行う
             clsDgvMan = gldBlogInf
             For i = 0 To clsDgvMan.Rows.Count - 2
@@ -703,20 +703,20 @@ Partial Public Class frmMain
                         dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.blogID).Value.ToString & "," & _
                         dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.LoginID).Value.ToString & "," & _
                         dgvrowData.Cells(ENUM_DATAGRID_BLOGINF.LoginPass).Value.ToString
-                    g_alData.Add(strInf)
+                    alData.Add(strInf)
 
                 End If
             Next
             clsDgvMan = Nothing
 
             '記事情報ファイルの更新
-            If g_UpdateBlogInf(strFilePath, g_alData) = False Then
+            If g_UpdateBlogInf(strFilePath, alData) = False Then
                 MessageBox.Show("投稿ブログ情報の追加に失敗しました。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Function
             End If
 
             'ブログ情報の再読込
-            Call ReDeawBlogList(strFilePath)
+            Call ReDrawBlogList(strFilePath)
             AddBlogInf = True
 
         Catch ex As Exception

@@ -252,7 +252,7 @@ Partial Public Class frmMain
                 ' The chosen file's folder replaces field 0, so the next dialog starts from it.
                 strWork(0) = System.IO.Path.GetDirectoryName(.FileName)
                 fleOpen.Tag = Join(strWork, ",")
-                ReDeawBlogList(.FileName)
+                ReDrawBlogList(.FileName)
             End If
         End With
 
@@ -288,7 +288,7 @@ Partial Public Class frmMain
                 aList.Add("キー番号,サービス元,タイトル,ＵＲＬ,エンドポイント,ブログＩＤ,ログインＩＤ,ログインパスワード")
                 g_UpdateBlogInf(.FileName, aList)
 
-                ReDeawBlogList(.FileName)
+                ReDrawBlogList(.FileName)
 
             End If
         End With
@@ -339,7 +339,7 @@ Partial Public Class frmMain
             .Title = "記事ファイルを開く"
 
             Dim strWork() As String
-            Dim strWork2 As String
+            Dim strParent As String
             strWork = fleOpen.Tag.ToString.Split(",")
             ' This reads field 1, so the Tag must carry at least two fields or the indexing
             ' throws.
@@ -354,17 +354,17 @@ Partial Public Class frmMain
 
                 ' The chosen file sits in a category folder, and that folder's parent is the
                 ' article root that gets read. For C:\Kiji\Cat1\a.txt, strWork(0) becomes
-                ' C:\Kiji\Cat1 and strWork2 becomes C:\Kiji. strWork(0) changes after the Join, so
+                ' C:\Kiji\Cat1 and strParent becomes C:\Kiji. strWork(0) changes after the Join, so
                 ' the stored Tag keeps its earlier first field.
                 strWork(0) = System.IO.Path.GetDirectoryName(.FileName)
-                strWork2 = System.IO.Path.GetDirectoryName(strWork(0))
+                strParent = System.IO.Path.GetDirectoryName(strWork(0))
 
-                If Not g_clsKijiApi.ReadKijiInf(strWork2) Then
+                If Not g_clsKijiApi.ReadKijiInf(strParent) Then
                     MessageBox.Show(g_clsKijiApi.ErrInf.LastErrorMsg, "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
 
-                ReDeawKijiList(.FileName)     'リスト表示を更新する
+                ReDrawKijiList(.FileName)     'リスト表示を更新する
             End If
         End With
 
@@ -383,7 +383,7 @@ Partial Public Class frmMain
             .Filter = "記事ファイル|*.txt"
 
             Dim strWork() As String
-            Dim strWork2 As String
+            Dim strParent As String
             strWork = fleSave.Tag.ToString.Split(",")
             .InitialDirectory = strWork(1)
 
@@ -398,14 +398,14 @@ Partial Public Class frmMain
                 AddKiji(.FileName, "", "", "")
 
                 strWork(0) = System.IO.Path.GetDirectoryName(.FileName)
-                strWork2 = System.IO.Path.GetDirectoryName(strWork(0))
+                strParent = System.IO.Path.GetDirectoryName(strWork(0))
 
-                If Not g_clsKijiApi.ReadKijiInf(strWork2) Then
+                If Not g_clsKijiApi.ReadKijiInf(strParent) Then
                     MessageBox.Show(g_clsKijiApi.ErrInf.LastErrorMsg, "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
 
-                ReDeawKijiList(.FileName)     'リスト表示を更新する
+                ReDrawKijiList(.FileName)     'リスト表示を更新する
 
 
             End If
@@ -422,7 +422,7 @@ Partial Public Class frmMain
         With fldOpen
             .Reset()             'RESET
             Dim strWork() As String
-            Dim strWork2 As String
+            Dim strParent As String
             strWork = fldOpen.Tag.ToString.Split(",")
             .SelectedPath = strWork(1)
 
@@ -433,8 +433,8 @@ Partial Public Class frmMain
 
                 ' The parent of the chosen category folder is passed as the article root, together
                 ' with the folder itself.
-                strWork2 = System.IO.Path.GetDirectoryName(.SelectedPath)
-                If Not g_clsKijiApi.ReadKijiInf_Category(strWork2, .SelectedPath) Then
+                strParent = System.IO.Path.GetDirectoryName(.SelectedPath)
+                If Not g_clsKijiApi.ReadKijiInf_Category(strParent, .SelectedPath) Then
                     MessageBox.Show(g_clsKijiApi.ErrInf.LastErrorMsg, "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If

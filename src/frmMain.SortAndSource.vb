@@ -20,35 +20,35 @@ Partial Public Class frmMain
         Dim flgRet As Boolean
         Dim strFilePath As String
         Dim iCount As Integer
-        Dim ary2 As ArrayList
+        Dim aryBlogLine As ArrayList
         Dim aryNo As ArrayList
-        Dim ary3() As String
+        Dim aryItem() As String
         Try
             If aryWork1.Count < 1 Then
                 Exit Sub
             End If
 
-            ary2 = New ArrayList
+            aryBlogLine = New ArrayList
             aryNo = New ArrayList
 
             ' The header row goes in at index 0 so the file is written header first. Finally
             ' removes it again.
             aryWork1.Insert(0, g_clsBLogAPI.GetBLogInf(m_BlogFileIndex, 0))
 
-            ary2.Add(aryWork1(0))
+            aryBlogLine.Add(aryWork1(0))
             aryNo.Add("0")
 
             '選択された並び順で、arrayを再構成
             For iCount = 1 To aryWork1.Count - 1
-                ary3 = aryWork1(iCount).ToString.Split(","c)
-                aryNo.Add(ary3(ary3.Length - 1))
+                aryItem = aryWork1(iCount).ToString.Split(","c)
+                aryNo.Add(aryItem(aryItem.Length - 1))
                 ' Only the first eight comma fields of each row are written. Every row must have
-                ' at least eight, or ary3(7) throws and the Catch below logs and rethrows.
-                ary2.Add(ary3(0) & "," & ary3(1) & "," & ary3(2) & "," & ary3(3) & "," & ary3(4) & "," & ary3(5) & "," & ary3(6) & "," & ary3(7))
+                ' at least eight, or aryItem(7) throws and the Catch below logs and rethrows.
+                aryBlogLine.Add(aryItem(0) & "," & aryItem(1) & "," & aryItem(2) & "," & aryItem(3) & "," & aryItem(4) & "," & aryItem(5) & "," & aryItem(6) & "," & aryItem(7))
             Next iCount
 
             strFilePath = g_clsBLogAPI(m_BlogFileIndex)
-            flgRet = g_UpdateBlogInf(strFilePath, ary2)
+            flgRet = g_UpdateBlogInf(strFilePath, aryBlogLine)
             If flgRet = False Then
                 MessageBox.Show("ブログリストの並び替えに失敗しました。", "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
@@ -366,7 +366,7 @@ Partial Public Class frmMain
 
             SetKijiFileList(lstKijiFolder_Toukou)
             SetKijiFileList(lstKijiFolder)
-            ReDeawKijiList(strFilePath)
+            ReDrawKijiList(strFilePath)
         Catch ex As Exception
             Throw ex
         Finally
@@ -381,7 +381,7 @@ Partial Public Class frmMain
     Private Function GetKijiData(ByVal aryKeyword As ArrayList, _
                                  ByVal iApiType As Integer, _
                                  ByRef aryiNum As ArrayList, _
-                                 ByVal strEcnCode As String) As String
+                                 ByVal strEncCode As String) As String
         Dim strRet As String = ""
         Dim strWork As String
         Dim strMsg As String
@@ -398,7 +398,7 @@ Partial Public Class frmMain
                 ' call as that keyword's result count. Only results with a count above zero are
                 ' appended.
                 intCountWork = aryiNum(0).ToString
-                strWork = RestApi_Get(iApiType, aryKeyword(iCount).ToString, intCountWork, strEcnCode)
+                strWork = RestApi_Get(iApiType, aryKeyword(iCount).ToString, intCountWork, strEncCode)
                 strMsg = strMsg & "【" & aryKeyword(iCount).ToString & "】の取得結果＝" & CStr(intCountWork) & "件" & vbCrLf
                 If intCountWork > 0 Then
                     strRet &= strWork

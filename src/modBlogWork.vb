@@ -30,15 +30,15 @@ Module modBlogWork
     Public Sub main()
         ' When ShowPrevProcess returns True, this start ends at once.
         If clsProcess.ShowPrevProcess = True Then Exit Sub
-        Dim r As Boolean = False
+        Dim bResult As Boolean = False
         Try
-            ' Exceptions from g_ProcInit are dropped here. r then stays False, and the
+            ' Exceptions from g_ProcInit are dropped here. bResult then stays False, and the
             ' LastErrorMsg set there is shown.
-            r = g_ProcInit()
+            bResult = g_ProcInit()
         Catch ex1 As Exception
         End Try
 
-        If r = False Then
+        If bResult = False Then
             MessageBox.Show(g_clsErrorMan.LastErrorMsg, "メルブロライター", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -149,15 +149,15 @@ Module modBlogWork
                 Next
                 .FileDelete(strSourceFilePath)
 
-                Dim strTrim() As String
+                Dim strField() As String
                 For i = 0 To aryList.Count - 1
-                    strTrim = (aryList(i).ToString).Split(",")
+                    strField = (aryList(i).ToString).Split(",")
                     ' Every row but the header (first field キー番号) gets a key from its position:
                     ' the row at index 2 gets 3, whatever it had. Split and Join use the same
                     ' comma, so the other fields come back as they were.
-                    If strTrim(0) <> CHECK_BLOGFILEINF_1 Then
-                        strTrim(0) = (i + 1).ToString
-                        aryList(i) = Join(strTrim, ",")
+                    If strField(0) <> CHECK_BLOGFILEINF_1 Then
+                        strField(0) = (i + 1).ToString
+                        aryList(i) = Join(strField, ",")
                     End If
                     ' Rows are written in list order after the old file was removed. The caller's
                     ' list also holds the new keys afterwards.
@@ -225,10 +225,10 @@ Module modBlogWork
     End Function
 
     '***********************************************
-    '   関数名  ：CeratePreviewFile()
+    '   関数名  ：CreatePreviewFile()
     '   機能    ：Htmlファイルを作成します。
     '***********************************************
-    Public Function CeratePreviewFile(ByVal strKiji As String, ByVal htmlName As String) As String
+    Public Function CreatePreviewFile(ByVal strKiji As String, ByVal htmlName As String) As String
         Dim strResult As String
         Dim strBuff As String = ""
         strResult = ""
@@ -236,13 +236,13 @@ Module modBlogWork
         Try
             With g_clsFileMan
 
-                Dim TargetFilePath As String = g_clsIniInf.TmpFolderPath & "\" & htmlName
+                Dim strTargetFilePath As String = g_clsIniInf.TmpFolderPath & "\" & htmlName
                 ' Any earlier preview with the same htmlName is removed first. The body is wrapped
                 ' only in <html>, with no head or encoding declaration.
-                .FileDelete(TargetFilePath)
+                .FileDelete(strTargetFilePath)
                 strBuff = "<html>" & strKiji & "</html>"
-                .WriteFile(TargetFilePath, strBuff)
-                strResult = TargetFilePath
+                .WriteFile(strTargetFilePath, strBuff)
+                strResult = strTargetFilePath
             End With
         Catch ex As Exception
             g_clsErrorMan.LastErrorMsg = "起動処理に失敗しました。"
@@ -639,7 +639,7 @@ Module modBlogWork
         ' pattern, and also an empty before-pattern, whose empty match makes String.Replace throw
         ' ArgumentException.
         Try
-            Dim strBuff As String = strReplace1
+            Dim strPattern As String = strReplace1
             Dim strKeep As String = ""
             ' A capture group of kanji classes is turned into a plain class, so the search pattern
             ' has no group. The group is then run alone on each match to pull out the characters
@@ -647,13 +647,13 @@ Module modBlogWork
             ' found is handled.
             If strReplace1.IndexOf("([亜-熙][亜-熙])") >= 0 Then
                 strKeep = "([亜-熙][亜-熙])"
-                strBuff = strBuff.Replace("([亜-熙][亜-熙])", "[亜-熙][亜-熙]")
+                strPattern = strPattern.Replace("([亜-熙][亜-熙])", "[亜-熙][亜-熙]")
             ElseIf strReplace1.IndexOf("([^亜-熙][亜-熙])") >= 0 Then
                 strKeep = "([^亜-熙][亜-熙])"
-                strBuff = strBuff.Replace("([^亜-熙][亜-熙])", "[^亜-熙][亜-熙]")
+                strPattern = strPattern.Replace("([^亜-熙][亜-熙])", "[^亜-熙][亜-熙]")
             ElseIf strReplace1.IndexOf("([亜-熙])") >= 0 Then
                 strKeep = "([亜-熙])"
-                strBuff = strBuff.Replace("([亜-熙])", "[亜-熙]")
+                strPattern = strPattern.Replace("([亜-熙])", "[亜-熙]")
             End If
 
             Dim strKeepRe As String = ""
@@ -663,7 +663,7 @@ Module modBlogWork
             If strReplace2.IndexOf("$1") >= 0 Then strKeepRe = "$1"
             If strReplace2.IndexOf("$1$2") >= 0 Then strKeepRe = "$1$2"
 
-            Dim reg As New Regex(strBuff)
+            Dim reg As New Regex(strPattern)
             Dim m As Match = reg.Match(str)
             Dim regKeep As New Regex(strKeep)
 
@@ -804,7 +804,7 @@ Module modBlogWork
             Next
 
             For i = 0 To iCnt - 1
-                Dim strReplace As String = ""
+                Dim strMovieUrl As String = ""
                 ' g_iLnk1 builds an embedded player wrapped in a link, and g_iLnk2 gives the plain URL.
                 ' Any other value adds nothing, yet piNum still reports the count found.
                 If g_iButtonCheck = g_iLnk1 Then
@@ -815,11 +815,11 @@ Module modBlogWork
                     ' The URL is decoded before /?v= becomes /v/ and &rel= is appended, then
                     ' encoded once for the attribute. That way an incoming &amp; does not turn
                     ' into &amp;amp;.
-                    strReplace = HttpUtility.HtmlAttributeEncode(HttpUtility.HtmlDecode(ListUrl(i)).Replace("/?v=", "/v/") & "&rel=")
-                    strResult = strResult & "<param name=""movie"" value=""" & strReplace & """>"
+                    strMovieUrl = HttpUtility.HtmlAttributeEncode(HttpUtility.HtmlDecode(ListUrl(i)).Replace("/?v=", "/v/") & "&rel=")
+                    strResult = strResult & "<param name=""movie"" value=""" & strMovieUrl & """>"
                     strResult = strResult & "</param><param name=""wmode"" value=""transparent""></param>"
 
-                    strResult = strResult & "<embed src=""" & strReplace & """ type=""application/x-shockwave-flash"" wmode=""transparent"" width=""425"" height=""355"">"
+                    strResult = strResult & "<embed src=""" & strMovieUrl & """ type=""application/x-shockwave-flash"" wmode=""transparent"" width=""425"" height=""355"">"
                     strResult = strResult & "</embed></object></a>"
 
                 ElseIf g_iButtonCheck = g_iLnk2 Then
