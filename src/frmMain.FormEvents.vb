@@ -619,7 +619,7 @@ Partial Public Class frmMain
             Dim alUpdate As New ArrayList
             ' This header line names the eight columns. Cells 3 to 9 fill the seven columns after
             ' the key, and cells 0 to 2 are not written.
-            alUpdate.Add("キー番号,サービス元,タイトル,ＵＲＬ,エンドポイント,ブログＩＤ,ログインＩＤ,ログインパスワード")
+            alUpdate.Add(FORMAT_BLOGFILE)
             clsDgvMan = gldBlogInf
             ' Rows.Count - 2 leaves out the last grid row. For example, with 4 rows only i = 0, 1,
             ' 2 are read.
@@ -684,7 +684,7 @@ Partial Public Class frmMain
             Dim clsDgvMan As clsDatagridviewMan
 
             alData = New ArrayList
-            alData.Add("キー番号,サービス元,タイトル,ＵＲＬ,エンドポイント,ブログＩＤ,ログインＩＤ,ログインパスワード")
+            alData.Add(FORMAT_BLOGFILE)
             'データグリッドデータの追加を行う
             clsDgvMan = gldBlogInf
             For i = 0 To clsDgvMan.Rows.Count - 2

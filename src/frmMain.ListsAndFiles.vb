@@ -285,7 +285,7 @@ Partial Public Class frmMain
 
                 ' Header row. Its column order is what SetBlogInfList relies on, reading column 1
                 ' as the service and column 2 as the title.
-                aList.Add("キー番号,サービス元,タイトル,ＵＲＬ,エンドポイント,ブログＩＤ,ログインＩＤ,ログインパスワード")
+                aList.Add(FORMAT_BLOGFILE)
                 g_UpdateBlogInf(.FileName, aList)
 
                 ReDrawBlogList(.FileName)
